@@ -1,0 +1,104 @@
+Public Class mail作成
+
+
+    Public Sub メール作成()
+        Dim TEMPLATES_maintbl(100, 2)
+        ReDim TEMPLATES_maintbl(100, 2)
+        Dim fileName
+        Dim DETAILS As Object
+        Dim DETAILS_ForParent As Object
+
+        ''---- 通常処理 ----
+        Dim INIT_DATA_2
+
+        fileName = キャメル変換(Cells(1, 3), False)
+        TEMPLATES_maintbl(1, 1) = "■{TITLE}■" : TEMPLATES_maintbl(1, 2) = Trim(UCase(Cells(2, 3)))
+        Call 項目関連作成ForMail(DETAILS, DETAILS_ForParent)
+
+        TEMPLATES_maintbl(2, 1) = "■{DETAILS}■" : TEMPLATES_maintbl(2, 2) = DETAILS
+        TEMPLATES_maintbl(3, 1) = "■{DETAILS_ForParent}■" : TEMPLATES_maintbl(3, 2) = DETAILS_ForParent
+        INIT_DATA_2 = hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail.txt", TEMPLATES_maintbl)
+
+        フォルダ指定File出力("\作成先フォルダ\demo-spring-mireno\src\main\resources\templates\mail\members\admin", fileName & UCase(Trim(Cells(1, 15))) & "InsMail.txt", INIT_DATA_2)
+        '---- 個別テーブル ----
+        If DETAILS_ForParent <> "" Then
+            ' Written only when at least one column survived the parent-key filter; otherwise no
+            ' child variant file is produced.
+            INIT_DATA_2 = hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_Child.txt", TEMPLATES_maintbl)
+
+            フォルダ指定File出力("\作成先フォルダ\demo-spring-mireno\src\main\resources\templates\mail\members\admin", fileName & UCase(Trim(Cells(1, 15))) & "InsMailForParent.txt", INIT_DATA_2)
+        End If
+
+    End Sub
+
+
+    Private Sub 項目関連作成ForMail(ByRef DETAILSWK As Object, ByRef DETAILS_ForParentWK As Object)
+        Dim TEMPLATES_detailstbl(100, 2)
+        Dim i, i3, 親への項目有け, Join親PK
+        Dim 子へ追加項目げと親へ追加項目げ
+
+        子へ追加項目げと親へ追加項目げ = False
+        ' The map is keyed by the lowercased table name from C1.
+        If Join子テーブル達マップ.Exists(LCase(Cells(1, 3))) Then
+            子へ追加項目げと親へ追加項目げ = True
+            Join親PK = Split(CType(Join子テーブル達マップ(LCase(Cells(1, 3))), Scripting.Dictionary)("子テーブル主キー"), ",")
+        End If
+
+        ' Both start empty so that an empty DETAILS_ForParent means "no child variant".
+        DETAILSWK = "" : DETAILS_ForParentWK = ""
+
+        i = 10
+        ' Columns start at row 10 and the first blank column name in column 4 ends the list.
+        Do While Cells(i, 4) <> ""
+            ' Cleared every row so that ITEM_NAME_NAME set for a coded column does not carry over
+            ' into the next plain column.
+            ReDim TEMPLATES_detailstbl(100, 2) '引数初期化
+            TEMPLATES_detailstbl(1, 1) = "■{ITEM_NAME}■" : TEMPLATES_detailstbl(1, 2) = キャメル変換(Cells(i, 4), False)
+            TEMPLATES_detailstbl(2, 1) = "■{ITEM_NAME_KANJI}■" : TEMPLATES_detailstbl(2, 2) = Trim(Cells(i, 3))
+
+            ' Registration and update timestamp columns get no line in either output.
+            If Cells(i, 3) = "登録日時" Or Cells(i, 3) = "更新日時" Then
+            Else
+                ' A value in column 9 marks a coded column, which uses the classification template
+                ' with an extra name field.
+                If Cells(i, 9) <> "" Then
+                    TEMPLATES_detailstbl(3, 1) = "■{ITEM_NAME_NAME}■" : TEMPLATES_detailstbl(3, 2) = キャメル変換(Cells(i, 4), False) & "Name"
+
+                    '---- 通常処理 ---
+                    DETAILSWK = DETAILSWK & 先頭以外に改行付加(DETAILSWK) & hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_大中小分類.txt",
+                                                              TEMPLATES_detailstbl)
+                    If 子へ追加項目げと親へ追加項目げ = True Then
+                        親への項目有け = False
+                        For i3 = 0 To UBound(Join親PK)
+                            ' Split entries are compared as they stand, with no trim or case
+                            ' change, so each must equal the lowercased column name exactly.
+                            If LCase(Cells(i, 4)) = Join親PK(i3) Then 親への項目有け = True : Exit For
+                        Next i3
+                        If 親への項目有け = False Then
+                            DETAILS_ForParentWK = DETAILS_ForParentWK & 先頭以外に改行付加(DETAILS_ForParentWK) & hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_大中小分類.txt",
+                                                                      TEMPLATES_detailstbl)
+                        End If
+                    End If
+                Else
+                    '---- 通常処理 ---
+                    DETAILSWK = DETAILSWK & 先頭以外に改行付加(DETAILSWK) & hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_通常項目.txt",
+                                                              TEMPLATES_detailstbl)
+                    If 子へ追加項目げと親へ追加項目げ = True Then
+                        親への項目有け = False
+                        For i3 = 0 To UBound(Join親PK)
+                            If LCase(Cells(i, 4)) = Join親PK(i3) Then 親への項目有け = True : Exit For
+                        Next i3
+                        If 親への項目有け = False Then
+                            DETAILS_ForParentWK = DETAILS_ForParentWK & 先頭以外に改行付加(DETAILS_ForParentWK) & hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_通常項目.txt",
+                                                                      TEMPLATES_detailstbl)
+                        End If
+                    End If
+                End If
+            End If
+            i = i + 1
+        Loop
+
+    End Sub
+
+
+End Class
