@@ -1,6 +1,6 @@
 Public Class DetailView作成
 
-    Sub main()
+    Sub DetailView作成()
         Dim data, i, CRU, L項目一覧, maxX, maxIDX
         Dim H項目値()
 

@@ -12,7 +12,7 @@ Public Class Joinテーブル達マップ作成
     ''' entry's map to both dictionaries. The same map object is stored under the parent name and
     ''' under the child name.
     ''' </summary>
-    Public Sub f(ByRef Join親テーブル達マップ As Dictionary, ByRef Join子テーブル達マップ As Dictionary)
+    Public Sub Joinテーブル達マップ作成(ByRef Join親テーブル達マップ As Dictionary, ByRef Join子テーブル達マップ As Dictionary)
 
         Dim idx As Object, 親テーブル As Object, 親テーブル主キー As Object
         Dim 子テーブル As Object, 子テーブル主キー As Object, 子テーブル日本語名 As Object

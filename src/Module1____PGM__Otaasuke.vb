@@ -303,7 +303,7 @@ Module Module1_一気にPGM作成Otaasuke
         Call New ListViewとActionStrView作成().ListViewとActionStrView作成()
 
         ''AmendView とRegisterView  「登録」と「修正」はひとつのファイルなのだ。
-        Call New AmendViewとRegisterView作成().ListViewとActionStrView作成()
+        Call New AmendViewとRegisterView作成().AmendViewとRegisterView作成()
 
         ''詳細　
         Call New DetailView作成().DetailView作成()
@@ -312,7 +312,7 @@ Module Module1_一気にPGM作成Otaasuke
         Call New RegisterList作成().RegisterList作成()
 
         ''mail
-        Call New mail作成().Tbl作成()
+        Call New mail作成().メール作成()
 
 
     End Sub

@@ -65,7 +65,7 @@ Public Class mail作成
                     TEMPLATES_detailstbl(3, 1) = "■{ITEM_NAME_NAME}■" : TEMPLATES_detailstbl(3, 2) = キャメル変換(Cells(i, 4), False) & "Name"
 
                     '---- 通常処理 ---
-                    DETAILSWK = DETAILSWK & 先頭以外に改行付加(DETAILSWK) & hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_大中小分類.txt",
+                    DETAILSWK = 先頭以外に改行付加(DETAILSWK) & hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_大中小分類.txt",
                                                               TEMPLATES_detailstbl)
                     If 子へ追加項目げと親へ追加項目げ = True Then
                         親への項目有け = False
@@ -75,13 +75,13 @@ Public Class mail作成
                             If LCase(Cells(i, 4)) = Join親PK(i3) Then 親への項目有け = True : Exit For
                         Next i3
                         If 親への項目有け = False Then
-                            DETAILS_ForParentWK = DETAILS_ForParentWK & 先頭以外に改行付加(DETAILS_ForParentWK) & hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_大中小分類.txt",
+                            DETAILS_ForParentWK = 先頭以外に改行付加(DETAILS_ForParentWK) & hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_大中小分類.txt",
                                                                       TEMPLATES_detailstbl)
                         End If
                     End If
                 Else
                     '---- 通常処理 ---
-                    DETAILSWK = DETAILSWK & 先頭以外に改行付加(DETAILSWK) & hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_通常項目.txt",
+                    DETAILSWK = 先頭以外に改行付加(DETAILSWK) & hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_通常項目.txt",
                                                               TEMPLATES_detailstbl)
                     If 子へ追加項目げと親へ追加項目げ = True Then
                         親への項目有け = False
@@ -89,7 +89,7 @@ Public Class mail作成
                             If LCase(Cells(i, 4)) = Join親PK(i3) Then 親への項目有け = True : Exit For
                         Next i3
                         If 親への項目有け = False Then
-                            DETAILS_ForParentWK = DETAILS_ForParentWK & 先頭以外に改行付加(DETAILS_ForParentWK) & hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_通常項目.txt",
+                            DETAILS_ForParentWK = 先頭以外に改行付加(DETAILS_ForParentWK) & hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_通常項目.txt",
                                                                       TEMPLATES_detailstbl)
                         End If
                     End If

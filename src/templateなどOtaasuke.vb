@@ -1,0 +1,4 @@
+Public Class templateなどOtaasuke
+    Public Sub templateなど_()
+    End Sub
+End Class
