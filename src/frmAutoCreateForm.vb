@@ -6,14 +6,13 @@ Public Class frmAutoCreate
     Inherits Form
 
     Private ReadOnly txtエクセル As New TextBox With {.Left = 10, .Top = 12, .Width = 560}
-    Private ReadOnly btn参照 As New Button With {.Left = 580, .Top = 10, .Width = 90, .Text = "参照"}
-    Private ReadOnly btn一気にPGM作成 As New Button With {.Left = 10, .Top = 42, .Width = 200, .Text = "一気にPGM作成"}
+    Private ReadOnly btn参照 As New Button With {.Left = 580, .Top = 8, .Width = 90, .Height = 28, .Text = "参照"}
+    Private ReadOnly btn一気にPGM作成 As New Button With {.Left = 10, .Top = 40, .Width = 200, .Height = 28, .Text = "一気にPGM作成"}
     Private ReadOnly txtメッセージ As New TextBox With {.Left = 10, .Top = 74, .Width = 660, .Height = 380,
         .Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both, .WordWrap = False}
 
     <STAThread>
     Public Shared Sub Main(ByVal args As String())
-        Application.EnableVisualStyles()
         Dim frm As New frmAutoCreate
         If args.Length > 0 Then frm.txtエクセル.Text = args(0)
         Application.Run(frm)
