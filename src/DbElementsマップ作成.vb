@@ -30,15 +30,8 @@ Public Class DbElementsマップ作成
                 id = Trim(CellsOnIDX(コード一覧表IDX, r, constコード一覧表コードID列))
                 略名 = LCase(Trim(CellsOnIDX(コード一覧表IDX, r, constコード一覧表コードテーブル略名列)))
                 KEY項目 = Trim(CellsOnIDX(コード一覧表IDX, r, constコード一覧表コードKEY項目ID列))
-                ' 略名(E1)が一致するテーブルシートがコードテーブル
-                テーブル = ""
-                For idx = 1 To UBound(シート配列達)
-                    If Left(シート名配列達(idx), 1) <> "★" And シート名配列達(idx) <> "ReadMe" And シート名配列達(idx) <> "コード一覧表" _
-                        And LCase(Trim(CellsOnIDX(idx, cont当テーブル略名行, cont当テーブル略名列))) = 略名 Then
-                        テーブル = LCase(Trim(CellsOnIDX(idx, cont当テーブルID行, cont当テーブルID列)))
-                        Exit For
-                    End If
-                Next
+                idx = コードテーブルシートIDX(略名)
+                テーブル = LCase(Trim(CellsOnIDX(idx, cont当テーブルID行, cont当テーブルID列)))
                 If テーブル = "" Then
                     MsgAndFile("コード一覧表" & r & "行目「" & id & "」のテーブル略名「" & 略名 & "」のテーブルシートがありません。が、処理は続行します。", sw, MessageBoxIcon.Error)
                 Else
@@ -92,4 +85,16 @@ Public Class DbElementsマップ作成
             Next
         Next
     End Sub
+
+    ''' <summary>略名(E1)が一致するテーブルシート（コードテーブル）の番号。ないときは 0。</summary>
+    Public Shared Function コードテーブルシートIDX(ByVal 略名 As Object) As Integer
+        Dim idx
+        For idx = 1 To UBound(シート配列達)
+            If Left(シート名配列達(idx), 1) <> "★" And シート名配列達(idx) <> "ReadMe" And シート名配列達(idx) <> "コード一覧表" _
+                And LCase(Trim(CellsOnIDX(idx, cont当テーブル略名行, cont当テーブル略名列))) = LCase(Trim(略名)) Then
+                Return idx
+            End If
+        Next
+        Return 0
+    End Function
 End Class
