@@ -248,38 +248,93 @@ Module Module4_Utils
         Return result
     End Function
 
-    ' ＊ 画面（View）用 ＊ （画面の課題で中身を作る）
+    ' ＊ 画面（View）用 ＊
 
+    ''' <summary>
+    ''' The DB element columns (column 9 in 4 parts: x.y.level.elementKey) among the given rows: "親" &amp; row →
+    ''' the item holding the level above (大分類 ← 中分類 ← 小分類) of the same element key, when that row is among them.
+    ''' Empty slots are skipped.
+    ''' </summary>
     Public Function DBコード項目Array作成(ByVal 項目順配列 As Object, ByVal dummy As Object, ByVal 種類 As String) As Object
-        Return Nothing
+        Dim 結果 As New Scripting.Dictionary
+        Dim 段 As New Scripting.Dictionary
+        For 回 = 1 To 2
+            For Each 行 In 項目順配列
+                Dim p = Split(If(If(行 Is Nothing, "", Cells(行, contコード値指定列)), ""), ".")
+                If UBound(p) <> 3 Then Continue For
+                Dim 上 = p(3) & "." & If(p(2) = "小分類", "中分類", If(p(2) = "中分類", "大分類", ""))
+                If 回 = 1 Then
+                    段(p(3) & "." & p(2)) = キャメル変換(Cells(行, cont項目名ID列), False)
+                ElseIf 段.Exists(上) Then
+                    結果("親" & 行) = 段(上)
+                End If
+            Next
+        Next
+        Return 結果
     End Function
 
-    Public Function hinagata_ListView_タイトルTD(ByVal タイトル As Object, ByVal p2 As Object, ByVal p3 As Object, ByVal p4 As Object) As String
+    ''' <summary>The key items (lower camel) of the active sheet in column-5 order.</summary>
+    Public Function キー項目名達() As IList(Of String)
+        Dim 結果 As New SortedList(Of Integer, String)
+        Dim i = contStart列
+        Do While Cells(i, cont項目名ID列) <> ""
+            If IsNumeric(Cells(i, contPK列)) Then 結果(CInt(Cells(i, contPK列))) = キャメル変換(Cells(i, cont項目名ID列), False)
+            i = i + 1
+        Loop
+        Return 結果.Values
+    End Function
+
+    ''' <summary>A template of group View with its markers: 画面作成(file, marker1, value1, marker2, value2, ...).</summary>
+    Public Function 画面作成(ByVal ファイル名 As String, ParamArray 対 As Object()) As String
+        Dim dat(対.Length \ 2, 2) As Object
+        For i = 0 To 対.Length - 1 Step 2
+            dat(i \ 2 + 1, 1) = 対(i)
+            dat(i \ 2 + 1, 2) = 対(i + 1)
+        Next
+        Return hinagataグループ名指定のhinagata変換(hinagataView, ファイル名, dat)
+    End Function
+
+    ' The child section of a join parent (its markers are filled by the caller), else "".
+    Private Function 子一覧ひな形(ByVal ファイル名 As String) As String
+        If Join親テーブル達マップ.Exists(LCase(Cells(1, 3))) Then Return 画面作成(ファイル名)
         Return ""
+    End Function
+
+    ''' <summary>One header cell (content タイトル) with C_ROWSPAN.</summary>
+    Public Function hinagata_ListView_タイトルTD(ByVal タイトル As Object, ByVal p2 As Object, ByVal p3 As Object, ByVal p4 As Object) As String
+        Return 画面作成("ListView_タイトルTD.txt", "■{ROWSPAN}■", C_ROWSPAN, "■{TITLE}■", タイトル)
     End Function
 
     Public Function hinagata_ListView_タイトルJoinTD(ByVal p1 As Object, ByVal タイトル As Object) As String
-        Return ""
+        Return hinagata_ListView_タイトルTD(タイトル, "", "", "")
     End Function
 
     Public Function hinagata_AmendRegister作成(ByVal タイトル As Object, ByVal テーブル名 As Object, ByVal data As Object) As String
-        Return ""
+        Return 画面作成("AmendRegister.txt", "■{CHILD_LIST}■", 子一覧ひな形("AmendRegister_Child.txt"), "■{TITLE}■", タイトル, "■{PRG_NAME}■", テーブル名, "■{ITEMS}■", data)
+    End Function
+
+    Private Function 編集画面作成(ByVal タイトル As Object, ByVal テーブル名 As Object, ByVal 画像項目ファイル項目FLG As Object, ByVal 画面名 As String, ByVal モード As String) As String
+        Return 画面作成("Edit.txt", "■{PAGE}■", 画面名, "■{MODE}■", モード, "■{TITLE}■", タイトル, "■{PRG_NAME}■", テーブル名,
+                    "■{FORM_NAME}■", テーブル名 & If(Join親テーブル達マップ.Exists(LCase(Cells(1, 3))), "JoinPForm", "Form"),
+                    "■{ENCTYPE}■", If(画像項目ファイル項目FLG, " enctype=""multipart/form-data""", ""))
     End Function
 
     Public Function hinagata_Amend作成(ByVal タイトル As Object, ByVal テーブル名 As Object, ByVal 画像項目ファイル項目FLG As Object) As String
-        Return ""
+        Return 編集画面作成(タイトル, テーブル名, 画像項目ファイル項目FLG, "修正", "upd")
     End Function
 
     Public Function hinagata_Register作成(ByVal タイトル As Object, ByVal テーブル名 As Object, ByVal 画像項目ファイル項目FLG As Object) As String
-        Return ""
+        Return 編集画面作成(タイトル, テーブル名, 画像項目ファイル項目FLG, "登録", "ins")
     End Function
 
     Public Function hinagata_UpCsv作成(ByVal タイトル As Object, ByVal テーブル名 As Object, ByVal data As Object) As String
-        Return ""
+        Return 画面作成("UpCsv.txt", "■{TITLE}■", タイトル, "■{PRG_NAME}■", テーブル名, "■{CSV_HEADER}■", data)
     End Function
 
+    ''' <summary>The detail page; 項目一覧 (" + '\'' + ${t.k} + '\','" per key) gives the key values to its script.</summary>
     Public Function hinagata_Detail作成(ByVal タイトル As Object, ByVal CRU As Object, ByVal 項目一覧 As Object, ByVal data As Object) As String
-        Return ""
+        Return 画面作成("Detail.txt", "■{CHILD_LIST}■", 子一覧ひな形("Detail_Child.txt"), "■{TITLE}■", タイトル, "■{PRG_NAME}■", CRU,
+                    "■{KEY_NAMES}■", String.Join(", ", キー項目名達().Select(Function(k) "'" & k & "'")), "■{KEY_ARGS}■", 項目一覧, "■{ITEMS}■", data)
     End Function
 
 End Module
