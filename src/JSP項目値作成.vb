@@ -109,10 +109,20 @@ Public Class JSP項目値作成
             式 = "#dates.format(" & ref & ", 'yyyy/MM/dd')"
         ElseIf UBound(parts) = 1 Then
             式 = "T(com.mireno.demo.Elements).getName('" & parts(1) & "', " & ref & ")"
-        ElseIf UBound(parts) = 3 Then
+        ElseIf UBound(parts) = 3 And Left(ref, 8) = "#object." Then
             式 = キャメル変換(Cells(行, cont項目名ID列), False) & "EleList[" & ref & "]"
+        ElseIf UBound(parts) = 3 Then
+            式 = ref & "Obj?." & 名前項目(行)
         End If
         Return "<span th:text=""${" & 式 & "}""></span>"
+    End Function
+
+    ' The name item (lower camel) of the code table of a DB element column (DbElement達マップ, by level).
+    Private Function 名前項目(ByVal 行 As Object) As String
+        Dim parts = Split(If(Cells(行, contコード値指定列), ""), ".")
+        If UBound(parts) <> 3 OrElse Not DbElement達マップ.Exists(parts(3)) Then Return ""
+        Dim 段 = If(parts(2) = "大分類", "lrg", If(parts(2) = "中分類", "mid", "sml"))
+        Return DbElement達マップ(parts(3))("■{" & 段 & "Name}■")
     End Function
 
     ' A value shown and posted unchanged (keys of stored rows, sequences).
@@ -143,7 +153,7 @@ Public Class JSP項目値作成
             Case "検索プルダウン・入力ラジオボタン", "検索ラジオボタン・入力ラジオボタン"
                 s = "<label th:each=""e : " & 選択肢(行) & """><input type=""radio"" th:field=""" & f & """ th:value=""${e.key}""><span th:text=""${e.value}""></span></label>"
             Case "検索・入力Ajax"
-                s = "<input type=""text"" th:field=""" & f & """" & 属性 & "><span th:text=""*{" & パス & "Name}""></span>"
+                s = "<input type=""text"" th:field=""" & f & """" & 属性 & ">" & If(名前項目(行) = "", "", "<span th:text=""*{" & Left(パス, InStrRev(パス, ".")) & 名前項目(行) & "}""></span>")
             Case "ファイル"
                 s = "<input type=""file"" th:field=""*{" & パス & "File}"">" & 表示(行, "#object." & パス)
             Case "画像01"
