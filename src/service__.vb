@@ -1224,7 +1224,7 @@ Public Class service作成
         If obj = "小分類" Then
 
             wk3(2, 1) = "■{keyId}■"
-            wk3(2, 2) = テーブル内DbElement達("■{SmlTbl}■")
+            wk3(2, 2) = テーブル内DbElement達("■{smlKeyId}■")
 
             wk3(3, 1) = "■{Tbl}■"
             wk3(3, 2) = DbElement達("■{SmlTbl}■")
