@@ -59,7 +59,8 @@ Public Class ServiceTests
         Assert.Contains("var orderId = getDbSeqOrderId();", orders)
         Assert.DoesNotContain("は既に登録されています", orders)
         Assert.Contains("String.format(""%09d"", next)", ex.Out(J & "service/impl/MShopServiceImpl.java"))
-        Assert.Contains("Long getDbSeqItemId();", ex.Out(J & "service/MItemService.java"))
+        Assert.Contains("if (ObjectUtils.isEmpty(orderId)) {", orders)
+        Assert.Contains("private Long getDbSeqItemId() {", ex.Out(J & "service/impl/MItemServiceImpl.java"))
         Assert.Contains("if (findByPk(orderDetailUpload.getOrderId(), orderDetailUpload.getLineNo()) != null) {", ex.Out(J & "service/impl/OrderDetailServiceImpl.java"))
     End Sub
 
