@@ -1,0 +1,4 @@
+package com.mireno.demo.form;
+
+public interface GroupOrder2 {
+}

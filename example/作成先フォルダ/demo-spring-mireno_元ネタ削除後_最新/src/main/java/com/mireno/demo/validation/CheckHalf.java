@@ -1,0 +1,17 @@
+package com.mireno.demo.validation;
+
+import java.lang.annotation.*;
+
+import jakarta.validation.*;
+import jakarta.validation.constraints.Pattern;
+
+@Pattern(regexp = "[\\x20-\\x7E\\uFF61-\\uFF9F]*")
+@ReportAsSingleViolation
+@Constraint(validatedBy = {})
+@Target({ElementType.FIELD, ElementType.METHOD})
+@Retention(RetentionPolicy.RUNTIME)
+public @interface CheckHalf {
+	String message() default "半角で入力してください。";
+	Class<?>[] groups() default {};
+	Class<? extends Payload>[] payload() default {};
+}

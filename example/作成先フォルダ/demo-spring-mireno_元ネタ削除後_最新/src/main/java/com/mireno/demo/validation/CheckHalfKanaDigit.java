@@ -1,0 +1,17 @@
+package com.mireno.demo.validation;
+
+import java.lang.annotation.*;
+
+import jakarta.validation.*;
+import jakarta.validation.constraints.Pattern;
+
+@Pattern(regexp = "[\\uFF61-\\uFF9F0-9 ]*")
+@ReportAsSingleViolation
+@Constraint(validatedBy = {})
+@Target({ElementType.FIELD, ElementType.METHOD})
+@Retention(RetentionPolicy.RUNTIME)
+public @interface CheckHalfKanaDigit {
+	String message() default "半角カタカナ・数字で入力してください。";
+	Class<?>[] groups() default {};
+	Class<? extends Payload>[] payload() default {};
+}
