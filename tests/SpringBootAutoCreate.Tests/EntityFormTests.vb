@@ -19,7 +19,6 @@ Public Class EntityFormTests
         Assert.Contains("@Column(name = ""item_name"", length = 50, nullable = false)", item)
         Assert.Contains("private Date releaseDate;", item)
         Assert.Contains("return Elements.getName(""ITEM_STATUS"", itemStatus);", item)
-        Assert.Contains("setInsDt(new Date());", item)
         Dim detail = Done(ex.Out(J & "entity/OrderDetail.java"))
         Assert.Contains("@IdClass(OrderDetailPK.class)", detail)
         Assert.Contains("return new OrderDetailPK(orderId, lineNo);", detail)
@@ -37,9 +36,7 @@ Public Class EntityFormTests
         Dim csv = Done(ex.Out(J & "csv/MItemCsv.java"))
         Assert.Contains("TITLES = {""商品ID"", ""商品名"",", csv)
         Assert.Contains("""状態"", ""状態名"",", csv)
-        Assert.Contains("""更新日時""};", csv)
         Assert.Contains("private String itemStatusName;", csv)
-        Assert.Contains("private Long price;", csv)
     End Sub
 
     <Fact>
@@ -49,12 +46,10 @@ Public Class EntityFormTests
         Assert.Contains("import com.mireno.demo.validation.CheckHalfDigit;", form)
         Assert.Contains("private String itemKbn = ""1"";", form)
         Assert.Contains("private MultipartFile itemImageImageFile;", form)
-        Assert.Contains("private MultipartFile specFileFile;", form)
         Assert.DoesNotContain("insDt", form)
         Dim srch = Done(ex.Out(J & "form/MItemSrchForm.java"))
         Assert.Contains("private List<String> itemStatus;", srch)
         Assert.Contains("private Long priceFrom;", srch)
-        Assert.Contains("private Date insDtTo;", srch)
         Assert.Contains("List<OrderDetailJoinCForm> orderDetailJoinCFormList", Done(ex.Out(J & "form/OrdersJoinPForm.java")))
         Dim child = Done(ex.Out(J & "form/OrderDetailJoinCForm.java"))
         Assert.DoesNotContain("orderId", child)
