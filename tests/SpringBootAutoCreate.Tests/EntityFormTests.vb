@@ -71,13 +71,13 @@ Public Class EntityFormTests
     Public Sub Mail_texts_list_the_items_and_leave_out_the_parent_keys()
         Const M As String = "src/main/resources/templates/mail/members/admin/"
         Dim mail = Done(ex.Out(M & "mItemITMInsMail.txt"))
-        Assert.Contains("商品名：[(${itemName})]" & vbCrLf & "商品コード：", mail)
-        Assert.Contains("状態：[(${itemStatus})] [(${itemStatusName})]", mail)
+        Assert.Contains("商品名：[[${data.itemName}]]" & vbCrLf & "商品コード：", mail)
+        Assert.Contains("状態：[[${data.itemStatus}]] [[${data.itemStatusName}]]", mail)
         Assert.DoesNotContain("登録日時", mail)
         Dim forParent = Done(ex.Out(M & "orderDetailODTInsMailForParent.txt"))
         Assert.DoesNotContain("orderId", forParent)
-        Assert.Contains("【注文明細】" & vbLf & "明細番号：[(${lineNo})]", forParent)
-        Assert.Contains("[(${orderId})]", ex.Out(M & "orderDetailODTInsMail.txt"))
+        Assert.Contains("----------" & vbLf & "明細番号：[[${data.lineNo}]]", forParent)
+        Assert.Contains("[[${data.orderId}]]", ex.Out(M & "orderDetailODTInsMail.txt"))
         Assert.False(File.Exists(Path.Combine(ex.Folder, "作成先フォルダ", "demo-spring-mireno", M, "ordersORDInsMailForParent.txt")))
     End Sub
 
