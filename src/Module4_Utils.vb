@@ -229,7 +229,7 @@ Module Module4_Utils
     ''' with + "~" +, on the object that the controller's action (ins_do, upd_do, updList_do, del_do) holds.
     ''' </summary>
     Public Function pkDir作成(ByVal 種類 As String) As String
-        Dim obj = キャメル変換(Cells(1, 3), False) & If(種類 = "updList_do", "FormLine", If(種類 = "del_do", "1", "Form"))
+        Dim obj = キャメル変換(Cells(1, 3), False) & If(種類 = "ins_do" Or 種類 = "upd_do", "Form", "")
         Dim result = ""
         Dim j = 1
         Do

@@ -252,8 +252,8 @@ Partial Public Class controller作成
             hinagataItems(5, 1) = "■{02_01_00_LrgMidSmlPackageEntitys}■" : hinagataItems(5, 2) = 共通LrgMidSmlPackageEntitys
             hinagataItems(6, 1) = "■{02_04_AutowiredDbElements}■" : hinagataItems(6, 2) = 共通AutowiredDbElements
 
-            hinagataItems(88, 1) = "■{parent_Prg_name}■" : hinagataItems(88, 2) = キャメル変換(Cells(1, 3), False)
-            hinagataItems(89, 1) = "■{Parent_Prg_name}■" : hinagataItems(89, 2) = キャメル変換(Cells(1, 3), True) 'Join子のテーブル名
+            hinagataItems(88, 1) = "■{parent_Prg_name}■" : hinagataItems(88, 2) = キャメル変換(Public_Joinテーブルマップ("親テーブル"), False)
+            hinagataItems(89, 1) = "■{Parent_Prg_name}■" : hinagataItems(89, 2) = キャメル変換(Public_Joinテーブルマップ("親テーブル"), True) 'Join親のテーブル名
             hinagataItems(90, 1) = "■{Child_Prg_name}■" : hinagataItems(90, 2) = キャメル変換(Public_Joinテーブルマップ("子テーブル"), True) 'Join子のテーブル名
             hinagataItems(91, 1) = "■{child_Prg_name}■" : hinagataItems(91, 2) = キャメル変換(Public_Joinテーブルマップ("子テーブル"), False) 'Join子のテーブル名
             ' This row shares the ■{TITLE}■ marker with row 3.
