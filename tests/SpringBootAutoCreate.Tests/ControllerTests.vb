@@ -45,18 +45,21 @@ Public Class ControllerTests
 
     <Fact>
     Public Sub Key_without_sequence_is_checked_on_insert()
-        Dim run As New Example(Sub(f) Example.SetCell(Path.Combine(f, "設計書.xlsx"), "orders", 10, 10, "半角英数字"))
-        Dim orders = run.Out(Dir & "OrdersController.java")
+        Dim orders = RunWith("orders", 10, 10, "半角英数字", "OrdersController.java")
         Assert.Contains("checkPk(ordersForm, result, """");", orders)
         Assert.DoesNotContain("SEQ_KEY", orders)
     End Sub
 
     <Fact>
     Public Sub FromTo_search_gives_a_range()
-        Dim run As New Example(Sub(f) Example.SetCell(Path.Combine(f, "設計書.xlsx"), "m_area", 11, 15, "FromTo"))
-        Dim area = run.Out(Dir & "MAreaController.java")
+        Dim area = RunWith("m_area", 11, 15, "FromTo", "MAreaController.java")
         Assert.Contains("where.append("" AND are.areaName >= :areaNameFrom"");", area)
         Assert.Contains("params.put(""areaNameTo"", mAreaSrchForm.getAreaNameTo());", area)
         Assert.DoesNotContain("like :areaName", area)
     End Sub
+
+    ''' <summary>The controller file a run writes after one cell of the workbook copy is changed.</summary>
+    Private Shared Function RunWith(sheet As String, row As Integer, col As Integer, value As String, file As String) As String
+        Return New Example(Sub(f) Example.SetCell(Path.Combine(f, "設計書.xlsx"), sheet, row, col, value)).Out(Dir & file)
+    End Function
 End Class
