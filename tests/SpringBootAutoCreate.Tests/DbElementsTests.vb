@@ -6,25 +6,16 @@ Public Class DbElementsTests
         ex = example
     End Sub
 
-    ' The parts land only in the controller (helper A's templates), so this reads the maps the run builds.
     <Fact>
     Public Sub M_city_uses_the_area_element_down_to_中分類_with_parts_named_from_the_code_list()
-        Dim area As Scripting.Dictionary = DbElement達マップ("area")
-        Assert.Equal("import com.mireno.demo.entity.MPref;", area("02_01_02_MidPackageEntity部品"))
-        Assert.Equal("model.addAttribute(""■{lrgKeyId}■EleList"", dbElements.getAreaNameList());" & vbLf &
-                     "model.addAttribute(""■{midKeyId}■EleList"", dbElements.getPrefNameList(form.get■{LrgKeyId}■()));",
-                     area("02_06_02_GetDbEleAryLrgMid部品"))
-        Assert.Equal("city_cd", area("■{smlItemCol}■"))
-        Module4_Utils.エクセル読込(ex.Workbook)
-        アクティブシートIDX = シートIDXMap("m_city")
-        Dim city As New Scripting.Dictionary
-        Call New テーブル内DbElement達マップ作成().テーブル内DbElement達マップ作成(city, New Scripting.Dictionary, False)
-        Dim c As Scripting.Dictionary = city("area")
-        Assert.Equal("中分類", c("分類WK"))
-        Assert.Equal("AreaCd", c("■{LrgKeyId}■"))
-        Assert.Equal("prefCd", c("■{midKeyId}■"))
-        Assert.Equal("検索・入力Ajax", c("■{MidKeyChk}■"))
-        Assert.Equal("", c("■{SmlKeyId}■"))
+        Dim city = ex.Out("src/main/java/com/mireno/demo/controller/admin/MCityController.java")
+        Assert.Contains("import com.mireno.demo.entity.MArea;", city)
+        Assert.Contains("import com.mireno.demo.entity.MPref;", city)
+        Assert.Contains("model.addAttribute(""prefCdEleList"", dbElements.getPrefNameList(form.getAreaCd()));", city)
+        Assert.Contains("form.setPrefName(dbElements.getPrefName(form.getAreaCd(), form.getPrefCd()));", city)
+        Assert.DoesNotContain("getCityNameList", city)
+        Assert.Contains("dbElements.getCityNameList(form.getAreaCd(), form.getPrefCd())", ex.Out("src/main/java/com/mireno/demo/controller/admin/MShopController.java"))
+        Assert.DoesNotContain("dbElements.", ex.Out("src/main/java/com/mireno/demo/controller/admin/MItemController.java"))
     End Sub
 
     <Fact>
