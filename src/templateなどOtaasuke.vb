@@ -49,6 +49,7 @@ Public Class templateなどOtaasuke
         Do Until Trim(CellsOnIDX(コード一覧表IDX, r, constコード一覧表コードID列)) = ""
             id = Trim(CellsOnIDX(コード一覧表IDX, r, constコード一覧表コードID列))
             i = Array.IndexOf(分類達, Trim(CellsOnIDX(コード一覧表IDX, r, constコード一覧表コード大中小分類列)))
+            idx = DbElementsマップ作成.コードテーブルシートIDX(CellsOnIDX(コード一覧表IDX, r, constコード一覧表コードテーブル略名列))
             置換 = New Object(100, 2) {}
             If i < 0 Then
                 置換(1, 1) = "■{ELEMENTS_CODE}■"
@@ -58,8 +59,7 @@ Public Class templateなどOtaasuke
                 置換(3, 1) = "■{CodeMeaning}■"
                 置換(3, 2) = Trim(CellsOnIDX(コード一覧表IDX, r, constコード一覧表コード意味列))
                 固定コード = 先頭以外に改行付加(固定コード) & hinagataグループ名指定のhinagata変換(hinagataElements, "01_01_ElementsPut部品.txt", 置換)
-            ElseIf DbElementsマップ作成.コードテーブルシートIDX(CellsOnIDX(コード一覧表IDX, r, constコード一覧表コードテーブル略名列)) > 0 Then
-                idx = DbElementsマップ作成.コードテーブルシートIDX(CellsOnIDX(コード一覧表IDX, r, constコード一覧表コードテーブル略名列))
+            ElseIf idx > 0 Then
                 KEY項目 = Trim(CellsOnIDX(コード一覧表IDX, r, constコード一覧表コードKEY項目ID列))
                 If Not 上位KEY達.Exists(id) Then 上位KEY達.Add(id, New String(2) {})
                 上位KEY = 上位KEY達(id)
