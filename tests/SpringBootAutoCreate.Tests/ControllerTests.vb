@@ -38,6 +38,7 @@ Public Class ControllerTests
         Assert.Contains("ordersJoinPForm.getPayKbn(), orderDetailUploadList);", orders)
         Assert.Contains("if (!keys.add(orderDetailJoinUpload.getOrderId() + "":"" + orderDetailJoinUpload.getLineNo() + "":"")) {", orders)
         Assert.Contains("< 5) {", orders)
+        Assert.DoesNotContain("setOrderDetailJoinCFormList", orders)
         For Each f In Directory.GetFiles(Path.Combine(ex.Folder, "作成先フォルダ", "demo-spring-mireno", Dir))
             Assert.DoesNotContain("■{", File.ReadAllText(f))
         Next

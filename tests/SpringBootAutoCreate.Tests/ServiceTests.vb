@@ -61,7 +61,9 @@ Public Class ServiceTests
         Assert.Contains("String.format(""%09d"", next)", ex.Out(J & "service/impl/MShopServiceImpl.java"))
         Assert.Contains("if (ObjectUtils.isEmpty(orderId)) {", orders)
         Assert.Contains("private Long getDbSeqItemId() {", ex.Out(J & "service/impl/MItemServiceImpl.java"))
-        Assert.Contains("if (findByPk(orderDetailUpload.getOrderId(), orderDetailUpload.getLineNo()) != null) {", ex.Out(J & "service/impl/OrderDetailServiceImpl.java"))
+        Dim detail = ex.Out(J & "service/impl/OrderDetailServiceImpl.java")
+        Assert.Contains("if (findByPk(orderDetailUpload.getOrderId(), orderDetailUpload.getLineNo()) != null) {", detail)
+        Assert.Contains("errors.add(""『注文ID』="" + orderDetailUpload.getOrderId() + "","" + ""『明細番号』="" + orderDetailUpload.getLineNo() + "" は既に登録されています。"");", detail)
     End Sub
 
     <Fact>
