@@ -143,7 +143,7 @@ Public Class JSP項目値作成
             Case "シーケンス"
                 Return 読取専用(行, パス)
             Case "タイムスタンプ"
-                Return 表示(行, "#object." & パス)
+                Return "自動設定"
             Case "自動作成パスワード"
                 Return "自動作成"
             Case "年月日01"
@@ -153,7 +153,7 @@ Public Class JSP項目値作成
             Case "検索プルダウン・入力ラジオボタン", "検索ラジオボタン・入力ラジオボタン"
                 s = "<label th:each=""e : " & 選択肢(行) & """><input type=""radio"" th:field=""" & f & """ th:value=""${e.key}""><span th:text=""${e.value}""></span></label>"
             Case "検索・入力Ajax"
-                s = "<input type=""text"" th:field=""" & f & """" & 属性 & ">" & If(名前項目(行) = "", "", "<span th:text=""*{" & Left(パス, InStrRev(パス, ".")) & 名前項目(行) & "}""></span>")
+                s = "<input type=""text"" th:field=""" & f & """" & 属性 & ">" & If(名前項目(行) = "", "", "<span th:text=""*{" & Left(パス, InStrRev(パス, ".")) & 名前項目(行) & "}"" data-name=""" & 名前項目(行) & """></span>")
             Case "ファイル"
                 s = "<input type=""file"" th:field=""*{" & パス & "File}"">" & 表示(行, "#object." & パス)
             Case "画像01"

@@ -59,6 +59,15 @@ Public Class ControllerTests
         Assert.DoesNotContain("like :areaName", area)
     End Sub
 
+    <Fact>
+    Public Sub Join_parent_register_puts_the_child_code_lists()
+        Dim orders = RunWith("order_detail", 15, 9, "db.area.大分類.area", "OrdersController.java")
+        Dim ins = orders.Substring(orders.IndexOf("public String ins(Model model)"))
+        ins = ins.Substring(0, ins.IndexOf("return VIEW"))
+        Assert.Contains("checkAndEditLrgmidsmlJoinCFor(ordersJoinPForm.getOrderDetailJoinCFormList(), result, model);", ins)
+        Assert.Contains("model.addAttribute(""colorEleList"", dbElements.getAreaNameList());", orders)
+    End Sub
+
     ''' <summary>The controller file a run writes after one cell of the workbook copy is changed.</summary>
     Private Shared Function RunWith(sheet As String, row As Integer, col As Integer, value As String, file As String) As String
         Return New Example(Sub(f) Example.SetCell(Path.Combine(f, "設計書.xlsx"), sheet, row, col, value)).Out(Dir & file)

@@ -22,6 +22,8 @@ Public Class ViewTests
         Assert.Contains("<input type=""file"" th:field=""*{itemImageImageFile}"" accept=""image/*"">", ar)
         Assert.Contains("<input type=""text"" th:field=""*{releaseDate}"" placeholder=""yyyy/MM/dd""", ar)
         Assert.True(ar.IndexOf("*{itemName}") < ar.IndexOf("*{itemCd}"))
+        Assert.Contains("<th colspan=""3"">登録日時</th><td>自動設定</td>", ar)
+        Assert.DoesNotContain("insDt", ar)
         Assert.Contains("th:action=""@{/members/admin/mItem/ins_do}"" th:object=""${mItemForm}"" method=""post"" enctype=""multipart/form-data""", View("mItem", "Register"))
         Assert.Contains("mItemAmendRegister :: fields(mode='upd')", View("mItem", "Amend"))
         Assert.Contains("th:object=""${ordersJoinPForm}""", View("orders", "Amend"))
@@ -33,6 +35,17 @@ Public Class ViewTests
                 Assert.DoesNotContain("■{", View(prg, name))
             Next
         Next
+    End Sub
+
+    <Fact>
+    Public Sub Ajax_item_name_is_fetched_from_dbEle_and_login_page_is_served_by_the_sign_in()
+        Assert.Contains("<span th:text=""*{prefName}"" data-name=""prefName""></span>", View("mShop", "AmendRegister"))
+        Dim layout = ex.Out("src/main/resources/templates/template.html")
+        Assert.Contains("action.replace(/[^\/]*$/, 'dbEle'), { method: 'POST', body: new FormData(e.target.form) })", layout)
+        Assert.Contains("m.form[name.dataset.name]", layout)
+        Assert.Contains("<form th:action=""@{/login}"" method=""post"">", ex.Out("src/main/resources/templates/login.html"))
+        Assert.Contains(".formLogin(login -> login.loginPage(""/login""));", ex.Out("src/main/java/com/mireno/demo/config/SecurityConfig.java"))
+        Assert.Contains("return ""login"";", ex.Out("src/main/java/com/mireno/demo/controller/LoginController.java"))
     End Sub
 
     <Fact>
