@@ -432,6 +432,9 @@ Public Class controllerForJoinC部品作成
 
         B02_09_JoinC_checkAndEditLrgmidsmlForWk = ""
         B02_10_int_IWk = ""
+        B02_10_02_I_PLUSWk = ""
+        B02_10_int_I_ListUpdSubWk = ""
+        B02_10_02_I_PLUS_ListUpdSubWk = ""
         B02_11_JoinC_checkAndEditLrgmidsmlForWk = ""
         B02_16_JoinC_checkAndEditLrgmidsmlForMethodWk = ""
         B02_17_00_JoinC_checkAndEditLrgmidsmlForMethodWk = ""

@@ -363,6 +363,13 @@ Public Class entity作成
                 GenEntity_Base_TagRep(14, 2) = Join_ChildTable("■{smlItemCol}■")
                 ObjSmlWK = hinagataグループ名指定のhinagata変換(hinagataEntity, "01_05_03_ObjLrgMidSml部品.txt", GenEntity_Base_TagRep) & vbCrLf & vbCrLf
                 A01_05_ObjsWK = A01_05_ObjsWK & ObjSmlWK
+
+                If Join_Parent = True And ManyToOneFoundFlg = False Then
+
+                    If Join_ChildTable("■{SmlTbl}■") = キャメル変換(Join_RecursiveRec("親テーブル"), True) Then
+                        ManyToOneFoundFlg = True
+                    End If
+                End If
             End If
 
         Next Level_Name_Lrg

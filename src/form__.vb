@@ -515,14 +515,14 @@ Public Class form作成
                                     hairetu_qq(8, 2) = "ImageFile"
                                     A01_04_EntityChildItmsWK = 先頭以外に改行付加(A01_04_EntityChildItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_04_05_ImageFileItm部品.txt", hairetu_qq) & vbCrLf
                                     If Trim(Cells(j, 12)) <> "" Then
-                                        A01_07_ImageFileItmHissuWK = 先頭以外に改行付加(A01_07_ImageFileItmHissuWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_07_01_ImageFileItmHissu部品.txt", hairetu_qq) & vbCrLf
+                                        A01_04_EntityChildItmsWK = 先頭以外に改行付加(A01_04_EntityChildItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_07_01_ImageFileItmHissu部品.txt", hairetu_qq) & vbCrLf
                                     End If
                                 ElseIf Left(Cells(j, 10), Len("ファイル")) = "ファイル" Then
                                     hairetu_qq(8, 1) = "■{ImageFileOrFile}■"
                                     hairetu_qq(8, 2) = "File"
                                     A01_04_EntityChildItmsWK = 先頭以外に改行付加(A01_04_EntityChildItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_04_05_ImageFileItm部品.txt", hairetu_qq) & vbCrLf
                                     If Trim(Cells(j, 12)) <> "" Then
-                                        A01_07_ImageFileItmHissuWK = 先頭以外に改行付加(A01_07_ImageFileItmHissuWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_07_01_ImageFileItmHissu部品.txt", hairetu_qq) & vbCrLf
+                                        A01_04_EntityChildItmsWK = 先頭以外に改行付加(A01_04_EntityChildItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_07_01_ImageFileItmHissu部品.txt", hairetu_qq) & vbCrLf
                                     End If
                                 ElseIf Trim(Left(UCase(Cells(j, 7)), 6)) = "BIGINT" Then
                                     A01_04_EntityChildItmsWK = 先頭以外に改行付加(A01_04_EntityChildItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_04_04_EntityItmLong部品.txt", hairetu_qq) & vbCrLf
@@ -645,7 +645,7 @@ Public Class form作成
                     Else
                         If Left(Cells(j, 10), Len("検索チェックボックス")) = "検索チェックボックス" Then
                             hairetu_qq(10, 1) = "■{ELEMENTS_CODE}■"
-                            If UBound(jpNameWK) = 1 Then
+                            If Cells(j, 9) <> "" AndAlso UBound(jpNameWK) = 1 Then
                                 hairetu_qq(10, 2) = jpNameWK(1)
                             Else
                                 hairetu_qq(10, 2) = ""
@@ -806,7 +806,7 @@ Public Class form作成
         ' test below, or this kind would get CheckHalfLetterDigitBig instead.
         If Cells(i, 10) = "シーケンス(テーブル内SEQ数字)" Then
             j_WK = "CheckHalfDigit"
-            j_WK2 = "先頭最後全角空白チェック"
+            j_WK2 = "先頭最後半角空白チェック"
 
         ElseIf Left(Cells(i, 10), 5) = "シーケンス" Or Cells(i, 10) = "半角英数字大文字のみ" Then
             j_WK = "CheckHalfLetterDigitBig"

@@ -182,6 +182,11 @@ Public Class service作成
             If wk_item_name <> "" Then
                 wk_item_name = Left(wk_item_name, Len(wk_item_name) - Len(","))
             End If
+            ' A child with an image or file item takes the inslist of its update; no file is moved here.
+            Dim 親シートIDX = アクティブシートIDX
+            アクティブシートIDX = シートIDXMap(p_Tbl達("子テーブルシート名"))
+            If 画像項目ファイル項目あり() Then wk_item_name = wk_item_name & "," & vbCrLf & New String(vbTab, 4) & "new ArrayList<>()"
+            アクティブシートIDX = 親シートIDX
 
 
 
@@ -528,7 +533,7 @@ Public Class service作成
                     PkeysJpn = PkeysJpn & 文字列変換("""『■{ItmJpnName}■』="" + ■{prg_name}■Upload.get■{Item_name}■() + "","" + ", wk)
 
 
-                    pkDir = pkDir & 文字列変換("■{prg_name}■1.get■{Item_name}■() + ""~""", wk)
+                    pkDir = pkDir & 文字列変換("■{prg_name}■1.get■{Item_name}■() + ""~"" + ", wk)
 
 
                 End If
@@ -539,10 +544,10 @@ Public Class service作成
 
 
         If Len(pkDir) > 1 Then
-            ' Each key ended with + "~" after its getter; this cuts that six-character separator
+            ' Each key ended with + "~" + after its getter; this cuts that nine-character separator
             ' after the last key. pkDir has to be finished here, because the item loop below
             ' copies it into every image or file part.
-            pkDir = Left(pkDir, Len(pkDir) - Len(" + ""~"""))
+            pkDir = Left(pkDir, Len(pkDir) - Len(" + ""~"" + "))
         End If
 
         ' 2019-07-31 Add Photo

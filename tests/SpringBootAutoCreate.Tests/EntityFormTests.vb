@@ -97,4 +97,30 @@ Public Class EntityFormTests
         Assert.Contains("private Date itemCd;", changed.Out(J & "csv/MItemCsv.java"))
         Assert.Contains("typeMismatch.mItemForm.itemCd=", changed.Out("src/main/resources/messages.properties"))
     End Sub
+
+    <Fact>
+    Public Sub Required_image_on_the_join_child_is_checked_once_per_form_and_its_key_path_and_update_compile()
+        Dim changed As New Example(Sub(f)
+                                       Example.SetCell(Path.Combine(f, "設計書.xlsx"), "order_detail", 17, 10, "画像")
+                                       Example.SetCell(Path.Combine(f, "設計書.xlsx"), "order_detail", 17, 12, "○")
+                                   End Sub)
+        Assert.Single(changed.Out(J & "form/OrderDetailForm.java").Split({"isSelectedNoteImageFile()"}, StringSplitOptions.None).Skip(1))
+        Assert.Contains("public boolean isSelectedNoteImageFile()", changed.Out(J & "form/OrderDetailJoinCForm.java"))
+        Assert.Contains("orderDetail1.getNote(), orderDetail1.getOrderId() + ""~"" + orderDetail1.getLineNo());", changed.Out(J & "service/impl/OrderDetailServiceImpl.java"))
+        Assert.Contains("orderDetailUpload.getNote()," & vbCrLf & vbTab & vbTab & vbTab & vbTab & "new ArrayList<>());", changed.Out(J & "service/impl/OrdersServiceImpl.java"))
+    End Sub
+
+    <Fact>
+    Public Sub Child_whose_small_level_table_is_its_join_parent_maps_the_parent_once()
+        Dim changed As New Example(Sub(f)
+                                       Dim book = Path.Combine(f, "設計書.xlsx")
+                                       Example.SetCell(book, "★TOOL用コンスタント★", 2, 12, "m_city(area_cd,pref_cd,city_cd):m_shop(area_cd,pref_cd,city_cd)")
+                                       For r = 12 To 14
+                                           Example.SetCell(book, "m_shop", r, 5, CStr(r - 10))
+                                       Next
+                                   End Sub)
+        Dim shop = changed.Out(J & "entity/MShop.java")
+        Assert.Contains("private MCity cityCdObj;", shop)
+        Assert.DoesNotContain("$mCity", shop)
+    End Sub
 End Class
