@@ -1254,6 +1254,12 @@ Public Class service作成
             A02_07_01_setItemsWK = 先頭以外に改行付加(A02_07_01_setItemsWK) & hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_07_01_04_setDbLrgMidSmlObj部品.txt", wk3)
             A02_07_02_setItemsWK = 先頭以外に改行付加(A02_07_02_setItemsWK) & hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_07_02_04_setDbLrgMidSmlObj部品.txt", wk3)
 
+            If テーブル内DbElement達("■{SmlKeyPk}■") <> "" Then
+                A02_09_01_setDbObjWk = 先頭以外に改行付加(A02_09_01_setDbObjWk) & hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_09_01_03_setDbLrgMidSmlObj部品.txt", wk3)
+                findByPkForFormItmArgsWKSub2 = findByPkForFormItmArgsWKSub2 & ", " & キャメル変換(Cells(1, 3), False) & ".get" & テーブル内DbElement達("■{SmlKeyId}■") & "Obj()"
+                import_ObjsWK = import_ObjsWK & "import com.mireno.demo.entity." & DbElement達("■{SmlTbl}■") & ";" & vbCrLf
+            End If
+
             If テーブル内DbElement達("■{SmlKeyChk}■") = "検索・入力Ajax" Then
                 findByPkForFormItmArgsWKSub3 = findByPkForFormItmArgsWKSub3 & 文字列変換(", ObjectUtils.isEmpty(■{prg_name}■.get■{SmlKeyId}■Obj())?"""":■{prg_name}■.get■{SmlKeyId}■Obj().get" & DbElement達("■{SmlName}■") & "()", wk3)
 

@@ -111,7 +111,7 @@ Public Class EntityFormTests
     End Sub
 
     <Fact>
-    Public Sub Child_whose_small_level_table_is_its_join_parent_maps_the_parent_once()
+    Public Sub Small_level_key_maps_its_join_parent_once_and_fills_the_form()
         Dim changed As New Example(Sub(f)
                                        Dim book = Path.Combine(f, "設計書.xlsx")
                                        Example.SetCell(book, "★TOOL用コンスタント★", 2, 12, "m_city(area_cd,pref_cd,city_cd):m_shop(area_cd,pref_cd,city_cd)")
@@ -122,5 +122,6 @@ Public Class EntityFormTests
         Dim shop = changed.Out(J & "entity/MShop.java")
         Assert.Contains("private MCity cityCdObj;", shop)
         Assert.DoesNotContain("$mCity", shop)
+        Assert.Contains("mShop.getPrefCdObj(), mShop.getCityCdObj(),", changed.Out(J & "service/impl/MShopServiceImpl.java"))
     End Sub
 End Class
