@@ -16,7 +16,7 @@ Public Class AmendViewとRegisterView作成
         Dim 項目名Array2 As Object
 
         'キャメル化
-        テーブル名 = キャメル変換(Cells(1, 3), False)
+        テーブル名 = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
 
         '継承クラスのイベントが走るため、親クラス初期化を明示的に実行
         viewとmodel作成cls = New JSP項目値作成
@@ -35,37 +35,37 @@ Public Class AmendViewとRegisterView作成
             data = data & viewとmodel作成cls.JSP項目値作成(項目名, "", "AV", 項目名Array2) & vbCrLf
         Next
 
-        data = hinagata_AmendRegister作成(UCase(Cells(2, 3)), テーブル名, data)
+        data = hinagata_AmendRegister作成(UCase(Cells(cont当テーブル名行, cont当テーブル名列)), テーブル名, data)
 
         ' A child section is merged only when this table's lower-cased name is a key in
         ' Join親テーブル達マップ. It runs after the main template so that template's placeholders can be
         ' replaced.
-        If Join親テーブル達マップ.Exists(LCase(Cells(1, 3))) = True Then
+        If Join親テーブル達マップ.Exists(LCase(Cells(cont当テーブルID行, cont当テーブルID列))) = True Then
             '子の必要情報を明示的に渡す方法
-            data = 子一覧AmendViewとRegisterView作成(テーブル名, data, シート名配列達(アクティブシートIDX), Join親テーブル達マップ.Item(LCase(Cells(1, 3))), 画像項目ファイル項目FLG)
+            data = 子一覧AmendViewとRegisterView作成(テーブル名, data, シート名配列達(アクティブシートIDX), Join親テーブル達マップ.Item(LCase(Cells(cont当テーブルID行, cont当テーブルID列))), 画像項目ファイル項目FLG)
         End If
 
         フォルダ指定File出力(
             "\作成先フォルダ\demo-spring-mireno\src\main\resources\templates\members\admin\" & テーブル名,
             テーブル名 & "AmendRegister.html", data)
 
-        data = hinagata_Amend作成(UCase(Cells(2, 3)), テーブル名, 画像項目ファイル項目FLG)
+        data = hinagata_Amend作成(UCase(Cells(cont当テーブル名行, cont当テーブル名列)), テーブル名, 画像項目ファイル項目FLG)
         フォルダ指定File出力(
             "\作成先フォルダ\demo-spring-mireno\src\main\resources\templates\members\admin\" & テーブル名,
             テーブル名 & "Amend.html", data)
-        data = hinagata_Register作成(UCase(Cells(2, 3)), テーブル名, 画像項目ファイル項目FLG)
+        data = hinagata_Register作成(UCase(Cells(cont当テーブル名行, cont当テーブル名列)), テーブル名, 画像項目ファイル項目FLG)
         フォルダ指定File出力(
             "\作成先フォルダ\demo-spring-mireno\src\main\resources\templates\members\admin\" & テーブル名,
             テーブル名 & "Register.html", data)
 
         dataUpCsv = ""
         s = 10
-        Do While Cells(s, 4) <> ""
+        Do While Cells(s, cont項目名ID列) <> ""
             ' VB And binds tighter than Or, so only the column 10 test is guarded by the length
             ' check. Timestamps and シーケンス columns are left out of the CSV header.
-            If Cells(s, 3) = "登録日時" Or Cells(s, 3) = "更新日時" Or Cells(s, 10) <> "" And Len(Cells(s, 10)) >= 5 And Left(Cells(s, 10), 5) = "シーケンス" Then
+            If Cells(s, cont項目名日本語列) = "登録日時" Or Cells(s, cont項目名日本語列) = "更新日時" Or Cells(s, cont項目チェック内容列) <> "" And Len(Cells(s, cont項目チェック内容列)) >= 5 And Left(Cells(s, cont項目チェック内容列), 5) = "シーケンス" Then
             Else
-                dataUpCsv = dataUpCsv & キャメル変換(Cells(s, 4), False) & ","
+                dataUpCsv = dataUpCsv & キャメル変換(Cells(s, cont項目名ID列), False) & ","
             End If
             s = s + 1
         Loop
@@ -75,7 +75,7 @@ Public Class AmendViewとRegisterView作成
         End If
         'テーブル名前提なのは、テーブル毎に別々のCSVフォーマットになるため
         '複数テーブルは同時に選べない仕様
-        data = hinagata_UpCsv作成(UCase(Cells(2, 3)), テーブル名, dataUpCsv)
+        data = hinagata_UpCsv作成(UCase(Cells(cont当テーブル名行, cont当テーブル名列)), テーブル名, dataUpCsv)
         フォルダ指定File出力(
             "\作成先フォルダ\demo-spring-mireno\src\main\resources\templates\members\admin\" & テーブル名,
             テーブル名 & "UpCsv.html",
@@ -123,7 +123,7 @@ Public Class AmendViewとRegisterView作成
             画像項目ファイル項目FLG = 画像項目ファイル項目あり()
         End If
 
-        連番id = キャメル変換(Cells(1, 3), False)
+        連番id = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
 
         '-------------------------------------------------
         '   ■項目名自動取得
@@ -134,14 +134,14 @@ Public Class AmendViewとRegisterView作成
         i = 1
         gyou_su1 = 1
 
-        Do While Cells(row, 4) <> ""
-            If Cells(row, 3) = "登録日時" Or Cells(row, 3) = "更新日時" Then
+        Do While Cells(row, cont項目名ID列) <> ""
+            If Cells(row, cont項目名日本語列) = "登録日時" Or Cells(row, cont項目名日本語列) = "更新日時" Then
                 '何もしない、次の行に移る
             Else
                 ret = True
                 For j = 0 To UBound(arrJoinテーブル主キー)
                     ' Key names are compared without regard to case.
-                    If LCase(Cells(row, 4)) = LCase(arrJoinテーブル主キー(j)) Then
+                    If LCase(Cells(row, cont項目名ID列)) = LCase(arrJoinテーブル主キー(j)) Then
                         ret = False
                     End If
                 Next
@@ -212,7 +212,7 @@ Public Class AmendViewとRegisterView作成
         dat(1, 1) = "■{PRG_NAME}■"
         dat(2, 1) = "■{CHILD_PRG_NAME}■"
         dat(1, 2) = プログラム名
-        dat(2, 2) = キャメル変換(Cells(1, 3), False)
+        dat(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
 
         buff = "操作<br/>" & hinagataグループ名指定のhinagata変換(hinagataResourcesViewParts, "hinagata_AmendRegister_行追加.txt", dat)
         dataTitle = dataTitle & hinagata_ListView_タイトルTD(buff, "", "", "") & vbCrLf
@@ -241,8 +241,8 @@ Public Class AmendViewとRegisterView作成
             row = dim項目名Array(i)
             dat(1, 1) = "■{CHILD_PRG_NAME}■"
             dat(2, 1) = "■{ITEM_NAME}■"
-            dat(1, 2) = キャメル変換(Cells(1, 3), False)
-            dat(2, 2) = キャメル変換(Cells(row, 4), False)
+            dat(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
+            dat(2, 2) = キャメル変換(Cells(row, cont項目名ID列), False)
 
             dataInputJoin = dataInputJoin & hinagataグループ名指定のhinagata変換(hinagataResourcesViewParts, "hinagata_AmendRegister_通常項目HIDDEN.txt", dat) & vbCrLf
         Next
@@ -276,7 +276,7 @@ Public Class AmendViewとRegisterView作成
 
             ' Items with column 5 set use LRVjoin while existKbn is empty and LAVjoin once it is
             ' set.
-            If Cells(row, 5) <> "" Then
+            If Cells(row, contPK列) <> "" Then
                 dataInput = dataInput & "                <th:block th:if=""*{" & 連番id & "JoinCFormList[__${status.index}__].existKbn == ''}"">" & vbCrLf
                 dataInput = dataInput & cls.JSP項目値作成(row, "", "LRVjoin", 項目名Array2) & vbCrLf
                 dataInput = dataInput & "                </th:block>" & vbCrLf
@@ -301,7 +301,7 @@ Public Class AmendViewとRegisterView作成
             For i = 一行項目数 + 1 To UBound(dim項目名Array, 1)
                 row = dim項目名Array(i)
                 C_ROWSPAN = ""
-                If Cells(row, 5) <> "" Then
+                If Cells(row, contPK列) <> "" Then
                     dataInput2 = dataInput2 & "                <th:block th:if=""*{" & 連番id & "JoinCFormList[__${status.index}__].existKbn == ''}"">" & vbCrLf
                     dataInput2 = dataInput2 & cls.JSP項目値作成(row, "", "LRVjoin", 項目名Array2) & vbCrLf
                     dataInput2 = dataInput2 & "                </th:block>" & vbCrLf
@@ -333,9 +333,9 @@ Public Class AmendViewとRegisterView作成
         dat(6, 1) = "■{LISTS_REGISTER_MODE4}■"
         dat(7, 1) = "■{ROWSPAN}■"
 
-        dat(1, 2) = UCase(Cells(2, 3))
+        dat(1, 2) = UCase(Cells(cont当テーブル名行, cont当テーブル名列))
         dat(2, 2) = dataTitle
-        dat(3, 2) = キャメル変換(Cells(1, 3), False)
+        dat(3, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
         dat(4, 2) = dataInputJoin
         dat(5, 2) = dataInput
         dat(6, 2) = dataInput2

@@ -55,6 +55,6 @@ Public Class DDL文作成Otaasuke
     Public Shared Function 生成テーブルか(ByVal idx As Object) As Boolean
         Return シート名配列達(idx) <> "ReadMe" And シート名配列達(idx) <> "コード一覧表" And シート名配列達(idx) <> "★ひな形★" _
             And シート名配列達(idx) <> "★TOOL用コンスタント★" _
-            And Trim(LCase(CellsOnIDX(idx, 3, 3))) <> "" And Trim(LCase(CellsOnIDX(idx, 2, 3))) <> ""
+            And Trim(LCase(CellsOnIDX(idx, cont当スキーマ名行, cont当スキーマ名列))) <> "" And Trim(LCase(CellsOnIDX(idx, cont当テーブル名行, cont当テーブル名列))) <> ""
     End Function
 End Class

@@ -4,27 +4,27 @@ Public Class DetailView作成
         Dim data, i, CRU, L項目一覧, maxX, maxIDX
         Dim H項目値()
 
-        Dim シート名 = Cells(1, 3)
+        Dim シート名 = Cells(cont当テーブルID行, cont当テーブルID列)
         CRU = キャメル変換(シート名, False)
 
         ReDim H項目値(0)
         Dim ﾍｯﾀﾞｰ項目値作成 As New JSP項目値作成
         i = 10
         maxIDX = 0
-        Do While Cells(i, 4) <> ""
+        Do While Cells(i, cont項目名ID列) <> ""
             ' Finds the largest display-order number in column 5 from row 10 down to the first
             ' blank name in column 4, so the array can be sized before it is filled.
-            If Cells(i, 5) <> "" And Cells(i, 5) > maxIDX Then
-                maxIDX = Cells(i, 5)
+            If Cells(i, contPK列) <> "" And Cells(i, contPK列) > maxIDX Then
+                maxIDX = Cells(i, contPK列)
             End If
             i = i + 1
         Loop
 
         ReDim H項目値(maxIDX)
         i = 10
-        Do While Cells(i, 4) <> ""
-            If Cells(i, 5) <> "" Then
-                H項目値(Cells(i, 5)) = キャメル変換(Cells(i, 4), False)
+        Do While Cells(i, cont項目名ID列) <> ""
+            If Cells(i, contPK列) <> "" Then
+                H項目値(Cells(i, contPK列)) = キャメル変換(Cells(i, cont項目名ID列), False)
             End If
             i = i + 1
         Loop
@@ -43,11 +43,11 @@ Public Class DetailView作成
             data = data & ﾍｯﾀﾞｰ項目値作成.項目値取得(i, "", "DV", 表示項目配列) & vbCrLf
         Next
 
-        data = hinagata_Detail作成(UCase(Cells(2, 3)), CRU, L項目一覧, data)
+        data = hinagata_Detail作成(UCase(Cells(cont当テーブル名行, cont当テーブル名列)), CRU, L項目一覧, data)
         ' The child list is added only when the lowercased sheet name is a key of Join親テーブル達マップ.
-        If Join親テーブル達マップ.Exists(LCase(Cells(1, 3))) Then
+        If Join親テーブル達マップ.Exists(LCase(Cells(cont当テーブルID行, cont当テーブルID列))) Then
             data = 子一覧DetailView作成(data, シート名配列達(アクティブシートIDX), _
-           Join親テーブル達マップ(LCase(Cells(1, 3))))
+           Join親テーブル達マップ(LCase(Cells(cont当テーブルID行, cont当テーブルID列))))
         End If
 
         フォルダ指定File出力("\作成先フォルダ\demo-spring-mireno\src\main\resources\templates\members\admin\" & CRU, "" & CRU & "Detail.html", data)
@@ -71,13 +71,13 @@ Public Class DetailView作成
         Dim データ列IDX: データ列IDX = 1
 
         maxI = 10
-        Do While Cells(maxI, 4) <> ""
+        Do While Cells(maxI, cont項目名ID列) <> ""
             Dim bln主キーだったｶﾗﾑ達FLG As Boolean = True
 
             ' Child primary-key columns get no title or list cell, but they stay in
             ' arrDataColumnsIDX.
             For y = 0 To UBound(Join子Iryouku)
-                If LCase(Cells(maxI, 4)) = LCase(Join子Iryouku(y)) Then
+                If LCase(Cells(maxI, cont項目名ID列)) = LCase(Join子Iryouku(y)) Then
                     bln主キーだったｶﾗﾑ達FLG = False
                 End If
             Next
@@ -217,10 +217,10 @@ Public Class DetailView作成
         ReplaceArray(7, 1) = "■{COUNT_1_LINE_TITLE}■"
         ReplaceArray(8, 1) = "■{NOT_FOUND_MOJI}■"
 
-        ReplaceArray(1, 2) = UCase(Cells(2, 3))
+        ReplaceArray(1, 2) = UCase(Cells(cont当テーブル名行, cont当テーブル名列))
         ReplaceArray(2, 2) = タイトルTD
-        ReplaceArray(3, 2) = キャメル変換(Cells(1, 3), False)
-        ReplaceArray(4, 2) = キャメル変換(Cells(1, 3), True)
+        ReplaceArray(3, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
+        ReplaceArray(4, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
 
         ReplaceArray(5, 2) = ﾃﾞｰﾀtr
         ReplaceArray(6, 2) = ﾃﾞｰﾀTR2

@@ -11,7 +11,7 @@ Public Class JSP項目値作成
 
     Public Function JSP項目値作成(ByVal 行 As Object, ByVal dummy As Object, ByVal 種類 As String, ByVal 項目配列 As Object) As String
         Dim item = キャメル変換(Cells(行, cont項目名ID列), False)
-        Dim 表名 = キャメル変換(Cells(1, 3), False)
+        Dim 表名 = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
         Dim 一覧パス = 表名 & If(C_JOIN_FORM <> "", "JoinC" & C_JOIN_FORM, "Form") & "List[__${status.index}__]."
         Select Case 種類
             Case "タイトルTD", "タイトルTD2", "タイトルJoinTD"
@@ -44,10 +44,10 @@ Public Class JSP項目値作成
 
     ''' <summary>The category of column 10 (★TOOL用コンスタント★ rows 3-37, column 1 → 8); timestamps and sequences by themselves.</summary>
     Public Function 分類取得(ByVal 行 As Object) As String
-        If Cells(行, 10) = "タイムスタンプ" Or Cells(行, 3) = "登録日時" Or Cells(行, 3) = "更新日時" Then Return "タイムスタンプ"
-        If Left(Cells(行, 10), 5) = "シーケンス" Then Return "シーケンス"
+        If Cells(行, cont項目チェック内容列) = "タイムスタンプ" Or Cells(行, cont項目名日本語列) = "登録日時" Or Cells(行, cont項目名日本語列) = "更新日時" Then Return "タイムスタンプ"
+        If Left(Cells(行, cont項目チェック内容列), 5) = "シーケンス" Then Return "シーケンス"
         For i = 3 To 37
-            If Cells(行, 10) <> "" And Cells(行, 10) = CellsForコンスタント(i, 1) Then Return CellsForコンスタント(i, 8)
+            If Cells(行, cont項目チェック内容列) <> "" And Cells(行, cont項目チェック内容列) = CellsForコンスタント(i, const項目チェック内容と必要パラメータ開始列) Then Return CellsForコンスタント(i, 8)
         Next
         Return ""
     End Function
@@ -98,7 +98,7 @@ Public Class JSP項目値作成
             For Each k In キー項目名達()
                 dir = dir & If(dir = "", "", " + '" & C_IMAGE_OR_FILE_PK_DIR_SEPARATER & "' + ") & obj & k
             Next
-            Dim url = "@{/upload/" & キャメル変換(Cells(1, 3), False) & "/{d}/{f}(d=${" & dir & "},f=${" & ref & "})}"
+            Dim url = "@{/upload/" & キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "/{d}/{f}(d=${" & dir & "},f=${" & ref & "})}"
             If 分類 = "ファイル" Then Return "<a th:href=""" & url & """ th:text=""${" & ref & "}""></a>"
             Return "<img th:if=""${!#strings.isEmpty(" & ref & ")}"" th:src=""" & url & """ width=""80"">"
         ElseIf 分類 = "自動作成パスワード" Then

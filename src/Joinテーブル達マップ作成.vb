@@ -147,14 +147,14 @@ Public Class Joinテーブル達マップ作成
                And シート名配列達(idx) <> "★TOOL用コンスタント★" And Left(シート名配列達(idx), 1) <> "★" Then
                 ' The setting is compared as written against lowercased sheet text, so only
                 ' lowercase names and keys can match.
-                If 親テーブル = Trim(LCase(CellsOnIDX(idx, 1, 3))) Then 'テーブル名列
+                If 親テーブル = Trim(LCase(CellsOnIDX(idx, cont当テーブルID行, cont当テーブルID列))) Then 'テーブル名列
                     親存在 = "あり"
                     ' First check: every listed key must be a column with a PK order in column 5.
                     For 親 = 0 To UBound(親テーブルPKArr)
                         主キーあり = "なし"
                         idy = 10 'PK列
-                        Do While CellsOnIDX(idx, idy, 4) <> ""
-                            If LCase(Trim(CellsOnIDX(idx, idy, 4))) = 親テーブルPKArr(親) And Trim(CellsOnIDX(idx, idy, 5)) <> "" Then
+                        Do While CellsOnIDX(idx, idy, cont項目名ID列) <> ""
+                            If LCase(Trim(CellsOnIDX(idx, idy, cont項目名ID列))) = 親テーブルPKArr(親) And Trim(CellsOnIDX(idx, idy, contPK列)) <> "" Then
                                 主キーあり = "あり"
                                 Exit Do
                             End If
@@ -167,17 +167,17 @@ Public Class Joinテーブル達マップ作成
                     ' Second check: every PK column on the sheet must be listed. A partial key is
                     ' rejected.
                     idy = 10
-                    Do While CellsOnIDX(idx, idy, 4) <> ""
-                        If Trim(CellsOnIDX(idx, idy, 5)) <> "" Then
+                    Do While CellsOnIDX(idx, idy, cont項目名ID列) <> ""
+                        If Trim(CellsOnIDX(idx, idy, contPK列)) <> "" Then
                             主キーあり = "なし"
                             For 親 = 0 To UBound(親テーブルPKArr)
-                                If LCase(Trim(CellsOnIDX(idx, idy, 4))) = 親テーブルPKArr(親) Then
+                                If LCase(Trim(CellsOnIDX(idx, idy, cont項目名ID列))) = 親テーブルPKArr(親) Then
                                     主キーあり = "あり"
                                     Exit For
                                 End If
                             Next
                             If 主キーあり = "なし" Then
-                                エラー達 = エラー達 & "親:" & 親テーブル & "の主キー:" & CellsOnIDX(idx, idy, 4) & "が指定されていません。" &
+                                エラー達 = エラー達 & "親:" & 親テーブル & "の主キー:" & CellsOnIDX(idx, idy, cont項目名ID列) & "が指定されていません。" &
                                             "親テーブルの全PKを指定しないと作成できません。" & vbCrLf
                             End If
                         End If
@@ -194,15 +194,15 @@ Public Class Joinテーブル達マップ作成
         For idx = 1 To UBound(シート配列達)
             If シート名配列達(idx) <> "ReadMe" And シート名配列達(idx) <> "コード一覧表" And シート名配列達(idx) <> "★ひな形★" _
                And シート名配列達(idx) <> "★TOOL用コンスタント★" And Left(シート名配列達(idx), 1) <> "★" Then
-                If 子テーブル = Trim(LCase(CellsOnIDX(idx, 1, 3))) Then 'テーブル名列
+                If 子テーブル = Trim(LCase(CellsOnIDX(idx, cont当テーブルID行, cont当テーブルID列))) Then 'テーブル名列
                     子存在 = "あり"
-                    子テーブル日本語名 = UCase(CellsOnIDX(idx, 2, 3))
+                    子テーブル日本語名 = UCase(CellsOnIDX(idx, cont当テーブル名行, cont当テーブル名列))
                     子テーブルシート名 = シート名配列達(idx)
                     For 子 = 0 To UBound(子テーブルPKArr)
                         主キーあり = "なし"
                         idy = 10
-                        Do While Trim(CellsOnIDX(idx, idy, 4)) <> ""
-                            If LCase(Trim(CellsOnIDX(idx, idy, 4))) = 子テーブルPKArr(子) And Trim(CellsOnIDX(idx, idy, 5)) <> "" Then
+                        Do While Trim(CellsOnIDX(idx, idy, cont項目名ID列)) <> ""
+                            If LCase(Trim(CellsOnIDX(idx, idy, cont項目名ID列))) = 子テーブルPKArr(子) And Trim(CellsOnIDX(idx, idy, contPK列)) <> "" Then
                                 主キーあり = "あり"
                                 Exit Do
                             End If
@@ -214,17 +214,17 @@ Public Class Joinテーブル達マップ作成
                     Next
                     Dim 項目名replaced As Dictionary = New Dictionary
                     idy = 10
-                    Do While Trim(CellsOnIDX(idx, idy, 4)) <> ""
+                    Do While Trim(CellsOnIDX(idx, idy, cont項目名ID列)) <> ""
                         ' 登録日時 and 更新日時 are left out of all three lists. Their rows still count
                         ' toward the blank-row stop.
-                        If Trim(CellsOnIDX(idx, idy, 3)) = "登録日時" Or Trim(CellsOnIDX(idx, idy, 3)) = "更新日時" Then
+                        If Trim(CellsOnIDX(idx, idy, cont項目名日本語列)) = "登録日時" Or Trim(CellsOnIDX(idx, idy, cont項目名日本語列)) = "更新日時" Then
                         Else
-                            子テーブルALL項目 = 子テーブルALL項目 & LCase(Trim(CellsOnIDX(idx, idy, 4))) & ","
-                            子テーブルALL項目名 = 子テーブルALL項目名 & LCase(Trim(CellsOnIDX(idx, idy, 3))) & ","
-                            子テーブルALLコード値指定 = 子テーブルALLコード値指定 & LCase(Trim(CellsOnIDX(idx, idy, 9))) & ","
+                            子テーブルALL項目 = 子テーブルALL項目 & LCase(Trim(CellsOnIDX(idx, idy, cont項目名ID列))) & ","
+                            子テーブルALL項目名 = 子テーブルALL項目名 & LCase(Trim(CellsOnIDX(idx, idy, cont項目名日本語列))) & ","
+                            子テーブルALLコード値指定 = 子テーブルALLコード値指定 & LCase(Trim(CellsOnIDX(idx, idy, contコード値指定列))) & ","
                             ' Duplicate PK order numbers make this Add raise an error.
-                            If Trim(CellsOnIDX(idx, idy, 5)) <> "" Then
-                                項目名replaced.Add(Trim(CellsOnIDX(idx, idy, 5)), LCase(Trim(CellsOnIDX(idx, idy, 4))))
+                            If Trim(CellsOnIDX(idx, idy, contPK列)) <> "" Then
+                                項目名replaced.Add(Trim(CellsOnIDX(idx, idy, contPK列)), LCase(Trim(CellsOnIDX(idx, idy, cont項目名ID列))))
                             End If
                         End If
                         idy = idy + 1

@@ -6,7 +6,7 @@ Public Class ListViewとActionStrView作成
 
     ''' <summary>Writes &lt;prg&gt;List.html (search form, result list, paging) and &lt;prg&gt;ActionStr.html (per-row links).</summary>
     Public Sub ListViewとActionStrView作成()
-        Dim テーブル名 = キャメル変換(Cells(1, 3), False)
+        Dim テーブル名 = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
         Dim cls As New JSP項目値作成
         Dim 検索 = ""
         C_JOIN_FORM = ""
@@ -16,7 +16,7 @@ Public Class ListViewとActionStrView作成
         Next
         Dim 一覧 = 一覧作成(cls, C_idx検索後表示項目順配列, "タイトルTD", "LV", "${" & テーブル名 & "Page.number * " & LIST_MAXLINE & " + status.count}", "操作")
         フォルダ指定File出力(C_BASE_RESRC_TEMP_MEMBRS_DIR & "\" & テーブル名, テーブル名 & "List.html",
-            画面作成("List.txt", "■{TITLE}■", UCase(Cells(2, 3)), "■{PRG_NAME}■", テーブル名, "■{SEARCH_ITEMS}■", 検索,
+            画面作成("List.txt", "■{TITLE}■", UCase(Cells(cont当テーブル名行, cont当テーブル名列)), "■{PRG_NAME}■", テーブル名, "■{SEARCH_ITEMS}■", 検索,
                 "■{LIST_TITLES_LSTMODE}■", 一覧(0), "■{LISTS_LSTMODE}■", 一覧(1), "■{LISTS_LSTMODE3}■", 一覧(2),
                 "■{COUNT_1_LINE_TITLE}■", 一覧(3), "■{ROWSPAN}■", C_ROWSPAN, "■{NOT_FOUND_MOJI}■", "該当するデータがありませんでした。"))
 

@@ -48,7 +48,7 @@ Module Module1_一気にPGM作成Otaasuke
             Dim テーブル内DbElement達マップ作成c1kai As テーブル内DbElement達マップ作成 = New テーブル内DbElement達マップ作成
             ' Column 12 of the constant sheet is lowercased and made half-width. This is set
             ' before the join maps are built.
-            C_JOIN_TABLES = LCase(StrConv(CellsForコンスタント(2, 12), VbStrConv.Narrow))
+            C_JOIN_TABLES = LCase(StrConv(CellsForコンスタント(const親子設定行, const親子設定列), VbStrConv.Narrow))
             Dim Joinテーブル達マップ作成c1kai As Joinテーブル達マップ作成 = New Joinテーブル達マップ作成
             Join親テーブル達マップ = Nothing
             Join親テーブル達マップ = New Scripting.Dictionary()
@@ -72,12 +72,12 @@ Module Module1_一気にPGM作成Otaasuke
                 Else
                     ' Only sheets with both the physical name (row 3) and the logical name (row 2)
                     ' are generated; others are skipped silently.
-                    If Trim(LCase(CellsOnIDX(シートIDX, 3, 3))) <> "" And Trim(LCase(CellsOnIDX(シートIDX, 2, 3))) <> "" Then
+                    If Trim(LCase(CellsOnIDX(シートIDX, cont当スキーマ名行, cont当スキーマ名列))) <> "" And Trim(LCase(CellsOnIDX(シートIDX, cont当テーブル名行, cont当テーブル名列))) <> "" Then
                         ''テーブル物理名、テーブル論理名、両方が入っている場合のみ有効とする。
                         アクティブシートIDX = シートIDX
 
-                        addC1kai = Trim(LCase(CellsOnIDX(シートIDX, 3, 3)))
-                        addC2kai = Trim(LCase(CellsOnIDX(シートIDX, 2, 3)))
+                        addC1kai = Trim(LCase(CellsOnIDX(シートIDX, cont当スキーマ名行, cont当スキーマ名列)))
+                        addC2kai = Trim(LCase(CellsOnIDX(シートIDX, cont当テーブル名行, cont当テーブル名列)))
 
                         ''テーブル内DbElement達マップ 
                         テーブル内DbElement達マップ = Nothing
@@ -92,10 +92,10 @@ Module Module1_一気にPGM作成Otaasuke
                         ' For a join parent, the active sheet index is switched to the child sheet
                         ' so the same builder fills the JoinC_ maps from the child. It is restored
                         ' right after.
-                        If Join親テーブル達マップ.Exists(LCase(Cells(1, 3))) Then
+                        If Join親テーブル達マップ.Exists(LCase(Cells(cont当テーブルID行, cont当テーブルID列))) Then
                             '子テーブルを含むJoin時
                             Dim add子マップ As Scripting.Dictionary = Nothing
-                            add子マップ = Join親テーブル達マップ.Item(LCase(Cells(1, 3)))
+                            add子マップ = Join親テーブル達マップ.Item(LCase(Cells(cont当テーブルID行, cont当テーブルID列)))
                             アクティブシートIDX = シートIDXMap.Item(add子マップ.Item("子テーブルシート名"))
 
                             JoinC_テーブル内DbElement達マップ = Nothing
@@ -156,11 +156,11 @@ Module Module1_一気にPGM作成Otaasuke
     ''' </summary>
     Private Sub writePgmOtasuke(ByRef messagesProperties1WK As Object, ByRef messagesProperties2WK As Object)
 
-        C_TEL_HYOUJI = CellsForコンスタント(4, 13)
-        C_HISSU_HYOUJI = CellsForコンスタント(5, 13)
-        C_COPYRIGHT_STR = CellsForコンスタント(6, 13)
-        C_LIST_1Line_ITEM_SU = CellsForコンスタント(7, 13)
-        C_JOIN_DSP_DEFAULT_SIZE = CellsForコンスタント(8, 13)
+        C_TEL_HYOUJI = CellsForコンスタント(const_TEL_HYOUJI行, const_TEL_HYOUJI列)
+        C_HISSU_HYOUJI = CellsForコンスタント(const_HISSU_HYOUJI行, const_HISSU_HYOUJI列)
+        C_COPYRIGHT_STR = CellsForコンスタント(const_COPYRIGHT_STR行, const_COPYRIGHT_STR列)
+        C_LIST_1Line_ITEM_SU = CellsForコンスタント(const_LIST_1Line_ITEM_SU行, const_LIST_1Line_ITEM_SU列)
+        C_JOIN_DSP_DEFAULT_SIZE = CellsForコンスタント(const_JOIN_DSP_DEFAULT_SIZE行, const_JOIN_DSP_DEFAULT_SIZE列)
 
         Call New controller作成().TblController作成()
         Call New csv作成().TblCsv作成()
@@ -180,7 +180,7 @@ Module Module1_一気にPGM作成Otaasuke
         ' Item rows start at row 10 and end at the first empty column 4. The rows are counted
         ' first, then stored 1-based with slot 0 unused. Rows 10 to 14 give size 5 holding 10 to
         ' 14.
-        Do While Cells(idx, 4) <> ""
+        Do While Cells(idx, cont項目名ID列) <> ""
             idx = idx + 1
             ファイルIDX = ファイルIDX + 1
         Loop
@@ -188,7 +188,7 @@ Module Module1_一気にPGM作成Otaasuke
 
         idx = 10
         ファイルIDX = 1
-        Do While Cells(idx, 4) <> ""
+        Do While Cells(idx, cont項目名ID列) <> ""
             C_idx詳細画面表示項目順配列(ファイルIDX) = idx
             ファイルIDX = ファイルIDX + 1
             idx = idx + 1
@@ -213,8 +213,8 @@ Module Module1_一気にPGM作成Otaasuke
 
         idx = 10
         ファイルIDX = 0
-        Do While Cells(idx, 4) <> ""
-            If Cells(idx, 3) <> "登録日時" And Cells(idx, 3) <> "更新日時" Then
+        Do While Cells(idx, cont項目名ID列) <> ""
+            If Cells(idx, cont項目名日本語列) <> "登録日時" And Cells(idx, cont項目名日本語列) <> "更新日時" Then
                 ファイルIDX = ファイルIDX + 1
             End If
             idx = idx + 1
@@ -222,8 +222,8 @@ Module Module1_一気にPGM作成Otaasuke
         ReDim C_idxAmend詳細画面表示項目順配列(ファイルIDX)
         idx = 10
         ファイルIDX = 1
-        Do While Cells(idx, 4) <> ""
-            If Cells(idx, 3) <> "登録日時" And Cells(idx, 3) <> "更新日時" Then
+        Do While Cells(idx, cont項目名ID列) <> ""
+            If Cells(idx, cont項目名日本語列) <> "登録日時" And Cells(idx, cont項目名日本語列) <> "更新日時" Then
                 C_idxAmend詳細画面表示項目順配列(ファイルIDX) = idx
                 ファイルIDX = ファイルIDX + 1
             End If
@@ -253,10 +253,10 @@ Module Module1_一気にPGM作成Otaasuke
         ファイルIDX = 0
         ' Column 14 gives the search order. The array is sized by its largest value, so values 1
         ' and 3 give size 3 with slot 2 left empty. A duplicate number keeps the later row.
-        Do While Cells(idx, 4) <> ""
-            If Cells(idx, 14) <> "" And IsNumeric(Cells(idx, 14)) Then
-                If Integer.Parse(Cells(idx, 14)) > ファイルIDX Then
-                    ファイルIDX = Cells(idx, 14)
+        Do While Cells(idx, cont項目名ID列) <> ""
+            If Cells(idx, cont検索項目順) <> "" And IsNumeric(Cells(idx, cont検索項目順)) Then
+                If Integer.Parse(Cells(idx, cont検索項目順)) > ファイルIDX Then
+                    ファイルIDX = Cells(idx, cont検索項目順)
                 End If
             End If
             idx = idx + 1
@@ -264,9 +264,9 @@ Module Module1_一気にPGM作成Otaasuke
 
         ReDim C_idx検索項目順配列(ファイルIDX)
         idx = 10
-        Do While Cells(idx, 4) <> ""
-            If Cells(idx, 14) <> "" And IsNumeric(Cells(idx, 14)) Then
-                C_idx検索項目順配列(Integer.Parse(Cells(idx, 14))) = idx
+        Do While Cells(idx, cont項目名ID列) <> ""
+            If Cells(idx, cont検索項目順) <> "" And IsNumeric(Cells(idx, cont検索項目順)) Then
+                C_idx検索項目順配列(Integer.Parse(Cells(idx, cont検索項目順))) = idx
             End If
             idx = idx + 1
         Loop
@@ -278,7 +278,7 @@ Module Module1_一気にPGM作成Otaasuke
         ReDim C_idx検索後Amend表示項目順配列(UBound(C_idxAmend詳細画面表示項目順配列))
         idx = 0
         For ファイルIDX = 1 To UBound(C_idxAmend詳細画面表示項目順配列)
-            If Cells(C_idxAmend詳細画面表示項目順配列(ファイルIDX), 3) <> "登録日時" And Cells(C_idxAmend詳細画面表示項目順配列(ファイルIDX), 3) <> "更新日時" Then
+            If Cells(C_idxAmend詳細画面表示項目順配列(ファイルIDX), cont項目名日本語列) <> "登録日時" And Cells(C_idxAmend詳細画面表示項目順配列(ファイルIDX), cont項目名日本語列) <> "更新日時" Then
                 idx = idx + 1
                 C_idx検索後Amend表示項目順配列(idx) = C_idxAmend詳細画面表示項目順配列(ファイルIDX)
             End If
@@ -288,8 +288,8 @@ Module Module1_一気にPGM作成Otaasuke
         idx = 0
         For ファイルIDX = 1 To UBound(C_idxAmend詳細画面表示項目順配列)
             ' The register view also leaves out rows whose column-10 type starts with シーケンス.
-            If Left(Cells(C_idxAmend詳細画面表示項目順配列(ファイルIDX), 10), Len("シーケンス")) <> "シーケンス" Then
-                If Cells(C_idxAmend詳細画面表示項目順配列(ファイルIDX), 3) <> "登録日時" And Cells(C_idxAmend詳細画面表示項目順配列(ファイルIDX), 3) <> "更新日時" Then
+            If Left(Cells(C_idxAmend詳細画面表示項目順配列(ファイルIDX), cont項目チェック内容列), Len("シーケンス")) <> "シーケンス" Then
+                If Cells(C_idxAmend詳細画面表示項目順配列(ファイルIDX), cont項目名日本語列) <> "登録日時" And Cells(C_idxAmend詳細画面表示項目順配列(ファイルIDX), cont項目名日本語列) <> "更新日時" Then
                     idx = idx + 1
                     ReDim Preserve C_idxRegister表示項目順配列(idx)
                     C_idxRegister表示項目順配列(idx) = C_idxAmend詳細画面表示項目順配列(ファイルIDX)
@@ -347,12 +347,12 @@ Module Module1_一気にPGM作成Otaasuke
             ' Rows 3 to 37 of the constant sheet map the type in column 10 to a category in column
             ' 8. Only the categories listed below get heading data; other rows are left blank.
             For constIDX = 3 To 37 '    デフォルトから追加に変更 37）
-                If Cells(j, 10) = CellsForコンスタント(constIDX, 1) Then
+                If Cells(j, cont項目チェック内容列) = CellsForコンスタント(constIDX, const項目チェック内容と必要パラメータ開始列) Then
                     idx2 = CellsForコンスタント(constIDX, 8)
                     Exit For
                 End If
             Next constIDX
-            If Cells(j, 10) = "タイムスタンプ" Or idx2 = "通常項目01" Or idx2 = "年月日01" Or idx2 = "検索ラジオボタン・入力プルダウン" Or idx2 = "検索チェックボックス・入力プルダウン" _
+            If Cells(j, cont項目チェック内容列) = "タイムスタンプ" Or idx2 = "通常項目01" Or idx2 = "年月日01" Or idx2 = "検索ラジオボタン・入力プルダウン" Or idx2 = "検索チェックボックス・入力プルダウン" _
                 Or idx2 = "検索プルダウン・入力ラジオボタン" Or idx2 = "検索ラジオボタン・入力ラジオボタン" Or idx2 = "検索プルダウン・入力プルダウン" Or idx2 = "検索・入力Ajax" _
                 Or idx2 = "メールアドレスの書式" Or idx2 = "ファイル" Or idx2 = "画像01" Then
                 strAr = Split(項目名日本語取得(j), "・")

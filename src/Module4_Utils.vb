@@ -229,7 +229,7 @@ Module Module4_Utils
     ''' with + "~" +, on the object that the controller's action (ins_do, upd_do, updList_do, del_do) holds.
     ''' </summary>
     Public Function pkDir作成(ByVal 種類 As String) As String
-        Dim obj = キャメル変換(Cells(1, 3), False) & If(種類 = "ins_do" Or 種類 = "upd_do", "Form", "")
+        Dim obj = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & If(種類 = "ins_do" Or 種類 = "upd_do", "Form", "")
         Dim result = ""
         Dim j = 1
         Do
@@ -296,7 +296,7 @@ Module Module4_Utils
 
     ' The child section of a join parent (its markers are filled by the caller), else "".
     Private Function 子一覧ひな形(ByVal ファイル名 As String) As String
-        If Join親テーブル達マップ.Exists(LCase(Cells(1, 3))) Then Return 画面作成(ファイル名)
+        If Join親テーブル達マップ.Exists(LCase(Cells(cont当テーブルID行, cont当テーブルID列))) Then Return 画面作成(ファイル名)
         Return ""
     End Function
 
@@ -315,7 +315,7 @@ Module Module4_Utils
 
     Private Function 編集画面作成(ByVal タイトル As Object, ByVal テーブル名 As Object, ByVal 画像項目ファイル項目FLG As Object, ByVal 画面名 As String, ByVal モード As String) As String
         Return 画面作成("Edit.txt", "■{PAGE}■", 画面名, "■{MODE}■", モード, "■{TITLE}■", タイトル, "■{PRG_NAME}■", テーブル名,
-                    "■{FORM_NAME}■", テーブル名 & If(Join親テーブル達マップ.Exists(LCase(Cells(1, 3))), "JoinPForm", "Form"),
+                    "■{FORM_NAME}■", テーブル名 & If(Join親テーブル達マップ.Exists(LCase(Cells(cont当テーブルID行, cont当テーブルID列))), "JoinPForm", "Form"),
                     "■{ENCTYPE}■", If(画像項目ファイル項目FLG, " enctype=""multipart/form-data""", ""))
     End Function
 

@@ -39,9 +39,9 @@ Public Class controllerForJoinC部品作成
             ReDim DbElementsWork(100, 2)
 
             DbElementsWork(1, 1) = "■{prg_name}■"
-            DbElementsWork(1, 2) = キャメル変換(Cells(1, 3), False)
+            DbElementsWork(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
             DbElementsWork(2, 1) = "■{Prg_name}■"
-            DbElementsWork(2, 2) = キャメル変換(Cells(1, 3), True)
+            DbElementsWork(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
 
             DbElementsWork(3, 1) = "■{LrgKeyId}■"
             DbElementsWork(3, 2) = ""
@@ -329,16 +329,16 @@ Public Class controllerForJoinC部品作成
         i = 10
         ' Data rows start at row 10 and end at the first row with an empty column 4. Row 1
         ' holds the program name in column 3.
-        Do While Cells(i, 4) <> ""
+        Do While Cells(i, cont項目名ID列) <> ""
             ' "シーケンス" is five characters, so Left(…, 5) is a prefix test on the column 10
             ' type.
-            If Cells(i, 10) <> "" And Left(Cells(i, 10), 5) = "シーケンス" Then
-                If Trim(Cells(i, 5)) <> "" Then
+            If Cells(i, cont項目チェック内容列) <> "" And Left(Cells(i, cont項目チェック内容列), 5) = "シーケンス" Then
+                If Trim(Cells(i, contPK列)) <> "" Then
                     pkHenkouSeqFlg = True
                     Public_PK_シーケンス有無 = "有"
                 End If
             End If
-            If Trim(Cells(i, 5)) <> "" Then
+            If Trim(Cells(i, contPK列)) <> "" Then
                 pkCnt = pkCnt + 1
             End If
             i = i + 1
@@ -351,18 +351,18 @@ Public Class controllerForJoinC部品作成
             ReDim DbElementsWork(100, 2)
 
             i = 10
-            Do While Cells(i, 4) <> ""
+            Do While Cells(i, cont項目名ID列) <> ""
 
-                If Trim(Cells(i, 5)) = Trim(Str(j)) Then
+                If Trim(Cells(i, contPK列)) = Trim(Str(j)) Then
 
                     DbElementsWork(1, 1) = "■{prg_name}■"
-                    DbElementsWork(1, 2) = キャメル変換(Cells(1, 3), False)
+                    DbElementsWork(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
                     DbElementsWork(2, 1) = "■{item_name}■"
-                    DbElementsWork(2, 2) = キャメル変換(Cells(i, 4), False)
+                    DbElementsWork(2, 2) = キャメル変換(Cells(i, cont項目名ID列), False)
                     DbElementsWork(3, 1) = "■{Item_name}■"
-                    DbElementsWork(3, 2) = キャメル変換(Cells(i, 4), True)
+                    DbElementsWork(3, 2) = キャメル変換(Cells(i, cont項目名ID列), True)
                     DbElementsWork(4, 1) = "■{ItmJpnName}■"
-                    DbElementsWork(4, 2) = Trim(Cells(i, 3))
+                    DbElementsWork(4, 2) = Trim(Cells(i, cont項目名日本語列))
 
                     A02_49_JoinC_UploadItemsWK = A02_49_JoinC_UploadItemsWK & 文字列変換(" ■{prg_name}■■{Join}■Upload.get■{Item_name}■() + "":"" +", DbElementsWork)
 
@@ -400,9 +400,9 @@ Public Class controllerForJoinC部品作成
         ' Only rows 1 to 6 are refreshed here. When pkCnt is zero, rows 7 and above still hold
         ' values from the last key column of the first loop.
         DbElementsWork(1, 1) = "■{prg_name}■"
-        DbElementsWork(1, 2) = キャメル変換(Cells(1, 3), False)
+        DbElementsWork(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
         DbElementsWork(2, 1) = "■{Prg_name}■"
-        DbElementsWork(2, 2) = キャメル変換(Cells(1, 3), True)
+        DbElementsWork(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
 
         DbElementsWork(3, 1) = "■{getPkeysForDupliChk}■"
         DbElementsWork(3, 2) = A02_49_JoinC_UploadItemsWK
@@ -453,9 +453,9 @@ Public Class controllerForJoinC部品作成
         If pkHenkouFlg = True Or pkHenkouSeqFlg = False Then
             ReDim DbElementsWork(100, 2)
             DbElementsWork(1, 1) = "■{prg_name}■"
-            DbElementsWork(1, 2) = キャメル変換(Cells(1, 3), False)
+            DbElementsWork(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
             DbElementsWork(2, 1) = "■{Prg_name}■"
-            DbElementsWork(2, 2) = キャメル変換(Cells(1, 3), True)
+            DbElementsWork(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
 
             DbElementsWork(3, 1) = "■{parent_Prg_name}■"
             DbElementsWork(3, 2) = キャメル変換(Public_Joinテーブルマップ.Item("親テーブル"), False)
@@ -565,38 +565,38 @@ Public Class controllerForJoinC部品作成
         Dim del_doWk = pkDir作成("del_do")
 
         i = 10
-        Do While Cells(i, 4) <> ""
+        Do While Cells(i, cont項目名ID列) <> ""
 
 
-            sortItemNamesWK = sortItemNamesWK & " """ & キャメル変換(Cells(i, 4), False) & ""","
+            sortItemNamesWK = sortItemNamesWK & " """ & キャメル変換(Cells(i, cont項目名ID列), False) & ""","
 
             '  DbElementsWork()の初期化
             ReDim DbElementsWork(100, 2)
             DbElementsWork(1, 1) = "■{prg_name}■"
-            DbElementsWork(1, 2) = キャメル変換(Cells(1, 3), False)
+            DbElementsWork(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
             DbElementsWork(2, 1) = "■{Prg_name}■"
-            DbElementsWork(2, 2) = キャメル変換(Cells(1, 3), True)
+            DbElementsWork(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
 
             DbElementsWork(3, 1) = "■{KeyItm}■"
-            DbElementsWork(3, 2) = キャメル変換(Cells(i, 4), True)
+            DbElementsWork(3, 2) = キャメル変換(Cells(i, cont項目名ID列), True)
 
 
             DbElementsWork(4, 1) = "■{keyItm}■"
-            DbElementsWork(4, 2) = キャメル変換(Cells(i, 4), False)
+            DbElementsWork(4, 2) = キャメル変換(Cells(i, cont項目名ID列), False)
 
             DbElementsWork(5, 1) = "■{KeyItmLen}■"
             ' The default is "20". The length is computed only when column 7 contains "("
             ' after its first character. InStr returns 0 when "(" is absent and 1 when the
             ' type starts with it; both keep the default.
             DbElementsWork(5, 2) = "20"
-            If InStr(Trim(UCase(Cells(i, 7))), "(") > 1 Then
+            If InStr(Trim(UCase(Cells(i, cont属性列))), "(") > 1 Then
                 DbElementsWork(5, 2) = 属性の桁数算出(i)
             End If
 
 
             ' Only the first sequence column is handled. Once the autowired part is filled,
             ' later sequence rows skip this block.
-            If Cells(i, 10) <> "" And A02_03_AutowiredSeqWK = "" And Left(Cells(i, 10), 5) = "シーケンス" Then
+            If Cells(i, cont項目チェック内容列) <> "" And A02_03_AutowiredSeqWK = "" And Left(Cells(i, cont項目チェック内容列), 5) = "シーケンス" Then
 
                 A02_02_PKeySeqLenWK = hinagataグループ名指定のhinagata変換(hinagataController, "02_02_PKeySeqLen部品.txt", DbElementsWork)
 
@@ -618,36 +618,36 @@ Public Class controllerForJoinC部品作成
                 DbElementsWork(7, 1) = "■{KeyItmStartMojiSu}■"
                 DbElementsWork(8, 1) = "■{KeyItmstartMoji}■"
                 DbElementsWork(9, 1) = "■{KeyItmlastNum}■"
-                If Cells(i, 10) = "シーケンス(A+yymmdd+数字)" Then
+                If Cells(i, cont項目チェック内容列) = "シーケンス(A+yymmdd+数字)" Then
                     DbElementsWork(6, 2) = "6"
                     DbElementsWork(7, 2) = "7"
                     DbElementsWork(8, 2) = "あり"
                     DbElementsWork(9, 2) = CInt(DbElementsWork(5, 2)) - 7
 
-                ElseIf Cells(i, 10) = "シーケンス(A+yyyymmdd+数字)" Then
+                ElseIf Cells(i, cont項目チェック内容列) = "シーケンス(A+yyyymmdd+数字)" Then
                     DbElementsWork(6, 2) = "8"
                     DbElementsWork(7, 2) = "9"
                     DbElementsWork(8, 2) = "あり"
                     DbElementsWork(9, 2) = CInt(DbElementsWork(5, 2)) - 9
-                ElseIf Cells(i, 10) = "シーケンス(yyyymmdd+数字)" Then
+                ElseIf Cells(i, cont項目チェック内容列) = "シーケンス(yyyymmdd+数字)" Then
                     DbElementsWork(6, 2) = "8"
                     DbElementsWork(7, 2) = "8"
                     DbElementsWork(8, 2) = "なし"
                     DbElementsWork(9, 2) = CInt(DbElementsWork(5, 2)) - 8
 
-                ElseIf Cells(i, 10) = "シーケンス(yymmdd+数字)" Then
+                ElseIf Cells(i, cont項目チェック内容列) = "シーケンス(yymmdd+数字)" Then
                     DbElementsWork(6, 2) = "6"
                     DbElementsWork(7, 2) = "6"
                     DbElementsWork(8, 2) = "なし"
                     DbElementsWork(9, 2) = CInt(DbElementsWork(5, 2)) - 6
 
-                ElseIf Cells(i, 10) = "シーケンス(A+数字)" Then
+                ElseIf Cells(i, cont項目チェック内容列) = "シーケンス(A+数字)" Then
                     DbElementsWork(6, 2) = "0"
                     DbElementsWork(7, 2) = "1"
                     DbElementsWork(8, 2) = "あり"
                     DbElementsWork(9, 2) = CInt(DbElementsWork(5, 2)) - 1
 
-                ElseIf Cells(i, 10) = "シーケンス(テーブル内SEQ数字)" Then
+                ElseIf Cells(i, cont項目チェック内容列) = "シーケンス(テーブル内SEQ数字)" Then
                     DbElementsWork(6, 2) = "0"
                     DbElementsWork(7, 2) = "0"
                     DbElementsWork(8, 2) = "なし"
@@ -666,16 +666,16 @@ Public Class controllerForJoinC部品作成
             ' Rows 6 and 7 are renamed here, so both sequence templates above must be rendered
             ' before this point.
             DbElementsWork(6, 1) = "■{Item_name}■"
-            DbElementsWork(6, 2) = キャメル変換(Cells(i, 4), True)
+            DbElementsWork(6, 2) = キャメル変換(Cells(i, cont項目名ID列), True)
 
             DbElementsWork(7, 1) = "■{item_name}■"
-            DbElementsWork(7, 2) = キャメル変換(Cells(i, 4), False)
+            DbElementsWork(7, 2) = キャメル変換(Cells(i, cont項目名ID列), False)
 
             ' Columns without a key order, other than 登録日時 and 更新日時, are treated as plain
             ' items. Key columns are handled in the ElseIf branch.
-            If Trim(Cells(i, 5)) = "" And Cells(i, 3) <> "登録日時" And Cells(i, 3) <> "更新日時" Then
+            If Trim(Cells(i, contPK列)) = "" And Cells(i, cont項目名日本語列) <> "登録日時" And Cells(i, cont項目名日本語列) <> "更新日時" Then
 
-                If Left(Cells(i, 10), Len("画像")) = "画像" Or Left(Cells(i, 10), Len("ファイル")) = "ファイル" Then
+                If Left(Cells(i, cont項目チェック内容列), Len("画像")) = "画像" Or Left(Cells(i, cont項目チェック内容列), Len("ファイル")) = "ファイル" Then
                     A02_12_JoinC_UploadItemsWK = 先頭以外に改行付加(A02_12_JoinC_UploadItemsWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_12_02_JoinC_UploadItemImageFile部品.txt", DbElementsWork)
                     A02_49_JoinC_UploadItemsWK = 先頭以外に改行付加(A02_49_JoinC_UploadItemsWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_49_02_JoinC_UploadItemImageFile部品.txt", DbElementsWork)
                 Else
@@ -693,14 +693,14 @@ Public Class controllerForJoinC部品作成
                 End If
 
 
-                If Cells(i, 10) = "自動作成パスワード" Then
+                If Cells(i, cont項目チェック内容列) = "自動作成パスワード" Then
                     A02_40_JoinC_makePasswordWk = 先頭以外に改行付加(A02_40_JoinC_makePasswordWk) & hinagataグループ名指定のhinagata変換(hinagataController, "02_40_JoinC_makePassword部品.txt", DbElementsWork)
                 End If
 
 
                 ' Parts 1 to 3, 6 and 7 are single values, so they end holding the last image
                 ' or file row. The 4, 5, 8 and 9 lists accumulate every such row.
-                If Left(Cells(i, 10), Len("画像")) = "画像" Or Left(Cells(i, 10), Len("ファイル")) = "ファイル" Then
+                If Left(Cells(i, cont項目チェック内容列), Len("画像")) = "画像" Or Left(Cells(i, cont項目チェック内容列), Len("ファイル")) = "ファイル" Then
                     inslist_NASHIMOARI1Wk = New String(vbTab, 2) & "List<String> inslist = new ArrayList<String>();"
                     inslist_NASHIMOARI2Wk = ", inslist"
                     A02_41_inslist_NASHIMOARI3Wk = hinagataグループ名指定のhinagata変換(hinagataController, "02_41_inslist_NASHIMOARI3部品.txt", DbElementsWork)
@@ -713,14 +713,14 @@ Public Class controllerForJoinC部品作成
                     ReDim whereArgsCsvs(100, 2)
 
                     whereArgsCsvs(1, 1) = "■{prg_name}■"
-                    whereArgsCsvs(1, 2) = キャメル変換(Cells(1, 3), False)
+                    whereArgsCsvs(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
                     whereArgsCsvs(2, 1) = "■{Prg_name}■"
-                    whereArgsCsvs(2, 2) = キャメル変換(Cells(1, 3), True)
+                    whereArgsCsvs(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
 
                     whereArgsCsvs(3, 1) = "■{Item_name}■"
-                    whereArgsCsvs(3, 2) = キャメル変換(Cells(i, 4), True)
+                    whereArgsCsvs(3, 2) = キャメル変換(Cells(i, cont項目名ID列), True)
                     whereArgsCsvs(4, 1) = "■{item_name}■"
-                    whereArgsCsvs(4, 2) = キャメル変換(Cells(i, 4), False)
+                    whereArgsCsvs(4, 2) = キャメル変換(Cells(i, cont項目名ID列), False)
 
                     whereArgsCsvs(5, 1) = "■{pkDirIns_do}■"
                     whereArgsCsvs(5, 2) = ins_doWk
@@ -740,12 +740,12 @@ Public Class controllerForJoinC部品作成
 
                 End If
 
-            ElseIf Trim(Cells(i, 5)) <> "" Then
+            ElseIf Trim(Cells(i, contPK列)) <> "" Then
                 ' A key column that also appears in the child join-key list is rendered with
                 ' the parent table and the parent key of the same position.
                 Dim PPK_flgWk = False
                 For chkJoinTblSu = 0 To UBound(sortItemNameArysWk)
-                    If sortItemNameArysWk(chkJoinTblSu) = Trim(LCase(Cells(i, 4))) Then
+                    If sortItemNameArysWk(chkJoinTblSu) = Trim(LCase(Cells(i, cont項目名ID列))) Then
                         DbElementsWork(8, 1) = "■{parent_Prg_name}■"
                         DbElementsWork(8, 2) = キャメル変換(Public_Joinテーブルマップ.Item("親テーブル"), False)
                         DbElementsWork(9, 1) = "■{Parent_Item_name}■"
@@ -766,7 +766,7 @@ Public Class controllerForJoinC部品作成
 
                 ' Sequence keys use the ArgsKeyItm part in all three argument lists. Other
                 ' keys use Args for register and insert, but ArgsKeyItm for keyItmArgs.
-                If Cells(i, 10) <> "" And Len(Cells(i, 10)) >= 5 And Left(Cells(i, 10), 5) = "シーケンス" Then
+                If Cells(i, cont項目チェック内容列) <> "" And Len(Cells(i, cont項目チェック内容列)) >= 5 And Left(Cells(i, cont項目チェック内容列), 5) = "シーケンス" Then
 
 
                     If 属性がBIGINT(i) Then
@@ -829,7 +829,7 @@ Public Class controllerForJoinC部品作成
                 KeyItmValuesForUpdMsgWK = KeyItmValuesForUpdMsgWK & 文字列変換("""『■{item_name}■』=""" + " + " + "■{prg_name}■JoinCForm.get■{Item_name}■()" + " + "","" + ", DbElementsWork)
 
             End If
-            If Cells(i, 3) <> "登録日時" And Cells(i, 3) <> "更新日時" Then
+            If Cells(i, cont項目名日本語列) <> "登録日時" And Cells(i, cont項目名日本語列) <> "更新日時" Then
                 If 属性がBIGINT(i) Then
                     A02_29_JoinC_ItmsWK = 先頭以外に改行付加(A02_29_JoinC_ItmsWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_29_01_JoinC_Itm部品.txt", DbElementsWork)
                 Else
@@ -843,8 +843,8 @@ Public Class controllerForJoinC部品作成
 
             ' This counts rows whose column 9 text has exactly three dots (four parts on
             ' Split). That many "null," entries are appended on one extra line after the loop.
-            If Cells(i, 9) <> "" Then
-                If UBound(Split(Cells(i, 9), ".")) = 3 Then
+            If Cells(i, contコード値指定列) <> "" Then
+                If UBound(Split(Cells(i, contコード値指定列), ".")) = 3 Then
                     BigIntColSu = BigIntColSu + 1
                 End If
             End If
@@ -852,33 +852,33 @@ Public Class controllerForJoinC部品作成
             ' Row 1, column 5, lower-cased and trimmed, is the table abbreviation used in the
             ' where parts.
             DbElementsWork(8, 1) = "■{tblRyakusho}■"
-            DbElementsWork(8, 2) = Trim(LCase(Cells(1, 5)))
+            DbElementsWork(8, 2) = Trim(LCase(Cells(cont当テーブル略名行, cont当テーブル略名列)))
             DbElementsWork(9, 1) = "■{EquOrLike}■"
             DbElementsWork(9, 2) = ""
             ' Column 15 picks the search form: 完全一致 gives "=", 前方一致 gives "like", and FromTo
             ' gives range parts with EquOrLike left empty. Any other value adds no where or
             ' argument part.
-            If Cells(i, 15) = "完全一致" Then
+            If Cells(i, cont検索項目一致条件) = "完全一致" Then
                 DbElementsWork(9, 2) = "="
-                If Left(Cells(i, 10), Len("検索チェックボックス")) = "検索チェックボックス" Then
+                If Left(Cells(i, cont項目チェック内容列), Len("検索チェックボックス")) = "検索チェックボックス" Then
                     A02_30_wheresWK = 先頭以外に改行付加(A02_30_wheresWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_30_04_whereItm検索チェックボックス部品.txt", DbElementsWork)
                     A02_31_ArgLstsWK = 先頭以外に改行付加(A02_31_ArgLstsWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_31_04_ArgLstForWhere検索チェックボックス部品.txt", DbElementsWork)
                 Else
                     A02_30_wheresWK = 先頭以外に改行付加(A02_30_wheresWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_30_01_whereItm部品.txt", DbElementsWork)
-                    If Left(Trim(UCase(Cells(i, 7))), 6) = "BIGINT" Then
+                    If Left(Trim(UCase(Cells(i, cont属性列))), 6) = "BIGINT" Then
                         A02_31_ArgLstsWK = 先頭以外に改行付加(A02_31_ArgLstsWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_31_05_ArgLstForWhere検索Long部品.txt", DbElementsWork)
                     Else
                         A02_31_ArgLstsWK = 先頭以外に改行付加(A02_31_ArgLstsWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_31_01_ArgLstForWhere部品.txt", DbElementsWork)
                     End If
                 End If
-            ElseIf Cells(i, 15) = "前方一致" Then
+            ElseIf Cells(i, cont検索項目一致条件) = "前方一致" Then
                 DbElementsWork(9, 2) = "like"
                 A02_30_wheresWK = 先頭以外に改行付加(A02_30_wheresWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_30_01_whereItm部品.txt", DbElementsWork)
                 A02_31_ArgLstsWK = 先頭以外に改行付加(A02_31_ArgLstsWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_31_01_ArgLstForWhereLike部品.txt", DbElementsWork)
 
-            ElseIf Cells(i, 15) = "FromTo" Then
+            ElseIf Cells(i, cont検索項目一致条件) = "FromTo" Then
 
-                If Cells(i, 10) = "タイムスタンプ" Then
+                If Cells(i, cont項目チェック内容列) = "タイムスタンプ" Then
                     A02_30_wheresWK = 先頭以外に改行付加(A02_30_wheresWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_30_02_whereEditDateFromTo部品.txt", DbElementsWork)
                     A02_31_ArgLstsWK = 先頭以外に改行付加(A02_31_ArgLstsWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_31_02_ArgLstDateFromToForWhere部品.txt", DbElementsWork)
                 Else
@@ -977,7 +977,7 @@ Public Class controllerForJoinC部品作成
         keyItmArgsWK = keyItmArgsWork
         logForkeyItmArgsWK = A02_14_03_prmCommentsWk
 
-        tblRyakushoWK = Trim(LCase(Cells(1, 5)))
+        tblRyakushoWK = Trim(LCase(Cells(cont当テーブル略名行, cont当テーブル略名列)))
 
         ' Rendered with rows 1 to 9 from the last sheet row plus rows 10 to 13 set after the
         ' loop.
@@ -989,7 +989,7 @@ Public Class controllerForJoinC部品作成
             ' onto the value passed in.
             ReDim DbElementsWork(2, 2)
             DbElementsWork(1, 1) = "■{prg_name}■"
-            DbElementsWork(1, 2) = キャメル変換(Cells(1, 3), False)
+            DbElementsWork(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
             DbElementsWork(2, 1) = "■{Item}■"
             DbElementsWork(2, 2) = EleName
 
@@ -1020,7 +1020,7 @@ Public Class controllerForJoinC部品作成
             DbElementsWork(1, 1) = "■{02_47_01_inslist_NASHIMOARI9}■"
             DbElementsWork(1, 2) = ins_NASHIMOARI9sWk
             DbElementsWork(2, 1) = "■{prg_name}■"
-            DbElementsWork(2, 2) = キャメル変換(Cells(1, 3), False)
+            DbElementsWork(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
             DbElementsWork(3, 1) = "■{keyItmArgs}■"
             DbElementsWork(3, 2) = keyItmArgsWK
             DbElementsWork(4, 1) = "■{KeyItmValuesForMsg}■"

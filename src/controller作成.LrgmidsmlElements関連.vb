@@ -55,9 +55,9 @@ Partial Public Class controller作成
             A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(1, 1) = "■{prg_name}■"
             ' Cell (1, 3) holds the program name. ■{prg_name}■ and ■{Prg_name}■ take it through
             ' キャメル変換 with False and True respectively.
-            A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(1, 2) = キャメル変換(Cells(1, 3), False)
+            A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
             A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(2, 1) = "■{Prg_name}■"
-            A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(2, 2) = キャメル変換(Cells(1, 3), True)
+            A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
             A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(3, 1) = "■{LrgKeyId}■"
             A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(3, 2) = ""
             ' A key missing from the map leaves the replacement as an empty string.
@@ -377,18 +377,18 @@ Partial Public Class controller作成
         CRow = 10
         ' Key rows start at sheet row 10 and end at the first row whose column 4 is empty, so a
         ' blank column 4 inside the list ends the scan early.
-        Do Until (Cells(CRow, 4) = "")
+        Do Until (Cells(CRow, cont項目名ID列) = "")
             ' A row marks a sequence key only when column 10 begins with シーケンス and column 5 is not
             ' blank. A sequence on a column that is not a key does not count.
-            If Cells(CRow, 10) <> "" And Left(Cells(CRow, 10), 5) = "シーケンス" Then
-                If Trim(Cells(CRow, 5)) <> "" Then
+            If Cells(CRow, cont項目チェック内容列) <> "" And Left(Cells(CRow, cont項目チェック内容列), 5) = "シーケンス" Then
+                If Trim(Cells(CRow, contPK列)) <> "" Then
                     W_PK_シーケンス有 = True
                     Public_PK_シーケンス有無 = "有"
                 End If
             End If
             ' W_I counts the non-blank column 5 entries and is the highest key number searched
             ' below.
-            If Trim(Cells(CRow, 5)) <> "" Then
+            If Trim(Cells(CRow, contPK列)) <> "" Then
                 '--- 手入力の静的テーブルの？
                 W_I = W_I + 1
             End If
@@ -398,18 +398,18 @@ Partial Public Class controller作成
         For i = 1 To W_I
             ReDim A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(100, 2)
             CRow = 10
-            Do Until (Cells(CRow, 4) = "")
+            Do Until (Cells(CRow, cont項目名ID列) = "")
                 ' Str puts a leading space before a positive number, so Trim is needed: Str(2)
                 ' gives " 2", which is compared as "2".
-                If (Trim(Cells(CRow, 5)) = Trim(Str(i))) Then
+                If (Trim(Cells(CRow, contPK列)) = Trim(Str(i))) Then
                     A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(1, 1) = "■{prg_name}■"
-                    A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(1, 2) = キャメル変換(Cells(1, 3), False)
+                    A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
                     A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(2, 1) = "■{item_name}■"
-                    A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(2, 2) = キャメル変換(Cells(CRow, 4), False)
+                    A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(2, 2) = キャメル変換(Cells(CRow, cont項目名ID列), False)
                     A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(3, 1) = "■{Item_name}■"
-                    A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(3, 2) = キャメル変換(Cells(CRow, 4), True)
+                    A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(3, 2) = キャメル変換(Cells(CRow, cont項目名ID列), True)
                     A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(4, 1) = "■{ItmJpnName}■"
-                    A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(4, 2) = Trim(Cells(CRow, 3))
+                    A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(4, 2) = Trim(Cells(CRow, cont項目名日本語列))
                     ' Each key adds a leading space and ends in + ":" +, and the trimming after
                     ' the loop depends on that exact shape.
                     W_LrgMidSmlPkeys = W_LrgMidSmlPkeys & 文字列変換(" ■{prg_name}■Form.get■{Item_name}■() + "":"" +", A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef)
@@ -446,9 +446,9 @@ Partial Public Class controller作成
         ' Rows 1 to 6 are overwritten here. Any other rows keep what the key loop left in them,
         ' or, when there are no key rows at all, what the last category entry left.
         A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(1, 1) = "■{prg_name}■"
-        A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(1, 2) = キャメル変換(Cells(1, 3), False)
+        A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
         A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(2, 1) = "■{Prg_name}■"
-        A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(2, 2) = キャメル変換(Cells(1, 3), True)
+        A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
         A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(3, 1) = "■{getPkeysForDupliChk}■"
         A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(3, 2) = W_LrgMidSmlPkeys
         A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(4, 1) = "■{getPkeysForForm}■"
@@ -493,9 +493,9 @@ Partial Public Class controller作成
             ' rows from the primary-key section.
             ReDim A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(100, 2)
             A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(1, 1) = "■{prg_name}■"
-            A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(1, 2) = キャメル変換(Cells(1, 3), False)
+            A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
             A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(2, 1) = "■{Prg_name}■"
-            A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(2, 2) = キャメル変換(Cells(1, 3), True)
+            A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
             B02_10_int_IWk = hinagataグループ名指定のhinagata変換(hinagataController, "02_10_int_I部品.txt", A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef)
             B02_10_02_I_PLUSWk = hinagataグループ名指定のhinagata変換(hinagataController, "02_10_02_I_PLUS部品.txt", A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef)
 

@@ -35,11 +35,11 @@ Partial Public Class controller作成
                             checkPkForInsList, checkPkForIns, checkPkForMethod, checkPkDupliForInsList, int_I_ListUpdSub, int_I_PLUS_ListUpdSub, False)
         'ひな形の中で ■{GROUP_NAME} -> GROUP_NAME //例）companyAdmin
         ReDim hinagataItems(200, 2)
-        hinagataItems(1, 1) = "■{prg_name}■" : hinagataItems(1, 2) = キャメル変換(Cells(1, 3), False)
+        hinagataItems(1, 1) = "■{prg_name}■" : hinagataItems(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
         ' Row 2 also names the output file, <Prg_name>Controller.java. This holds in the join
         ' branch too, since rows 1 and 2 are never overwritten.
-        hinagataItems(2, 1) = "■{Prg_name}■" : hinagataItems(2, 2) = キャメル変換(Cells(1, 3), True)
-        hinagataItems(3, 1) = "■{TITLE}■" : hinagataItems(3, 2) = Trim(UCase(Cells(2, 3))) 'タイトル
+        hinagataItems(2, 1) = "■{Prg_name}■" : hinagataItems(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
+        hinagataItems(3, 1) = "■{TITLE}■" : hinagataItems(3, 2) = Trim(UCase(Cells(cont当テーブル名行, cont当テーブル名列))) 'タイトル
         hinagataItems(4, 1) = "■{URL_SUFFIX}■" : hinagataItems(4, 2) = UCase(Trim(Cells(1, 15))) 'URLサフィックス  URLパスはこれに準じます. Java名とsuffixは共通としました.
 
         hinagataItems(5, 1) = "■{02_01_00_LrgMidSmlPackageEntitys}■" : hinagataItems(5, 2) = 共通LrgMidSmlPackageEntitys
@@ -166,7 +166,7 @@ Partial Public Class controller作成
 
         ' The join parent map is keyed by the lower-cased table name, so the sheet value is
         ' lower-cased before lookup. A table with no entry takes the plain template.
-        If Join親テーブル達マップ.Exists(LCase(Cells(1, 3))) Then
+        If Join親テーブル達マップ.Exists(LCase(Cells(cont当テーブルID行, cont当テーブルID列))) Then
             'Join主テーブルの作成 (Join主テーブルはJavaのとして作成だから、カナ変換即否定で・・)
             Dim joinChildCont As New controllerForJoinC部品作成
             ' This keeps the current sheet's entry so that the active index can be set back before
@@ -177,7 +177,7 @@ Partial Public Class controller作成
             Public_Joinテーブルマップ = Nothing
             ' This map is set before the parent pass. The child sheet name, the child table name
             ' and the child Japanese title are read from it later.
-            Public_Joinテーブルマップ = Join親テーブル達マップ(LCase(Cells(1, 3)))
+            Public_Joinテーブルマップ = Join親テーブル達マップ(LCase(Cells(cont当テーブルID行, cont当テーブルID列)))
 
             ' The dictionary is emptied again so that entries from the plain pass do not carry
             ' into the join parent pass.
@@ -257,7 +257,7 @@ Partial Public Class controller作成
             hinagataItems(90, 1) = "■{Child_Prg_name}■" : hinagataItems(90, 2) = キャメル変換(Public_Joinテーブルマップ("子テーブル"), True) 'Join子のテーブル名
             hinagataItems(91, 1) = "■{child_Prg_name}■" : hinagataItems(91, 2) = キャメル変換(Public_Joinテーブルマップ("子テーブル"), False) 'Join子のテーブル名
             ' This row shares the ■{TITLE}■ marker with row 3.
-            hinagataItems(92, 1) = "■{TITLE}■" : hinagataItems(92, 2) = Trim(UCase(Cells(2, 3))) 'Join子のテーブル日本語名
+            hinagataItems(92, 1) = "■{TITLE}■" : hinagataItems(92, 2) = Trim(UCase(Cells(cont当テーブル名行, cont当テーブル名列))) 'Join子のテーブル日本語名
             hinagataItems(93, 1) = "■{CHILD_TITLE}■" : hinagataItems(93, 2) = Public_Joinテーブルマップ("子テーブル日本語名") 'Join子のテーブル日本語名
             hinagataItems(94, 1) = "■{JOIN_DSP_DEFAULT_SIZE}■" : hinagataItems(94, 2) = C_JOIN_DSP_DEFAULT_SIZE
 

@@ -52,27 +52,27 @@ Partial Public Class controller作成
         i = 10
         ' The scan stops at the first row whose column 4 is empty, so a blank row ends the column
         ' list.
-        While Cells(i, 4) <> ""
-            sortItemNamesWK &= " """ & キャメル変換(Cells(i, 4), False) & ""","
+        While Cells(i, cont項目名ID列) <> ""
+            sortItemNamesWK &= " """ & キャメル変換(Cells(i, cont項目名ID列), False) & ""","
             ' A fresh array for each row keeps placeholders from the previous column out of this
             ' column's templates.
             hinagataTemp = New Object(排列数, 2) {}
             hinagataTemp(1, 1) = "■{prg_name}■"
-            hinagataTemp(1, 2) = キャメル変換(Cells(1, 3), False)
+            hinagataTemp(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
             hinagataTemp(2, 1) = "■{Prg_name}■"
-            hinagataTemp(2, 2) = キャメル変換(Cells(1, 3), True)
+            hinagataTemp(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
             hinagataTemp(3, 1) = "■{KeyItm}■"
-            hinagataTemp(3, 2) = キャメル変換(Cells(i, 4), True)
+            hinagataTemp(3, 2) = キャメル変換(Cells(i, cont項目名ID列), True)
             hinagataTemp(4, 1) = "■{keyItm}■"
-            hinagataTemp(4, 2) = キャメル変換(Cells(i, 4), False)
+            hinagataTemp(4, 2) = キャメル変換(Cells(i, cont項目名ID列), False)
             hinagataTemp(5, 1) = "■{KeyItmLen}■"
             ' The length defaults to 20. It is computed from the type only when column 7 contains
             ' "(" after its first character.
             hinagataTemp(5, 2) = "20"
-            If InStr(Trim(UCase(Cells(i, 7))), "(") > 1 Then hinagataTemp(5, 2) = 属性の桁数算出(i)
+            If InStr(Trim(UCase(Cells(i, cont属性列))), "(") > 1 Then hinagataTemp(5, 2) = 属性の桁数算出(i)
             ' Once A02_03_AutowiredSeqWK holds text, later sequence columns skip this block, so
             ' the sequence fragments describe the first sequence column only.
-            If Cells(i, 10) <> "" And A02_03_AutowiredSeqWK = "" And Left(Cells(i, 10), 5) = "シーケンス" Then
+            If Cells(i, cont項目チェック内容列) <> "" And A02_03_AutowiredSeqWK = "" And Left(Cells(i, cont項目チェック内容列), 5) = "シーケンス" Then
                 A02_02_PKeySeqLenWK = hinagataグループ名指定のhinagata変換(hinagataController, "02_02_PKeySeqLen部品.txt", hinagataTemp)
                 A02_03_AutowiredSeqWK = hinagataグループ名指定のhinagata変換(hinagataController, "02_03_AutowiredSeq部品.txt", hinagataTemp)
                 If 属性がBIGINT(i) Then
@@ -87,34 +87,34 @@ Partial Public Class controller作成
                 hinagataTemp(7, 1) = "■{KeyItmStartMojiSu}■"
                 hinagataTemp(8, 1) = "■{KeyItmstartMoji}■"
                 hinagataTemp(9, 1) = "■{KeyItmlastNum}■"
-                If Cells(i, 10) = "シーケンス(A+yymmdd+数字)" Then
+                If Cells(i, cont項目チェック内容列) = "シーケンス(A+yymmdd+数字)" Then
                     hinagataTemp(6, 2) = "6"
                     hinagataTemp(7, 2) = "7"
                     hinagataTemp(8, 2) = "あり"
                     ' Digits left after the prefix: with key length 20 and A+yymmdd, one letter
                     ' plus six date characters take 7, leaving 13.
                     hinagataTemp(9, 2) = CInt(hinagataTemp(5, 2)) - 7
-                ElseIf Cells(i, 10) = "シーケンス(A+yyyymmdd+数字)" Then
+                ElseIf Cells(i, cont項目チェック内容列) = "シーケンス(A+yyyymmdd+数字)" Then
                     hinagataTemp(6, 2) = "8"
                     hinagataTemp(7, 2) = "9"
                     hinagataTemp(8, 2) = "あり"
                     hinagataTemp(9, 2) = CInt(hinagataTemp(5, 2)) - 9
-                ElseIf Cells(i, 10) = "シーケンス(yyyymmdd+数字)" Then
+                ElseIf Cells(i, cont項目チェック内容列) = "シーケンス(yyyymmdd+数字)" Then
                     hinagataTemp(6, 2) = "8"
                     hinagataTemp(7, 2) = "8"
                     hinagataTemp(8, 2) = "なし"
                     hinagataTemp(9, 2) = CInt(hinagataTemp(5, 2)) - 8
-                ElseIf Cells(i, 10) = "シーケンス(yymmdd+数字)" Then
+                ElseIf Cells(i, cont項目チェック内容列) = "シーケンス(yymmdd+数字)" Then
                     hinagataTemp(6, 2) = "6"
                     hinagataTemp(7, 2) = "6"
                     hinagataTemp(8, 2) = "なし"
                     hinagataTemp(9, 2) = CInt(hinagataTemp(5, 2)) - 6
-                ElseIf Cells(i, 10) = "シーケンス(A+数字)" Then
+                ElseIf Cells(i, cont項目チェック内容列) = "シーケンス(A+数字)" Then
                     hinagataTemp(6, 2) = "0"
                     hinagataTemp(7, 2) = "1"
                     hinagataTemp(8, 2) = "あり"
                     hinagataTemp(9, 2) = CInt(hinagataTemp(5, 2)) - 1
-                ElseIf Cells(i, 10) = "シーケンス(テーブル内SEQ数字)" Then
+                ElseIf Cells(i, cont項目チェック内容列) = "シーケンス(テーブル内SEQ数字)" Then
                     hinagataTemp(6, 2) = "0"
                     hinagataTemp(7, 2) = "0"
                     hinagataTemp(8, 2) = "なし"
@@ -136,14 +136,14 @@ Partial Public Class controller作成
             End If
             ' These overwrite the sequence slots 6 and 7 for every column, sequence or not.
             hinagataTemp(6, 1) = "■{Item_name}■"
-            hinagataTemp(6, 2) = キャメル変換(Cells(i, 4), True)
+            hinagataTemp(6, 2) = キャメル変換(Cells(i, cont項目名ID列), True)
             hinagataTemp(7, 1) = "■{item_name}■"
-            hinagataTemp(7, 2) = キャメル変換(Cells(i, 4), False)
+            hinagataTemp(7, 2) = キャメル変換(Cells(i, cont項目名ID列), False)
             ' An empty column 5 marks a non-key column. Registration and update timestamps are
             ' left out of the upload and argument lists.
-            If Trim(Cells(i, 5)) = "" And Cells(i, 3) <> "登録日時" _
-            And Cells(i, 3) <> "更新日時" Then
-                If Left(Cells(i, 10), Len("画像")) = "画像" Or Left(Cells(i, 10), Len("ファイル")) = "ファイル" Then
+            If Trim(Cells(i, contPK列)) = "" And Cells(i, cont項目名日本語列) <> "登録日時" _
+            And Cells(i, cont項目名日本語列) <> "更新日時" Then
+                If Left(Cells(i, cont項目チェック内容列), Len("画像")) = "画像" Or Left(Cells(i, cont項目チェック内容列), Len("ファイル")) = "ファイル" Then
                     A02_12_UploadItemsWK = 先頭以外に改行付加(A02_12_UploadItemsWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_12_02_UploadItemImageFile部品.txt", hinagataTemp)
                 Else
                     A02_12_UploadItemsWK = 先頭以外に改行付加(A02_12_UploadItemsWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_12_01_UploadItem部品.txt", hinagataTemp)
@@ -165,12 +165,12 @@ Partial Public Class controller作成
                         updateArgsWK &= 文字列変換(" ■{prg_name}■Form.get■{Item_name}■(),", hinagataTemp)
                     End If
                 End If
-                If Cells(i, 10) = "自動作成パスワード" Then
+                If Cells(i, cont項目チェック内容列) = "自動作成パスワード" Then
                     A02_40_makePasswordWk = 先頭以外に改行付加(A02_40_makePasswordWk) & hinagataグループ名指定のhinagata変換(hinagataController, "02_40_makePassword部品.txt", hinagataTemp)
                 End If
                 ' Fragments 3, 6 and 7 are overwritten by each file or image column, so only the
                 ' last one's remain. Fragments 4, 5, 8 and 9 accumulate one line per column.
-                If Left(Cells(i, 10), Len("画像")) = "画像" Or Left(Cells(i, 10), Len("ファイル")) = "ファイル" Then
+                If Left(Cells(i, cont項目チェック内容列), Len("画像")) = "画像" Or Left(Cells(i, cont項目チェック内容列), Len("ファイル")) = "ファイル" Then
                     inslist_NASHIMOARI1Wk = vbTab & vbTab & "List<String> inslist = new ArrayList<String>();"
                     inslist_NASHIMOARI2Wk = ", inslist"
                     A02_41_inslist_NASHIMOARI3Wk = hinagataグループ名指定のhinagata変換(hinagataController, "02_41_inslist_NASHIMOARI3部品.txt", hinagataTemp)
@@ -178,13 +178,13 @@ Partial Public Class controller作成
                     A02_45_inslist_NASHIMOARI7Wk = hinagataグループ名指定のhinagata変換(hinagataController, "02_45_inslist_NASHIMOARI7部品.txt", hinagataTemp)
                     hinagata定数 = New Object(排列数, 2) {}
                     hinagata定数(1, 1) = "■{prg_name}■"
-                    hinagata定数(1, 2) = キャメル変換(Cells(1, 3), False)
+                    hinagata定数(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
                     hinagata定数(2, 1) = "■{Prg_name}■"
-                    hinagata定数(2, 2) = キャメル変換(Cells(1, 3), True)
+                    hinagata定数(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
                     hinagata定数(3, 1) = "■{Item_name}■"
-                    hinagata定数(3, 2) = キャメル変換(Cells(i, 4), True)
+                    hinagata定数(3, 2) = キャメル変換(Cells(i, cont項目名ID列), True)
                     hinagata定数(4, 1) = "■{item_name}■"
-                    hinagata定数(4, 2) = キャメル変換(Cells(i, 4), False)
+                    hinagata定数(4, 2) = キャメル変換(Cells(i, cont項目名ID列), False)
                     hinagata定数(5, 1) = "■{pkDirIns_do}■"
                     hinagata定数(5, 2) = instDo
                     hinagata定数(6, 1) = "■{pkDirUpd_do}■"
@@ -198,10 +198,10 @@ Partial Public Class controller作成
                     inslist_NASHIMOARI8sWk = 先頭以外に改行付加(inslist_NASHIMOARI8sWk) & hinagataグループ名指定のhinagata変換(hinagataController, "02_46_01_inslist_NASHIMOARI8部品.txt", hinagata定数)
                     inslist_NASHIMOARI9sWk = 先頭以外に改行付加(inslist_NASHIMOARI9sWk) & hinagataグループ名指定のhinagata変換(hinagataController, "02_47_01_inslist_NASHIMOARI9部品.txt", hinagata定数)
                 End If
-            ElseIf Trim(Cells(i, 5)) <> "" Then
+            ElseIf Trim(Cells(i, contPK列)) <> "" Then
                 ' A sequence key is added to the argument lists but not to the upload items,
                 ' because its value comes from the sequence fragment.
-                If Cells(i, 10) <> "" And Len(Cells(i, 10)) >= 5 And Left(Cells(i, 10), 5) = "シーケンス" Then
+                If Cells(i, cont項目チェック内容列) <> "" And Len(Cells(i, cont項目チェック内容列)) >= 5 And Left(Cells(i, cont項目チェック内容列), 5) = "シーケンス" Then
                     If 属性がBIGINT(i) Then
                         If 親子フラグ = True Then
                             registerArgsWK = registerArgsWK & " " & hinagataグループ名指定のhinagata変換(hinagataController, "02_14_05_JoinP_ArgsKeyItm部品.txt", hinagataTemp)
@@ -289,7 +289,7 @@ Partial Public Class controller作成
                 End If
             End If
             ' Timestamp columns still take a position in the item list, as a literal null.
-            If Cells(i, 3) <> "登録日時" And Cells(i, 3) <> "更新日時" Then
+            If Cells(i, cont項目名日本語列) <> "登録日時" And Cells(i, cont項目名日本語列) <> "更新日時" Then
                 If 属性がBIGINT(i) Then
                     A02_29_ItmsWK = 先頭以外に改行付加(A02_29_ItmsWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_29_01_Itm部品.txt", hinagataTemp)
                 Else
@@ -300,38 +300,38 @@ Partial Public Class controller作成
             End If
             ' Counts columns whose column 9 splits into exactly four dot-separated parts. Each one
             ' adds a trailing null to the item list below.
-            If Cells(i, 9) <> "" Then
-                If UBound(Split(Cells(i, 9), ".")) = 3 Then
+            If Cells(i, contコード値指定列) <> "" Then
+                If UBound(Split(Cells(i, contコード値指定列), ".")) = 3 Then
                     Itmcnt_SEQType以外 += 1
                 End If
             End If
             ' Slots 8 and 9 are reused again for the search condition. EquOrLike stays empty
             ' unless the column is marked as exact or prefix match.
             hinagataTemp(8, 1) = "■{tblRyakusho}■"
-            hinagataTemp(8, 2) = Trim(LCase(Cells(1, 5)))
+            hinagataTemp(8, 2) = Trim(LCase(Cells(cont当テーブル略名行, cont当テーブル略名列)))
             hinagataTemp(9, 1) = "■{EquOrLike}■"
             hinagataTemp(9, 2) = ""
-            If Cells(i, 15) = "完全一致" Then
+            If Cells(i, cont検索項目一致条件) = "完全一致" Then
                 hinagataTemp(9, 2) = "="
-                If Left(Cells(i, 10), Len("検索チェックボックス")) = "検索チェックボックス" Then
+                If Left(Cells(i, cont項目チェック内容列), Len("検索チェックボックス")) = "検索チェックボックス" Then
                     A02_30_wheresWK = 先頭以外に改行付加(A02_30_wheresWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_30_04_whereItm検索チェックボックス部品.txt", hinagataTemp)
                     A02_31_ArgLstsWK = 先頭以外に改行付加(A02_31_ArgLstsWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_31_04_ArgLstForWhere検索チェックボックス部品.txt", hinagataTemp)
                 Else
                     A02_30_wheresWK = 先頭以外に改行付加(A02_30_wheresWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_30_01_whereItm部品.txt", hinagataTemp)
-                    If Left(Trim(UCase(Cells(i, 7))), 6) = "BIGINT" Then
+                    If Left(Trim(UCase(Cells(i, cont属性列))), 6) = "BIGINT" Then
                         A02_31_ArgLstsWK = 先頭以外に改行付加(A02_31_ArgLstsWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_31_05_ArgLstForWhere検索Long部品.txt", hinagataTemp)
                     Else
                         A02_31_ArgLstsWK = 先頭以外に改行付加(A02_31_ArgLstsWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_31_01_ArgLstForWhere部品.txt", hinagataTemp)
                     End If
                 End If
-            ElseIf Cells(i, 15) = "前方一致" Then
+            ElseIf Cells(i, cont検索項目一致条件) = "前方一致" Then
                 hinagataTemp(9, 2) = "like"
                 A02_30_wheresWK = 先頭以外に改行付加(A02_30_wheresWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_30_01_whereItm部品.txt", hinagataTemp)
                 A02_31_ArgLstsWK = 先頭以外に改行付加(A02_31_ArgLstsWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_31_01_ArgLstForWhereLike部品.txt", hinagataTemp)
-            ElseIf Cells(i, 15) = "FromTo" Then
+            ElseIf Cells(i, cont検索項目一致条件) = "FromTo" Then
                 ' Timestamp columns use the date From/To templates. Other From/To columns use the
                 ' generic range templates.
-                If Cells(i, 10) = "タイムスタンプ" Then
+                If Cells(i, cont項目チェック内容列) = "タイムスタンプ" Then
                     A02_30_wheresWK = 先頭以外に改行付加(A02_30_wheresWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_30_02_whereEditDateFromTo部品.txt", hinagataTemp)
                     A02_31_ArgLstsWK = 先頭以外に改行付加(A02_31_ArgLstsWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_31_02_ArgLstDateFromToForWhere部品.txt", hinagataTemp)
                 Else
@@ -439,7 +439,7 @@ Partial Public Class controller作成
         End If
         keyItmArgsWK = A02_14_01_ArgsWK
         logForkeyItmArgsWK = A02_14_03_ArgsItmLogWK
-        tblRyakushoWK = Trim(LCase(Cells(1, 5)))
+        tblRyakushoWK = Trim(LCase(Cells(cont当テーブル略名行, cont当テーブル略名列)))
         ' Slots 1 to 9 still hold the last column's values when the check fragments are built.
         A02_36_checkPkForUpdList_doWk = hinagataグループ名指定のhinagata変換(hinagataController, "02_36_checkPkForUpdList_do部品.txt", hinagataTemp)
         If 親子フラグ = True Then
@@ -451,7 +451,7 @@ Partial Public Class controller作成
         For Each Q1 In テーブル内通常Element項目名達マップ
             hinagataTemp = New Object(2, 2) {}
             hinagataTemp(1, 1) = "■{prg_name}■"
-            hinagataTemp(1, 2) = キャメル変換(Cells(1, 3), False)
+            hinagataTemp(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
             hinagataTemp(2, 1) = "■{Item}■"
             hinagataTemp(2, 2) = Q1
             A02_37_EleNameWk &= hinagataグループ名指定のhinagata変換(hinagataController, "02_37_EleName部品.txt", hinagataTemp)
@@ -473,9 +473,9 @@ Partial Public Class controller作成
             hinagataTemp(1, 1) = "■{02_46_01_inslist_NASHIMOARI8}■"
             hinagataTemp(1, 2) = inslist_NASHIMOARI8sWk
             hinagataTemp(2, 1) = "■{Prg_name}■"
-            hinagataTemp(2, 2) = キャメル変換(Cells(1, 3), True)
+            hinagataTemp(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
             hinagataTemp(3, 1) = "■{prg_name}■"
-            hinagataTemp(3, 2) = キャメル変換(Cells(1, 3), False)
+            hinagataTemp(3, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
             A02_46_inslist_NASHIMOARI8sWk = hinagataグループ名指定のhinagata変換(hinagataController, "02_46_inslist_NASHIMOARI8s部品.txt", hinagataTemp)
         End If
         ' This uses the key arguments and the message expression after their trimming, so it must
@@ -484,7 +484,7 @@ Partial Public Class controller作成
             hinagataTemp(1, 1) = "■{02_47_01_inslist_NASHIMOARI9}■"
             hinagataTemp(1, 2) = inslist_NASHIMOARI9sWk
             hinagataTemp(2, 1) = "■{prg_name}■"
-            hinagataTemp(2, 2) = キャメル変換(Cells(1, 3), False)
+            hinagataTemp(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
             hinagataTemp(3, 1) = "■{keyItmArgs}■"
             hinagataTemp(3, 2) = keyItmArgsWK
             hinagataTemp(4, 1) = "■{KeyItmValuesForMsg}■"

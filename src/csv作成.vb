@@ -18,10 +18,10 @@ Public Class csv作成
 
         hinagataCsv_Para(1, 1) = "■{prg_name}■"
         ' Lower camel for {prg_name} and upper camel for {Prg_name}.
-        hinagataCsv_Para(1, 2) = キャメル変換(Cells(1, 3), False)
+        hinagataCsv_Para(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
 
         hinagataCsv_Para(2, 1) = "■{Prg_name}■"
-        hinagataCsv_Para(2, 2) = キャメル変換(Cells(1, 3), True)
+        hinagataCsv_Para(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
 
         項目関連作成ForTblCsv(A01_01_CsvTitleItmJpnNames, A01_02_CsvItms)
 
@@ -51,26 +51,26 @@ Public Class csv作成
         ' Item rows start at row 10. The first blank in column 4 ends the list, so rows after a
         ' gap are ignored.
         j = 10
-        Do While Cells(j, 4) <> ""
+        Do While Cells(j, cont項目名ID列) <> ""
 
             ' A fresh array for each row, so no row inherits a placeholder from the previous one.
             hinagataCsv_Para = New Object(100, 2) {}
 
             hinagataCsv_Para(1, 1) = "■{item_name}■"
-            hinagataCsv_Para(1, 2) = キャメル変換(Cells(j, 4), False)
+            hinagataCsv_Para(1, 2) = キャメル変換(Cells(j, cont項目名ID列), False)
 
             hinagataCsv_Para(2, 1) = "■{ItmJpnName}■"
-            hinagataCsv_Para(2, 2) = Trim(Cells(j, 3))
+            hinagataCsv_Para(2, 2) = Trim(Cells(j, cont項目名日本語列))
 
 
             ' The type check ignores case and looks only at the prefix. BIGINT maps to Long,
             ' anything starting with DATE (for example DATETIME) maps to Date, and everything else
             ' maps to String.
-            If Trim(Left(UCase(Cells(j, 7)), 6)) = "BIGINT" Then
+            If Trim(Left(UCase(Cells(j, cont属性列)), 6)) = "BIGINT" Then
                 hinagataCsv_Para(3, 1) = "■{DataType}■"
                 hinagataCsv_Para(3, 2) = "Long"
 
-            ElseIf Trim(UCase(Left(UCase(Cells(j, 7)), 4))) = "DATE" Then
+            ElseIf Trim(UCase(Left(UCase(Cells(j, cont属性列)), 4))) = "DATE" Then
                 hinagataCsv_Para(3, 1) = "■{DataType}■"
                 hinagataCsv_Para(3, 2) = "Date"
 
@@ -84,12 +84,12 @@ Public Class csv作成
             A01_02_CsvItmsWK = 先頭以外に改行付加(A01_02_CsvItmsWK) & hinagataグループ名指定のhinagata変換(hinagataCsv, "01_02_CsvItm部品.txt", hinagataCsv_Para) & vbCrLf
 
             ''''itm の後にNameが続く場合
-            If Cells(j, 9) <> "" Then
+            If Cells(j, contコード値指定列) <> "" Then
                 ' A non-empty column 9 adds a second String field, named <item>Name and labeled
                 ' <japanese name>名.
-                hinagataCsv_Para(1, 2) = キャメル変換(Cells(j, 4), False) & "Name"
+                hinagataCsv_Para(1, 2) = キャメル変換(Cells(j, cont項目名ID列), False) & "Name"
 
-                hinagataCsv_Para(2, 2) = Trim(Cells(j, 3)) & "名"
+                hinagataCsv_Para(2, 2) = Trim(Cells(j, cont項目名日本語列)) & "名"
 
                 hinagataCsv_Para(3, 1) = "■{DataType}■"
                 hinagataCsv_Para(3, 2) = "String"

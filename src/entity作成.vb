@@ -25,11 +25,11 @@ Public Class entity作成
 
 
         GenEntity_Base_TagRep(1, 1) = "■{prg_name}■"
-        GenEntity_Base_TagRep(1, 2) = キャメル変換(Cells(1, 3), False)
+        GenEntity_Base_TagRep(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
         GenEntity_Base_TagRep(2, 1) = "■{Prg_name}■"
-        GenEntity_Base_TagRep(2, 2) = キャメル変換(Cells(1, 3), True)
+        GenEntity_Base_TagRep(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
         GenEntity_Base_TagRep(3, 1) = "■{TITLE}■"
-        GenEntity_Base_TagRep(3, 2) = Trim(UCase(Cells(2, 3)))
+        GenEntity_Base_TagRep(3, 2) = Trim(UCase(Cells(cont当テーブル名行, cont当テーブル名列)))
 
         項目関連作成ForTbl(A01_01_onPrePersistWK, A01_02_onPreUpdateWK, A01_03_EntityItmsWK, A01_04_getEleNamesWK, A01_01_TblPKEntityItmsWK, PKCountWk, A01_06_getIdWk)
 
@@ -51,10 +51,10 @@ Public Class entity作成
         GenEntity_Base_TagRep(9, 2) = A01_05_ObjsWK
 
         GenEntity_Base_TagRep(10, 1) = "■{import_PK}■"
-        GenEntity_Base_TagRep(10, 2) = IIf(PKCountWk > 1, "import com.mireno.demo.entity.key." & キャメル変換(Cells(1, 3), True) & "PK;", "")
+        GenEntity_Base_TagRep(10, 2) = IIf(PKCountWk > 1, "import com.mireno.demo.entity.key." & キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True) & "PK;", "")
 
         GenEntity_Base_TagRep(11, 1) = "■{IdClass_PK}■"
-        GenEntity_Base_TagRep(11, 2) = IIf(PKCountWk > 1, "@IdClass(" & キャメル変換(Cells(1, 3), True) & "PK.class)", "")
+        GenEntity_Base_TagRep(11, 2) = IIf(PKCountWk > 1, "@IdClass(" & キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True) & "PK.class)", "")
 
         GenEntity_Base_TagRep(12, 1) = "■{01_06_getId}■"
         GenEntity_Base_TagRep(12, 2) = A01_06_getIdWk
@@ -120,21 +120,21 @@ Public Class entity作成
 
         ' Columns are read from row 10 down, and the first blank name in column 4 ends the list. A
         ' gap row therefore hides every column below it.
-        While Cells(FldRow, 4) <> ""
+        While Cells(FldRow, cont項目名ID列) <> ""
             GenEntity_EntityItem_Tag(1, 1) = "■{item_name}■"
-            GenEntity_EntityItem_Tag(1, 2) = キャメル変換(Cells(FldRow, 4), False)
+            GenEntity_EntityItem_Tag(1, 2) = キャメル変換(Cells(FldRow, cont項目名ID列), False)
             GenEntity_EntityItem_Tag(2, 1) = "■{item_nameCol}■"
-            GenEntity_EntityItem_Tag(2, 2) = LCase(Trim(Cells(FldRow, 4)))
+            GenEntity_EntityItem_Tag(2, 2) = LCase(Trim(Cells(FldRow, cont項目名ID列)))
             GenEntity_EntityItem_Tag(3, 1) = "■{Item_name}■"
-            GenEntity_EntityItem_Tag(3, 2) = キャメル変換(Cells(FldRow, 4), True)
+            GenEntity_EntityItem_Tag(3, 2) = キャメル変換(Cells(FldRow, cont項目名ID列), True)
             GenEntity_EntityItem_Tag(4, 1) = "■{ItmJpnName}■"
-            GenEntity_EntityItem_Tag(4, 2) = Trim(Cells(FldRow, 3))
+            GenEntity_EntityItem_Tag(4, 2) = Trim(Cells(FldRow, cont項目名日本語列))
             GenEntity_EntityItem_Tag(5, 1) = "■{@Id}■"
             GenEntity_EntityItem_Tag(5, 2) = ""
 
             ' Any non-blank mark in column 5 makes the column a key. The count decides between a
             ' single key and a separate key class.
-            If Trim(Cells(FldRow, 5)) <> "" Then
+            If Trim(Cells(FldRow, contPK列)) <> "" Then
                 GenEntity_EntityItem_Tag(5, 2) = "@Id"
                 PKCountWk = PKCountWk + 1
             End If
@@ -142,12 +142,12 @@ Public Class entity作成
             ' BIGINT is tested before the DATE prefix. The DATE test reads only four characters,
             ' so DATETIME also maps to Date. Every other type becomes String with a computed
             ' length.
-            If Trim(Left(UCase(Cells(FldRow, 7)), 6)) = "BIGINT" Then
+            If Trim(Left(UCase(Cells(FldRow, cont属性列)), 6)) = "BIGINT" Then
                 GenEntity_EntityItem_Tag(6, 1) = "■{length}■"
                 GenEntity_EntityItem_Tag(6, 2) = "length = 20,"
                 GenEntity_EntityItem_Tag(7, 1) = "■{DataType}■"
                 GenEntity_EntityItem_Tag(7, 2) = "Long"
-            ElseIf Trim(UCase(Left(Cells(FldRow, 7), 4))) = "DATE" Then
+            ElseIf Trim(UCase(Left(Cells(FldRow, cont属性列), 4))) = "DATE" Then
                 GenEntity_EntityItem_Tag(6, 1) = "■{length}■"
                 GenEntity_EntityItem_Tag(6, 2) = ""
                 GenEntity_EntityItem_Tag(7, 1) = "■{DataType}■"
@@ -162,7 +162,7 @@ Public Class entity作成
             GenEntity_EntityItem_Tag(8, 1) = "■{nullable}■"
 
             ' Any non-blank mark in column 6 means the column is not nullable.
-            If Trim(Cells(FldRow, 6)) <> "" Then
+            If Trim(Cells(FldRow, contNULL不可列)) <> "" Then
                 GenEntity_EntityItem_Tag(8, 2) = "nullable = false"
             Else
                 GenEntity_EntityItem_Tag(8, 2) = "nullable = true"
@@ -170,40 +170,40 @@ Public Class entity作成
 
             ' Timestamp columns are found by their exact trimmed logical name. If several rows
             ' match, the last one wins.
-            If Trim(Cells(FldRow, 3)) = "登録日時" Then
+            If Trim(Cells(FldRow, cont項目名日本語列)) = "登録日時" Then
                 GenEntity_Base_TagRep = New Object(100, 2) {}
                 GenEntity_Base_TagRep(1, 1) = "■{Insdt}■"
-                GenEntity_Base_TagRep(1, 2) = キャメル変換(Cells(FldRow, 4), True)
+                GenEntity_Base_TagRep(1, 2) = キャメル変換(Cells(FldRow, cont項目名ID列), True)
                 PreSetInsDateWK = hinagataグループ名指定のhinagata変換(hinagataEntity, "01_01_02_PreSetInsDate部品.txt", GenEntity_Base_TagRep)
             End If
 
-            If Trim(Cells(FldRow, 3)) = "更新日時" Then
+            If Trim(Cells(FldRow, cont項目名日本語列)) = "更新日時" Then
                 GenEntity_Base_TagRep = New Object(100, 2) {}
                 GenEntity_Base_TagRep(1, 1) = "■{Updt}■"
-                GenEntity_Base_TagRep(1, 2) = キャメル変換(Cells(FldRow, 4), True)
+                GenEntity_Base_TagRep(1, 2) = キャメル変換(Cells(FldRow, cont項目名ID列), True)
                 PreSetUpdDateWK = hinagataグループ名指定のhinagata変換(hinagataEntity, "01_01_01_PreSetUpdDate部品.txt", GenEntity_Base_TagRep)
             End If
 
             A01_03_EntityItmsWK = A01_03_EntityItmsWK & hinagataグループ名指定のhinagata変換(hinagataEntity, "01_03_EntityItm部品.txt", GenEntity_EntityItem_Tag) & vbCrLf
 
-            If Trim(Cells(FldRow, 5)) <> "" Then
+            If Trim(Cells(FldRow, contPK列)) <> "" Then
                 ' Key columns are also gathered into a separate block for the key class, with a
                 ' blank line between them.
                 A01_01_TblPKEntityItmsWK = A01_01_TblPKEntityItmsWK & hinagataグループ名指定のhinagata変換(hinagataEntityKey, "01_01_TblPKEntityItm部品.txt", GenEntity_EntityItem_Tag) & vbCrLf & vbCrLf
                 ' This collects the argument list for the composite getId, e.g. "id, code, ".
-                keyItmArgsWk = keyItmArgsWk & キャメル変換(Cells(FldRow, 4), False) & ", "
+                keyItmArgsWk = keyItmArgsWk & キャメル変換(Cells(FldRow, cont項目名ID列), False) & ", "
 
                 ' Type and name are taken from the first key column only. They are used only when
                 ' the table has exactly one key.
                 If PKCountWk = 1 Then
                     PK_zokusei = GenEntity_EntityItem_Tag(7, 2)
-                    PK_Item_name = キャメル変換(Cells(FldRow, 4), False)
+                    PK_Item_name = キャメル変換(Cells(FldRow, cont項目名ID列), False)
                 End If
             End If
 
-            If Cells(FldRow, 9) <> "" Then
+            If Cells(FldRow, contコード値指定列) <> "" Then
 
-                Split_ELEMENTS_CODE = Split(Cells(FldRow, 9), ".")
+                Split_ELEMENTS_CODE = Split(Cells(FldRow, contコード値指定列), ".")
 
                 ' The code must have exactly two dot-separated parts, and only the second part is
                 ' used. Any other shape adds no getter and no error.
@@ -237,9 +237,9 @@ Public Class entity作成
             A01_06_getIdWk = hinagataグループ名指定のhinagata変換(hinagataEntity, "01_06_01_getId部品.txt", GenEntity_Base_TagRep) & vbCrLf
         Else
             GenEntity_Base_TagRep(1, 1) = "■{Prg_name}■"
-            GenEntity_Base_TagRep(1, 2) = キャメル変換(Cells(1, 3), True)
+            GenEntity_Base_TagRep(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
             GenEntity_Base_TagRep(2, 1) = "■{prg_name}■"
-            GenEntity_Base_TagRep(2, 2) = キャメル変換(Cells(1, 3), False)
+            GenEntity_Base_TagRep(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
             GenEntity_Base_TagRep(3, 1) = "■{keyItmArgs}■"
             GenEntity_Base_TagRep(3, 2) = keyItmArgsWk
             A01_06_getIdWk = hinagataグループ名指定のhinagata変換(hinagataEntity, "01_06_02_getId部品.txt", GenEntity_Base_TagRep) & vbCrLf
@@ -280,11 +280,11 @@ Public Class entity作成
         Dim Join_ChildTable As Scripting.Dictionary
 
         ' Join maps are keyed by the lower-cased table name.
-        Join_Parent = Join子テーブル達マップ.Exists(LCase(Cells(1, 3)))
+        Join_Parent = Join子テーブル達マップ.Exists(LCase(Cells(cont当テーブルID行, cont当テーブルID列)))
         Join_RecursiveRec = Nothing
 
         If Join_Parent = True Then
-            Join_RecursiveRec = Join子テーブル達マップ(LCase(Cells(1, 3)))
+            Join_RecursiveRec = Join子テーブル達マップ(LCase(Cells(cont当テーブルID行, cont当テーブルID列)))
         End If
 
         A01_05_ObjsWK = ""
@@ -295,9 +295,9 @@ Public Class entity作成
 
             GenEntity_Base_TagRep = New Object(100, 2) {}
             GenEntity_Base_TagRep(1, 1) = "■{prg_name}■"
-            GenEntity_Base_TagRep(1, 2) = キャメル変換(Cells(1, 3), False)
+            GenEntity_Base_TagRep(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
             GenEntity_Base_TagRep(2, 1) = "■{Prg_name}■"
-            GenEntity_Base_TagRep(2, 2) = キャメル変換(Cells(1, 3), True)
+            GenEntity_Base_TagRep(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
 
             Join_ChildTable = DbElement達マップ(Level_Name_Lrg)
 
@@ -397,9 +397,9 @@ Public Class entity作成
         Dim join_Table As Scripting.Dictionary
 
         ' If this table is no one's parent, the output is left unassigned.
-        If Join親テーブル達マップ.Exists(LCase(Cells(1, 3))) = True Then
+        If Join親テーブル達マップ.Exists(LCase(Cells(cont当テーブルID行, cont当テーブルID列))) = True Then
 
-            join_Table = Join親テーブル達マップ(LCase(Cells(1, 3)))
+            join_Table = Join親テーブル達マップ(LCase(Cells(cont当テーブルID行, cont当テーブルID列)))
             A01_07_OneToManyWK = ""
 
             GenEntity_Base_TagRep(1, 1) = "■{Child_Prg_name}■"
@@ -467,9 +467,9 @@ Public Class entity作成
         Dim join_Table As Scripting.Dictionary
 
         ' If this table is no one's child, the output is left unassigned.
-        If Join子テーブル達マップ.Exists(LCase(Cells(1, 3))) = True Then
+        If Join子テーブル達マップ.Exists(LCase(Cells(cont当テーブルID行, cont当テーブルID列))) = True Then
 
-            join_Table = Join子テーブル達マップ(LCase(Cells(1, 3)))
+            join_Table = Join子テーブル達マップ(LCase(Cells(cont当テーブルID行, cont当テーブルID列)))
             A01_08_ManyToOneWK = ""
 
             GenEntity_Base_TagRep(1, 1) = "■{Parent_Prg_name}■"

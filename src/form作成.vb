@@ -34,10 +34,10 @@ Public Class form作成
         Dim tblKbn As String = ""
         ' Map keys are lowercase table names. A table found in both maps becomes 親子 and gets both
         ' JoinP and JoinC forms.
-        If Join親テーブル達マップ.Exists(LCase(Cells(1, 3))) Then
+        If Join親テーブル達マップ.Exists(LCase(Cells(cont当テーブルID行, cont当テーブルID列))) Then
             tblKbn = "親"
         End If
-        If Join子テーブル達マップ.Exists(LCase(Cells(1, 3))) Then
+        If Join子テーブル達マップ.Exists(LCase(Cells(cont当テーブルID行, cont当テーブルID列))) Then
             tblKbn = tblKbn & "子"
         End If
         ReDim hinagata_qq(100, 2)
@@ -45,11 +45,11 @@ Public Class form作成
         ' Slots 1–17 are shared by every template below. Slots 18–20 are filled separately for
         ' each join kind.
         hinagata_qq(1, 1) = "■{prg_name}■"
-        hinagata_qq(1, 2) = キャメル変換(Cells(1, 3), False)
+        hinagata_qq(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
         hinagata_qq(2, 1) = "■{Prg_name}■"
-        hinagata_qq(2, 2) = キャメル変換(Cells(1, 3), True)
+        hinagata_qq(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
         hinagata_qq(3, 1) = "■{TITLE}■"
-        hinagata_qq(3, 2) = UCase(Cells(2, 3))
+        hinagata_qq(3, 2) = UCase(Cells(cont当テーブル名行, cont当テーブル名列))
 
         項目関連作成ForTblForm(importValidationsWK, publicFixELEMENTSWK, publicJoinChildFixELEMENTSWK, publicDbELEMENTSWK, publicJoinChildDbELEMENTSWK, EntityItmsWK, EntityChildItmsWK, array_child_pk, isCheckElesWK, importValidations_SrchWK, publicFixELEMENTS_SrchWK, publicDbELEMENTS_SrchWK, EntityItms_SrchWK, isCheckEles_SrchWK, messagesProperties1WK, messagesProperties2WK, ImageFileItmHissuWK)
 
@@ -123,7 +123,7 @@ Public Class form作成
 
         If tblKbn = "親" Or tblKbn = "親子" Then
             Dim kt_jpKWk As Scripting.Dictionary
-            kt_jpKWk = Join親テーブル達マップ.Item(LCase(Cells(1, 3)))
+            kt_jpKWk = Join親テーブル達マップ.Item(LCase(Cells(cont当テーブルID行, cont当テーブルID列)))
 
             hinagata_qq(18, 1) = "■{Prg_name_Child}■"
             hinagata_qq(18, 2) = キャメル変換(kt_jpKWk.Item("子テーブル"), True)
@@ -234,10 +234,10 @@ Public Class form作成
 
         '親・子判定
         Dim tblKbn As String = ""
-        If Join親テーブル達マップ.Exists(LCase(Cells(1, 3))) Then
+        If Join親テーブル達マップ.Exists(LCase(Cells(cont当テーブルID行, cont当テーブルID列))) Then
             tblKbn = "親"
         End If
-        If Join子テーブル達マップ.Exists(LCase(Cells(1, 3))) Then
+        If Join子テーブル達マップ.Exists(LCase(Cells(cont当テーブルID行, cont当テーブルID列))) Then
             tblKbn = tblKbn & "子"
         End If
 
@@ -246,13 +246,13 @@ Public Class form作成
 
         If tblKbn = "子" Or tblKbn = "親子" Then
             Dim kt_childWk As Scripting.Dictionary
-            kt_childWk = Join子テーブル達マップ.Item(LCase(Cells(1, 3)))
+            kt_childWk = Join子テーブル達マップ.Item(LCase(Cells(cont当テーブルID行, cont当テーブルID列)))
             子テーブル主キーArray = Split(kt_childWk.Item("子テーブル主キー"), ",")
         End If
 
         ' '#' starts a comment line in a Java properties file, so the title heads this table's
         ' entries. Only the first properties text gets this header.
-        messagesProperties1WK = messagesProperties1WK & "#" & UCase(Cells(2, 3)) & vbCrLf
+        messagesProperties1WK = messagesProperties1WK & "#" & UCase(Cells(cont当テーブル名行, cont当テーブル名列)) & vbCrLf
 
         importValidations_qqWK = New Scripting.Dictionary
         importValidationsSrch_qqWK = New Scripting.Dictionary
@@ -271,8 +271,8 @@ Public Class form作成
         ' changes the annotations of every 半角 row, including rows above the first image or file
         ' row.
         j = 10
-        Do While Cells(j, 4) <> ""
-            If Left(Cells(j, 10), Len("画像")) = "画像" Or Left(Cells(j, 10), Len("ファイル")) = "ファイル" Then
+        Do While Cells(j, cont項目名ID列) <> ""
+            If Left(Cells(j, cont項目チェック内容列), Len("画像")) = "画像" Or Left(Cells(j, cont項目チェック内容列), Len("ファイル")) = "ファイル" Then
                 イメージファイルFlg = True
             End If
             j = j + 1
@@ -281,7 +281,7 @@ Public Class form作成
         ReDim hairetu_qq(100, 2)
 
         j = 10
-        Do While Cells(j, 4) <> ""
+        Do While Cells(j, cont項目名ID列) <> ""
 
             validationWK = False         'validation変数初期化
             fixELEMENTSFlg = False
@@ -301,29 +301,29 @@ Public Class form作成
             ' hairetu_qq is not cleared per row. Slots 8–10 keep the previous row's values until a
             ' later branch overwrites them.
             hairetu_qq(1, 1) = "■{item_name}■"
-            hairetu_qq(1, 2) = キャメル変換(Cells(j, 4), False)
+            hairetu_qq(1, 2) = キャメル変換(Cells(j, cont項目名ID列), False)
             hairetu_qq(2, 1) = "■{item_nameCol}■"
-            hairetu_qq(2, 2) = LCase(Trim(Cells(j, 4)))
+            hairetu_qq(2, 2) = LCase(Trim(Cells(j, cont項目名ID列)))
             hairetu_qq(3, 1) = "■{Item_name}■"
-            hairetu_qq(3, 2) = キャメル変換(Cells(j, 4), True)
+            hairetu_qq(3, 2) = キャメル変換(Cells(j, cont項目名ID列), True)
             hairetu_qq(4, 1) = "■{ItmJpnName}■"
-            hairetu_qq(4, 2) = Trim(Cells(j, 3))
+            hairetu_qq(4, 2) = Trim(Cells(j, cont項目名日本語列))
 
             hairetu_qq(5, 1) = "■{initValue}■"
-            hairetu_qq(5, 2) = Trim(Cells(j, 13))
+            hairetu_qq(5, 2) = Trim(Cells(j, cont必須ディフォルト列))
 
 
             ' Registration and update timestamp rows get no main-form field or messages. Their
             ' search part below still runs when column 15 is set.
-            If Cells(j, 3) <> "登録日時" And Cells(j, 3) <> "更新日時" Then
-                If Trim(Cells(j, 12)) <> "" Then
+            If Cells(j, cont項目名日本語列) <> "登録日時" And Cells(j, cont項目名日本語列) <> "更新日時" Then
+                If Trim(Cells(j, cont必須列)) <> "" Then
 
                     ' Sequence-kind rows are never made required here, even when column 12 is set.
                     ' 'シーケンス' is five characters, so this is a prefix test.
-                    If Left(Cells(j, 10), 5) <> "シーケンス" Then
+                    If Left(Cells(j, cont項目チェック内容列), 5) <> "シーケンス" Then
                         ' Types are matched by prefix. Anything starting with DATE or BIGINT is
                         ' non-string and gets @NotNull; every other type gets @NotBlank.
-                        If Trim(UCase(Left(Cells(j, 7), 4))) <> "DATE" And Trim(Left(UCase(Cells(j, 7)), 6)) <> "BIGINT" Then
+                        If Trim(UCase(Left(Cells(j, cont属性列), 4))) <> "DATE" And Trim(Left(UCase(Cells(j, cont属性列)), 6)) <> "BIGINT" Then
                             groupOrder1sWK = 先頭以外に改行付加(groupOrder1sWK) & vbTab & "@NotBlank(groups={GroupOrder1.class})"
                         Else
                             groupOrder1sWK = 先頭以外に改行付加(groupOrder1sWK) & vbTab & "@NotNull(groups={GroupOrder1.class})"
@@ -333,15 +333,15 @@ Public Class form作成
 
                 ' Type checks apply to free-input items and to element items entered through
                 ' 検索・入力Ajax.
-                If Cells(j, 9) = "" Or (Cells(j, 9) <> "" And Cells(j, 10) = "検索・入力Ajax") Then
-                    If Trim(Left(UCase(Cells(j, 7)), 6)) = "BIGINT" Then
+                If Cells(j, contコード値指定列) = "" Or (Cells(j, contコード値指定列) <> "" And Cells(j, cont項目チェック内容列) = "検索・入力Ajax") Then
+                    If Trim(Left(UCase(Cells(j, cont属性列)), 6)) = "BIGINT" Then
                         ' Spring reports a failed conversion under typeMismatch.<form
                         ' object>.<field>. Numeric and date fields therefore need these keys
                         ' instead of a @Size limit.
-                        messagesProperties2WKMain = messagesProperties2WKMain & "typeMismatch." & 文字列変換(キャメル変換(Cells(1, 3), False) & "Form.■{item_name}■=『■{ItmJpnName}■』は数字で入力してください", hairetu_qq) & vbCrLf
-                    ElseIf Trim(UCase(Left(Cells(j, 7), 4))) = "DATE" Then
+                        messagesProperties2WKMain = messagesProperties2WKMain & "typeMismatch." & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "Form.■{item_name}■=『■{ItmJpnName}■』は数字で入力してください", hairetu_qq) & vbCrLf
+                    ElseIf Trim(UCase(Left(Cells(j, cont属性列), 4))) = "DATE" Then
                         groupOrder2sWK = 先頭以外に改行付加(groupOrder2sWK) & vbTab & "@DateTimeFormat(pattern = ""yyyy/MM/dd"")"
-                        messagesProperties2WKMain = messagesProperties2WKMain & "typeMismatch." & 文字列変換(キャメル変換(Cells(1, 3), False) & "Form.■{item_name}■=『■{ItmJpnName}■』は日付形式（yyyy/MM/dd）で入力してください", hairetu_qq) & vbCrLf
+                        messagesProperties2WKMain = messagesProperties2WKMain & "typeMismatch." & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "Form.■{item_name}■=『■{ItmJpnName}■』は日付形式（yyyy/MM/dd）で入力してください", hairetu_qq) & vbCrLf
                     Else
                         keta = 属性の桁数算出(j)
                         groupOrder1sWK = 先頭以外に改行付加(groupOrder1sWK) & vbTab & "@Size(min = 0, max = " & keta & ", groups={GroupOrder1.class})"
@@ -349,9 +349,9 @@ Public Class form作成
                 End If
 
 
-                If Cells(j, 9) <> "" Then
+                If Cells(j, contコード値指定列) <> "" Then
 
-                    jpNameWK = Split(Cells(j, 9), ".")
+                    jpNameWK = Split(Cells(j, contコード値指定列), ".")
 
                     ' Four dot-separated parts mark a DB element, and two parts a fixed element
                     ' whose code is the second part. Any other count sets neither flag.
@@ -362,21 +362,21 @@ Public Class form作成
                         fixELEMENTSFlg = True
 
                         isCheckEleWK = New Scripting.Dictionary
-                        isCheckEleWK.Add("■{ItmJpnName}■", Trim(Cells(j, 3)))
-                        isCheckEleWK.Add("■{Item_name}■", キャメル変換(Cells(j, 4), True))
-                        isCheckEleWK.Add("■{item_name}■", キャメル変換(Cells(j, 4), False))
+                        isCheckEleWK.Add("■{ItmJpnName}■", Trim(Cells(j, cont項目名日本語列)))
+                        isCheckEleWK.Add("■{Item_name}■", キャメル変換(Cells(j, cont項目名ID列), True))
+                        isCheckEleWK.Add("■{item_name}■", キャメル変換(Cells(j, cont項目名ID列), False))
                         isCheckEleWK.Add("■{ELEMENTS_CODE}■", jpNameWK(1))
 
                         ' Dictionary.Add raises an error on a duplicate key, so two rows with the
                         ' same camel-cased name stop the run.
-                        isCheckEles_qqWK.Add(キャメル変換(Cells(j, 4), False), isCheckEleWK)
+                        isCheckEles_qqWK.Add(キャメル変換(Cells(j, cont項目名ID列), False), isCheckEleWK)
                     End If
                     ' Rows that are child primary keys do not pass their element flags to the
                     ' join-child form.
                     If tblKbn = "子" Or tblKbn = "親子" Then
                         isJoinChildInsFlg = False
                         For j_parent = 0 To UBound(子テーブル主キーArray)
-                            If LCase(Cells(j, 4)) = 子テーブル主キーArray(j_parent) Then
+                            If LCase(Cells(j, cont項目名ID列)) = 子テーブル主キーArray(j_parent) Then
                                 isJoinChildInsFlg = True
                                 Exit For
                             End If
@@ -391,13 +391,13 @@ Public Class form作成
 
 
                 Else
-                    If Trim(UCase(Left(Cells(j, 7), 4))) <> "DATE" And Trim(Left(UCase(Cells(j, 7)), 6)) <> "BIGINT" Then
+                    If Trim(UCase(Left(Cells(j, cont属性列), 4))) <> "DATE" And Trim(Left(UCase(Cells(j, cont属性列)), 6)) <> "BIGINT" Then
                         チェック関数 = チェック関数設定(j, importValidations_qqWK)
                         groupOrder2sWK = 先頭以外に改行付加(groupOrder2sWK) & チェック関数
 
                         ' CheckHalfNotDirMoji is added only when the table has an image or file
                         ' item anywhere and this row has column 5 set.
-                        If イメージファイルFlg = True And Cells(j, 5) <> "" And (Cells(j, 10) = "半角" Or Cells(j, 10) = "半角英数字記号") Then
+                        If イメージファイルFlg = True And Cells(j, contPK列) <> "" And (Cells(j, cont項目チェック内容列) = "半角" Or Cells(j, cont項目チェック内容列) = "半角英数字記号") Then
                             groupOrder2sWK = 先頭以外に改行付加(groupOrder2sWK) & vbTab & "@CheckHalfNotDirMoji(groups={GroupOrder2.class})"
                             If Not importValidations_qqWK.Exists("CheckHalfNotDirMoji") Then
                                 importValidations_qqWK.Add("CheckHalfNotDirMoji", "CheckHalfNotDirMoji")
@@ -416,37 +416,37 @@ Public Class form作成
                 ' note, keeping a required check only when column 12 is set. For BIGINT the group
                 ' 2 annotations are dropped too.
                 If validationWK = True Then
-                    If Trim(Left(UCase(Cells(j, 7)), 6)) = "BIGINT" Then
-                        hairetu_qq(6, 2) = vbTab & "//DbELEMENTSでのチェックはControllerで行う" & IIf(Cells(j, 12) <> "", vbCrLf & vbTab & "@NotNull(groups={GroupOrder1.class})", "")
+                    If Trim(Left(UCase(Cells(j, cont属性列)), 6)) = "BIGINT" Then
+                        hairetu_qq(6, 2) = vbTab & "//DbELEMENTSでのチェックはControllerで行う" & IIf(Cells(j, cont必須列) <> "", vbCrLf & vbTab & "@NotNull(groups={GroupOrder1.class})", "")
                         hairetu_qq(7, 2) = ""
 
                         A01_04_EntityItmsWK = 先頭以外に改行付加(A01_04_EntityItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_04_04_EntityItmLong部品.txt", hairetu_qq) & vbCrLf
                     Else
-                        hairetu_qq(6, 2) = vbTab & "//DbELEMENTSでのチェックはControllerで行う" & IIf(Cells(j, 12) <> "", vbCrLf & vbTab & "@NotBlank(groups={GroupOrder1.class})", "")
+                        hairetu_qq(6, 2) = vbTab & "//DbELEMENTSでのチェックはControllerで行う" & IIf(Cells(j, cont必須列) <> "", vbCrLf & vbTab & "@NotBlank(groups={GroupOrder1.class})", "")
                         A01_04_EntityItmsWK = 先頭以外に改行付加(A01_04_EntityItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_04_02_EntityItmForElement部品.txt", hairetu_qq) & vbCrLf
 
                     End If
                 Else
-                    If Trim(UCase(Left(Cells(j, 7), 4))) = "DATE" Then
+                    If Trim(UCase(Left(Cells(j, cont属性列), 4))) = "DATE" Then
                         A01_04_EntityItmsWK = 先頭以外に改行付加(A01_04_EntityItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_04_03_EntityItmDate部品.txt", hairetu_qq) & vbCrLf
                     Else
                         ' Image and file items share one template and differ only in
                         ' ■{ImageFileOrFile}■. Required ones are also listed for the 01_07 block.
-                        If Left(Cells(j, 10), Len("画像")) = "画像" Then
+                        If Left(Cells(j, cont項目チェック内容列), Len("画像")) = "画像" Then
                             hairetu_qq(8, 1) = "■{ImageFileOrFile}■"
                             hairetu_qq(8, 2) = "ImageFile"
                             A01_04_EntityItmsWK = 先頭以外に改行付加(A01_04_EntityItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_04_05_ImageFileItm部品.txt", hairetu_qq) & vbCrLf
-                            If Trim(Cells(j, 12)) <> "" Then
+                            If Trim(Cells(j, cont必須列)) <> "" Then
                                 A01_07_ImageFileItmHissuWK = 先頭以外に改行付加(A01_07_ImageFileItmHissuWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_07_01_ImageFileItmHissu部品.txt", hairetu_qq) & vbCrLf
                             End If
-                        ElseIf Left(Cells(j, 10), Len("ファイル")) = "ファイル" Then
+                        ElseIf Left(Cells(j, cont項目チェック内容列), Len("ファイル")) = "ファイル" Then
                             hairetu_qq(8, 1) = "■{ImageFileOrFile}■"
                             hairetu_qq(8, 2) = "File"
                             A01_04_EntityItmsWK = 先頭以外に改行付加(A01_04_EntityItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_04_05_ImageFileItm部品.txt", hairetu_qq) & vbCrLf
-                            If Trim(Cells(j, 12)) <> "" Then
+                            If Trim(Cells(j, cont必須列)) <> "" Then
                                 A01_07_ImageFileItmHissuWK = 先頭以外に改行付加(A01_07_ImageFileItmHissuWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_07_01_ImageFileItmHissu部品.txt", hairetu_qq) & vbCrLf
                             End If
-                        ElseIf Trim(Left(UCase(Cells(j, 7)), 6)) = "BIGINT" Then
+                        ElseIf Trim(Left(UCase(Cells(j, cont属性列)), 6)) = "BIGINT" Then
                             A01_04_EntityItmsWK = 先頭以外に改行付加(A01_04_EntityItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_04_04_EntityItmLong部品.txt", hairetu_qq) & vbCrLf
                         Else
 
@@ -458,32 +458,32 @@ Public Class form作成
 
                 End If
 
-                messagesProperties1WKMain = messagesProperties1WKMain & 文字列変換(キャメル変換(Cells(1, 3), False) & "Form.■{item_name}■=『■{ItmJpnName}■』", hairetu_qq) & vbCrLf
+                messagesProperties1WKMain = messagesProperties1WKMain & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "Form.■{item_name}■=『■{ItmJpnName}■』", hairetu_qq) & vbCrLf
 
                 ' The list form gets one key per index from [0] to [9], since CInt("10") = 10. A
                 ' table with 3 items yields 30 label lines, plus 10 typeMismatch lines for each
                 ' BIGINT or DATE item.
                 For aa = 0 To CInt("10") - 1
 
-                    messagesProperties1WKList = messagesProperties1WKList & 文字列変換(キャメル変換(Cells(1, 3), False) & "FormList[" & aa & "].■{item_name}■=『■{ItmJpnName}■』", hairetu_qq) & vbCrLf
+                    messagesProperties1WKList = messagesProperties1WKList & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "FormList[" & aa & "].■{item_name}■=『■{ItmJpnName}■』", hairetu_qq) & vbCrLf
 
-                    If Trim(Left(UCase(Cells(j, 7)), 6)) = "BIGINT" Then
-                        messagesProperties2WKList = messagesProperties2WKList & "typeMismatch." & 文字列変換(キャメル変換(Cells(1, 3), False) & "FormList[" & aa & "].■{item_name}■=『■{ItmJpnName}■』は数字で入力してください", hairetu_qq) & vbCrLf
-                    ElseIf Trim(UCase(Left(Cells(j, 7), 4))) = "DATE" Then
-                        messagesProperties2WKList = messagesProperties2WKList & "typeMismatch." & 文字列変換(キャメル変換(Cells(1, 3), False) & "FormList[" & aa & "].■{item_name}■=『■{ItmJpnName}■』は日付形式（yyyy/MM/dd）で入力してください", hairetu_qq) & vbCrLf
+                    If Trim(Left(UCase(Cells(j, cont属性列)), 6)) = "BIGINT" Then
+                        messagesProperties2WKList = messagesProperties2WKList & "typeMismatch." & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "FormList[" & aa & "].■{item_name}■=『■{ItmJpnName}■』は数字で入力してください", hairetu_qq) & vbCrLf
+                    ElseIf Trim(UCase(Left(Cells(j, cont属性列), 4))) = "DATE" Then
+                        messagesProperties2WKList = messagesProperties2WKList & "typeMismatch." & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "FormList[" & aa & "].■{item_name}■=『■{ItmJpnName}■』は日付形式（yyyy/MM/dd）で入力してください", hairetu_qq) & vbCrLf
                     End If
 
                 Next
                 If tblKbn = "親" Or tblKbn = "親子" Then
 
-                    messagesProperties1WKMain_Joinp = messagesProperties1WKMain_Joinp & 文字列変換(キャメル変換(Cells(1, 3), False) & "JoinPForm.■{item_name}■=『■{ItmJpnName}■』", hairetu_qq) & vbCrLf
+                    messagesProperties1WKMain_Joinp = messagesProperties1WKMain_Joinp & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "JoinPForm.■{item_name}■=『■{ItmJpnName}■』", hairetu_qq) & vbCrLf
 
 
-                    If Trim(Left(UCase(Cells(j, 7)), 6)) = "BIGINT" Then
-                        messagesProperties2WKMain_Joinp = messagesProperties2WKMain_Joinp & "typeMismatch." & 文字列変換(キャメル変換(Cells(1, 3), False) & "JoinPForm.■{item_name}■=『■{ItmJpnName}■』は数字で入力してください", hairetu_qq) & vbCrLf
-                    ElseIf Trim(UCase(Left(Cells(j, 7), 4))) = "DATE" Then
+                    If Trim(Left(UCase(Cells(j, cont属性列)), 6)) = "BIGINT" Then
+                        messagesProperties2WKMain_Joinp = messagesProperties2WKMain_Joinp & "typeMismatch." & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "JoinPForm.■{item_name}■=『■{ItmJpnName}■』は数字で入力してください", hairetu_qq) & vbCrLf
+                    ElseIf Trim(UCase(Left(Cells(j, cont属性列), 4))) = "DATE" Then
                         groupOrder2sWK = 先頭以外に改行付加(groupOrder2sWK) & vbTab & "@DateTimeFormat(pattern = ""yyyy/MM/dd"")"
-                        messagesProperties2WKMain_Joinp = messagesProperties2WKMain_Joinp & "typeMismatch." & 文字列変換(キャメル変換(Cells(1, 3), False) & "JoinPForm.■{item_name}■=『■{ItmJpnName}■』は日付形式（yyyy/MM/dd）で入力してください", hairetu_qq) & vbCrLf
+                        messagesProperties2WKMain_Joinp = messagesProperties2WKMain_Joinp & "typeMismatch." & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "JoinPForm.■{item_name}■=『■{ItmJpnName}■』は日付形式（yyyy/MM/dd）で入力してください", hairetu_qq) & vbCrLf
                     End If
                 End If
 
@@ -492,39 +492,39 @@ Public Class form作成
                     isJoinChildItmFlg = False
                     ' Primary-key items get no JoinC field and no JoinCFormList messages.
                     For j_parent = 0 To UBound(子テーブル主キーArray)
-                        If LCase(Cells(j, 4)) = 子テーブル主キーArray(j_parent) Then
+                        If LCase(Cells(j, cont項目名ID列)) = 子テーブル主キーArray(j_parent) Then
                             isJoinChildItmFlg = True
                         End If
                     Next
                     If isJoinChildItmFlg = False Then
                         If validationWK = True Then
-                            If Trim(Left(UCase(Cells(j, 7)), 6)) = "BIGINT" Then
-                                hairetu_qq(6, 2) = vbTab & "//DbELEMENTSでのチェックはControllerで行う" & IIf(Cells(j, 12) <> "", vbCrLf & vbTab & "@NotNull(groups={GroupOrder1.class})", "")
+                            If Trim(Left(UCase(Cells(j, cont属性列)), 6)) = "BIGINT" Then
+                                hairetu_qq(6, 2) = vbTab & "//DbELEMENTSでのチェックはControllerで行う" & IIf(Cells(j, cont必須列) <> "", vbCrLf & vbTab & "@NotNull(groups={GroupOrder1.class})", "")
                                 hairetu_qq(7, 2) = ""
                                 A01_04_EntityChildItmsWK = 先頭以外に改行付加(A01_04_EntityChildItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_04_04_EntityItmLong部品.txt", hairetu_qq) & vbCrLf
                             Else
-                                hairetu_qq(6, 2) = vbTab & "//DbELEMENTSでのチェックはControllerで行う" & IIf(Cells(j, 12) <> "", vbCrLf & vbTab & "@NotBlank(groups={GroupOrder1.class})", "")
+                                hairetu_qq(6, 2) = vbTab & "//DbELEMENTSでのチェックはControllerで行う" & IIf(Cells(j, cont必須列) <> "", vbCrLf & vbTab & "@NotBlank(groups={GroupOrder1.class})", "")
                                 A01_04_EntityChildItmsWK = 先頭以外に改行付加(A01_04_EntityChildItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_04_02_EntityItmForElement部品.txt", hairetu_qq) & vbCrLf
                             End If
                         Else
-                            If Trim(UCase(Left(Cells(j, 7), 4))) = "DATE" Then
+                            If Trim(UCase(Left(Cells(j, cont属性列), 4))) = "DATE" Then
                                 A01_04_EntityChildItmsWK = 先頭以外に改行付加(A01_04_EntityChildItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_04_03_EntityItmDate部品.txt", hairetu_qq) & vbCrLf
                             Else
-                                If Left(Cells(j, 10), Len("画像")) = "画像" Then
+                                If Left(Cells(j, cont項目チェック内容列), Len("画像")) = "画像" Then
                                     hairetu_qq(8, 1) = "■{ImageFileOrFile}■"
                                     hairetu_qq(8, 2) = "ImageFile"
                                     A01_04_EntityChildItmsWK = 先頭以外に改行付加(A01_04_EntityChildItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_04_05_ImageFileItm部品.txt", hairetu_qq) & vbCrLf
-                                    If Trim(Cells(j, 12)) <> "" Then
+                                    If Trim(Cells(j, cont必須列)) <> "" Then
                                         A01_04_EntityChildItmsWK = 先頭以外に改行付加(A01_04_EntityChildItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_07_01_ImageFileItmHissu部品.txt", hairetu_qq) & vbCrLf
                                     End If
-                                ElseIf Left(Cells(j, 10), Len("ファイル")) = "ファイル" Then
+                                ElseIf Left(Cells(j, cont項目チェック内容列), Len("ファイル")) = "ファイル" Then
                                     hairetu_qq(8, 1) = "■{ImageFileOrFile}■"
                                     hairetu_qq(8, 2) = "File"
                                     A01_04_EntityChildItmsWK = 先頭以外に改行付加(A01_04_EntityChildItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_04_05_ImageFileItm部品.txt", hairetu_qq) & vbCrLf
-                                    If Trim(Cells(j, 12)) <> "" Then
+                                    If Trim(Cells(j, cont必須列)) <> "" Then
                                         A01_04_EntityChildItmsWK = 先頭以外に改行付加(A01_04_EntityChildItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_07_01_ImageFileItmHissu部品.txt", hairetu_qq) & vbCrLf
                                     End If
-                                ElseIf Trim(Left(UCase(Cells(j, 7)), 6)) = "BIGINT" Then
+                                ElseIf Trim(Left(UCase(Cells(j, cont属性列)), 6)) = "BIGINT" Then
                                     A01_04_EntityChildItmsWK = 先頭以外に改行付加(A01_04_EntityChildItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_04_04_EntityItmLong部品.txt", hairetu_qq) & vbCrLf
                                 Else
 
@@ -539,12 +539,12 @@ Public Class form作成
                         ' C_JOIN_DSP_DEFAULT_SIZE must convert with CInt. It sets how many
                         ' JoinCFormList indexes get keys: 5 gives [0] to [4].
                         For aa = 0 To CInt(C_JOIN_DSP_DEFAULT_SIZE) - 1
-                            messagesProperties1WKMain_Joinc = messagesProperties1WKMain_Joinc & 文字列変換(キャメル変換(Cells(1, 3), False) & "JoinCFormList[" & aa & "].■{item_name}■=『■{ItmJpnName}■』", hairetu_qq) & vbCrLf
+                            messagesProperties1WKMain_Joinc = messagesProperties1WKMain_Joinc & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "JoinCFormList[" & aa & "].■{item_name}■=『■{ItmJpnName}■』", hairetu_qq) & vbCrLf
 
-                            If Trim(Left(UCase(Cells(j, 7)), 6)) = "BIGINT" Then
-                                messagesProperties2WKMain_Joinc = messagesProperties2WKMain_Joinc & "typeMismatch." & 文字列変換(キャメル変換(Cells(1, 3), False) & "JoinCFormList[" & aa & "].■{item_name}■=『■{ItmJpnName}■』は数字で入力してください", hairetu_qq) & vbCrLf
-                            ElseIf Trim(UCase(Left(Cells(j, 7), 4))) = "DATE" Then
-                                messagesProperties2WKMain_Joinc = messagesProperties2WKMain_Joinc & "typeMismatch." & 文字列変換(キャメル変換(Cells(1, 3), False) & "JoinCFormList[" & aa & "].■{item_name}■=『■{ItmJpnName}■』は日付形式（yyyy/MM/dd）で入力してください", hairetu_qq) & vbCrLf
+                            If Trim(Left(UCase(Cells(j, cont属性列)), 6)) = "BIGINT" Then
+                                messagesProperties2WKMain_Joinc = messagesProperties2WKMain_Joinc & "typeMismatch." & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "JoinCFormList[" & aa & "].■{item_name}■=『■{ItmJpnName}■』は数字で入力してください", hairetu_qq) & vbCrLf
+                            ElseIf Trim(UCase(Left(Cells(j, cont属性列), 4))) = "DATE" Then
+                                messagesProperties2WKMain_Joinc = messagesProperties2WKMain_Joinc & "typeMismatch." & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "JoinCFormList[" & aa & "].■{item_name}■=『■{ItmJpnName}■』は日付形式（yyyy/MM/dd）で入力してください", hairetu_qq) & vbCrLf
                             End If
 
                         Next
@@ -556,28 +556,28 @@ Public Class form作成
 
             ' The search-form part runs only for rows with a search type in column 15, including
             ' the timestamp rows skipped above.
-            If Cells(j, 15) <> "" Then
+            If Cells(j, cont検索項目一致条件) <> "" Then
 
-                If Cells(j, 9) = "" Or (Cells(j, 9) <> "" And Cells(j, 10) = "検索・入力Ajax") Then
-                    If Trim(UCase(Left(Cells(j, 7), 6))) = "BIGINT" Then
+                If Cells(j, contコード値指定列) = "" Or (Cells(j, contコード値指定列) <> "" And Cells(j, cont項目チェック内容列) = "検索・入力Ajax") Then
+                    If Trim(UCase(Left(Cells(j, cont属性列), 6))) = "BIGINT" Then
                         ' A FromTo search splits the item into ...From and ...To fields, each with
                         ' its own message key.
-                        If Cells(j, 15) = "FromTo" Then
-                            messagesProperties2WKSrch = messagesProperties2WKSrch & "typeMismatch." & 文字列変換(キャメル変換(Cells(1, 3), False) & "SrchForm.■{item_name}■From=『■{ItmJpnName}■From』は数字で入力してください", hairetu_qq) & vbCrLf
-                            messagesProperties2WKSrch = messagesProperties2WKSrch & "typeMismatch." & 文字列変換(キャメル変換(Cells(1, 3), False) & "SrchForm.■{item_name}■To=『■{ItmJpnName}■To』は数字で入力してください", hairetu_qq) & vbCrLf
+                        If Cells(j, cont検索項目一致条件) = "FromTo" Then
+                            messagesProperties2WKSrch = messagesProperties2WKSrch & "typeMismatch." & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "SrchForm.■{item_name}■From=『■{ItmJpnName}■From』は数字で入力してください", hairetu_qq) & vbCrLf
+                            messagesProperties2WKSrch = messagesProperties2WKSrch & "typeMismatch." & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "SrchForm.■{item_name}■To=『■{ItmJpnName}■To』は数字で入力してください", hairetu_qq) & vbCrLf
                         Else
                             '旧ソースではLong型を超える値で、検索すると（２，３ページ目）エラーになっていたため、
                             '              Int型からLong型に変更した
-                            messagesProperties2WKSrch = messagesProperties2WKSrch & "typeMismatch." & 文字列変換(キャメル変換(Cells(1, 3), False) & "SrchForm.■{item_name}■=『■{ItmJpnName}■』は数字で入力してください", hairetu_qq) & vbCrLf
+                            messagesProperties2WKSrch = messagesProperties2WKSrch & "typeMismatch." & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "SrchForm.■{item_name}■=『■{ItmJpnName}■』は数字で入力してください", hairetu_qq) & vbCrLf
                         End If
-                    ElseIf Trim(UCase(Left(Cells(j, 7), 4))) <> "DATE" Then
+                    ElseIf Trim(UCase(Left(Cells(j, cont属性列), 4))) <> "DATE" Then
                         keta = 属性の桁数算出(j)
                         groupOrder1sSrchWK = 先頭以外に改行付加(groupOrder1sSrchWK) & vbTab & "@Size(min = 0, max = " & keta & ", groups={GroupOrder1.class})"
                     End If
                 End If
 
-                If Cells(j, 9) <> "" Then
-                    jpNameWK = Split(Cells(j, 9), ".")
+                If Cells(j, contコード値指定列) <> "" Then
+                    jpNameWK = Split(Cells(j, contコード値指定列), ".")
                     If UBound(jpNameWK) = 3 Then
                         validationSrchWK = True
                     ElseIf UBound(jpNameWK) = 1 Then
@@ -585,18 +585,18 @@ Public Class form作成
 
                         ' Search checkbox items are kept out of the isCheckEle block. They get
                         ' their own template below, carrying the element code.
-                        If Left(Cells(j, 10), Len("検索チェックボックス")) <> "検索チェックボックス" Then
+                        If Left(Cells(j, cont項目チェック内容列), Len("検索チェックボックス")) <> "検索チェックボックス" Then
                             isCheckEleWK = New Scripting.Dictionary
-                            isCheckEleWK.Add("■{ItmJpnName}■", Trim(Cells(j, 3)))
-                            isCheckEleWK.Add("■{Item_name}■", キャメル変換(Cells(j, 4), True))
-                            isCheckEleWK.Add("■{item_name}■", キャメル変換(Cells(j, 4), False))
+                            isCheckEleWK.Add("■{ItmJpnName}■", Trim(Cells(j, cont項目名日本語列)))
+                            isCheckEleWK.Add("■{Item_name}■", キャメル変換(Cells(j, cont項目名ID列), True))
+                            isCheckEleWK.Add("■{item_name}■", キャメル変換(Cells(j, cont項目名ID列), False))
                             isCheckEleWK.Add("■{ELEMENTS_CODE}■", jpNameWK(1))
-                            isCheckElesSrch_qqWK.Add(キャメル変換(Cells(j, 4), False), isCheckEleWK)
+                            isCheckElesSrch_qqWK.Add(キャメル変換(Cells(j, cont項目名ID列), False), isCheckEleWK)
                         End If
 
                     End If
                 Else
-                    If Trim(UCase(Left(Cells(j, 7), 4))) <> "DATE" And Trim(Left(UCase(Cells(j, 7)), 6)) <> "BIGINT" Then
+                    If Trim(UCase(Left(Cells(j, cont属性列), 4))) <> "DATE" And Trim(Left(UCase(Cells(j, cont属性列)), 6)) <> "BIGINT" Then
                         チェック関数 = チェック関数設定(j, importValidationsSrch_qqWK)
                         groupOrder2sSrchWK = 先頭以外に改行付加(groupOrder2sSrchWK) & チェック関数
 
@@ -614,20 +614,20 @@ Public Class form作成
 
                 ' DATE is tested before the DB-element flag, so a DATE item always uses a date
                 ' template in the search form.
-                If Trim(UCase(Left(Cells(j, 7), 4))) = "DATE" Then
-                    If Cells(j, 15) = "FromTo" Then
+                If Trim(UCase(Left(Cells(j, cont属性列), 4))) = "DATE" Then
+                    If Cells(j, cont検索項目一致条件) = "FromTo" Then
                         A03_02_EntityItmsWK = 先頭以外に改行付加(A03_02_EntityItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "03_02_01_EntityItmDateFromTo部品.txt", hairetu_qq) & vbCrLf
-                        messagesProperties2WKSrch = messagesProperties2WKSrch & "typeMismatch." & 文字列変換(キャメル変換(Cells(1, 3), False) & "SrchForm.■{item_name}■From=『■{ItmJpnName}■From』は日付形式（yyyy/MM/dd）で入力してください", hairetu_qq) & vbCrLf
-                        messagesProperties2WKSrch = messagesProperties2WKSrch & "typeMismatch." & 文字列変換(キャメル変換(Cells(1, 3), False) & "SrchForm.■{item_name}■To=『■{ItmJpnName}■To』は日付形式（yyyy/MM/dd）で入力してください", hairetu_qq) & vbCrLf
+                        messagesProperties2WKSrch = messagesProperties2WKSrch & "typeMismatch." & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "SrchForm.■{item_name}■From=『■{ItmJpnName}■From』は日付形式（yyyy/MM/dd）で入力してください", hairetu_qq) & vbCrLf
+                        messagesProperties2WKSrch = messagesProperties2WKSrch & "typeMismatch." & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "SrchForm.■{item_name}■To=『■{ItmJpnName}■To』は日付形式（yyyy/MM/dd）で入力してください", hairetu_qq) & vbCrLf
                     Else
 
                         A03_02_EntityItmsWK = 先頭以外に改行付加(A03_02_EntityItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "03_02_04_EntityItmDate部品.txt", hairetu_qq) & vbCrLf
-                        messagesProperties2WKSrch = messagesProperties2WKSrch & "typeMismatch." & 文字列変換(キャメル変換(Cells(1, 3), False) & "SrchForm.■{item_name}■=『■{ItmJpnName}■』は日付形式（yyyy/MM/dd）で入力してください", hairetu_qq) & vbCrLf
+                        messagesProperties2WKSrch = messagesProperties2WKSrch & "typeMismatch." & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "SrchForm.■{item_name}■=『■{ItmJpnName}■』は日付形式（yyyy/MM/dd）で入力してください", hairetu_qq) & vbCrLf
 
                     End If
 
                 ElseIf validationSrchWK = True Then
-                    If Trim(Left(UCase(Cells(j, 7)), 6)) = "BIGINT" Then
+                    If Trim(Left(UCase(Cells(j, cont属性列)), 6)) = "BIGINT" Then
                         A03_02_EntityItmsWK = 先頭以外に改行付加(A03_02_EntityItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "03_01_06_EntityItmForElementLong部品.txt", hairetu_qq) & vbCrLf
 
                     Else
@@ -635,24 +635,24 @@ Public Class form作成
 
                     End If
                 Else
-                    If Cells(j, 15) = "FromTo" Then
-                        If Trim(UCase(Left(Cells(j, 7), 6))) = "BIGINT" Then
+                    If Cells(j, cont検索項目一致条件) = "FromTo" Then
+                        If Trim(UCase(Left(Cells(j, cont属性列), 6))) = "BIGINT" Then
                             A03_02_EntityItmsWK = 先頭以外に改行付加(A03_02_EntityItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "03_02_03_EntityItmNumFromTo部品.txt", hairetu_qq) & vbCrLf
                         Else
                             A03_02_EntityItmsWK = 先頭以外に改行付加(A03_02_EntityItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "03_02_02_EntityItmStrFromTo部品.txt", hairetu_qq) & vbCrLf
                         End If
 
                     Else
-                        If Left(Cells(j, 10), Len("検索チェックボックス")) = "検索チェックボックス" Then
+                        If Left(Cells(j, cont項目チェック内容列), Len("検索チェックボックス")) = "検索チェックボックス" Then
                             hairetu_qq(10, 1) = "■{ELEMENTS_CODE}■"
-                            If Cells(j, 9) <> "" AndAlso UBound(jpNameWK) = 1 Then
+                            If Cells(j, contコード値指定列) <> "" AndAlso UBound(jpNameWK) = 1 Then
                                 hairetu_qq(10, 2) = jpNameWK(1)
                             Else
                                 hairetu_qq(10, 2) = ""
                             End If
                             A03_02_EntityItmsWK = 先頭以外に改行付加(A03_02_EntityItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "03_01_04_EntityItm検索チェックボックス部品.txt", hairetu_qq) & vbCrLf
                         Else
-                            If Trim(Left(UCase(Cells(j, 7)), 6)) = "BIGINT" Then
+                            If Trim(Left(UCase(Cells(j, cont属性列)), 6)) = "BIGINT" Then
                                 A03_02_EntityItmsWK = 先頭以外に改行付加(A03_02_EntityItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "03_01_05_EntityItmLong部品.txt", hairetu_qq) & vbCrLf
                             Else
                                 A03_02_EntityItmsWK = 先頭以外に改行付加(A03_02_EntityItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "03_01_02_EntityItm部品.txt", hairetu_qq) & vbCrLf
@@ -662,11 +662,11 @@ Public Class form作成
                     End If
                 End If
 
-                If Cells(j, 15) = "FromTo" Then
-                    messagesProperties1WKSrch = messagesProperties1WKSrch & 文字列変換(キャメル変換(Cells(1, 3), False) & "SrchForm.■{item_name}■From=『■{ItmJpnName}■From』", hairetu_qq) & vbCrLf
-                    messagesProperties1WKSrch = messagesProperties1WKSrch & 文字列変換(キャメル変換(Cells(1, 3), False) & "SrchForm.■{item_name}■To=『■{ItmJpnName}■To』", hairetu_qq) & vbCrLf
+                If Cells(j, cont検索項目一致条件) = "FromTo" Then
+                    messagesProperties1WKSrch = messagesProperties1WKSrch & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "SrchForm.■{item_name}■From=『■{ItmJpnName}■From』", hairetu_qq) & vbCrLf
+                    messagesProperties1WKSrch = messagesProperties1WKSrch & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "SrchForm.■{item_name}■To=『■{ItmJpnName}■To』", hairetu_qq) & vbCrLf
                 Else
-                    messagesProperties1WKSrch = messagesProperties1WKSrch & 文字列変換(キャメル変換(Cells(1, 3), False) & "SrchForm.■{item_name}■=『■{ItmJpnName}■』", hairetu_qq) & vbCrLf
+                    messagesProperties1WKSrch = messagesProperties1WKSrch & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "SrchForm.■{item_name}■=『■{ItmJpnName}■』", hairetu_qq) & vbCrLf
                 End If
 
             End If
@@ -804,64 +804,64 @@ Public Class form作成
 
         ' The exact 'シーケンス(テーブル内SEQ数字)' test must stay before the five-character 'シーケンス' prefix
         ' test below, or this kind would get CheckHalfLetterDigitBig instead.
-        If Cells(i, 10) = "シーケンス(テーブル内SEQ数字)" Then
+        If Cells(i, cont項目チェック内容列) = "シーケンス(テーブル内SEQ数字)" Then
             j_WK = "CheckHalfDigit"
             j_WK2 = "先頭最後半角空白チェック"
 
-        ElseIf Left(Cells(i, 10), 5) = "シーケンス" Or Cells(i, 10) = "半角英数字大文字のみ" Then
+        ElseIf Left(Cells(i, cont項目チェック内容列), 5) = "シーケンス" Or Cells(i, cont項目チェック内容列) = "半角英数字大文字のみ" Then
             j_WK = "CheckHalfLetterDigitBig"
             j_WK2 = "先頭最後半角空白チェック"
-        ElseIf Cells(i, 10) = "自動作成パスワード" Or Cells(i, 10) = "半角英数字" Then
+        ElseIf Cells(i, cont項目チェック内容列) = "自動作成パスワード" Or Cells(i, cont項目チェック内容列) = "半角英数字" Then
             j_WK = "CheckHalfLetterDigit"
             j_WK2 = "先頭最後半角空白チェック"
-        ElseIf Cells(i, 10) = "半角" Or Cells(i, 10) = "画像" Or Cells(i, 10) = "ファイル" Then
+        ElseIf Cells(i, cont項目チェック内容列) = "半角" Or Cells(i, cont項目チェック内容列) = "画像" Or Cells(i, cont項目チェック内容列) = "ファイル" Then
             j_WK = "CheckHalf"
-        ElseIf Cells(i, 10) = "半角英数字記号" Then
+        ElseIf Cells(i, cont項目チェック内容列) = "半角英数字記号" Then
             j_WK = "CheckHalfLetterDigitKigou"
             j_WK2 = "先頭最後半角空白チェック"
 
-        ElseIf Cells(i, 10) = "半角英字" Then
+        ElseIf Cells(i, cont項目チェック内容列) = "半角英字" Then
             j_WK = "CheckHalfLetter"
             j_WK2 = "先頭最後半角空白チェック"
 
-        ElseIf Cells(i, 10) = "半角英数字小文字のみ" Then
+        ElseIf Cells(i, cont項目チェック内容列) = "半角英数字小文字のみ" Then
             j_WK = "CheckHalfLetterDigitSmall"
             j_WK2 = "先頭最後半角空白チェック"
 
-        ElseIf Cells(i, 10) = "半角英字大文字のみ" Then
+        ElseIf Cells(i, cont項目チェック内容列) = "半角英字大文字のみ" Then
             j_WK = "CheckHalfLetterBig"
             j_WK2 = "先頭最後半角空白チェック"
 
-        ElseIf Cells(i, 10) = "半角英字小文字のみ" Then
+        ElseIf Cells(i, cont項目チェック内容列) = "半角英字小文字のみ" Then
             j_WK = "CheckHalfLetterSmall"
             j_WK2 = "先頭最後半角空白チェック"
 
-        ElseIf Cells(i, 10) = "半角カタカナ数字" Then
+        ElseIf Cells(i, cont項目チェック内容列) = "半角カタカナ数字" Then
             j_WK = "CheckHalfKanaDigit"
             j_WK2 = "先頭最後半角空白チェック"
 
-        ElseIf Cells(i, 10) = "半角数字" Then
+        ElseIf Cells(i, cont項目チェック内容列) = "半角数字" Then
             j_WK = "CheckHalfDigit"
             j_WK2 = "先頭最後半角空白チェック"
-        ElseIf Cells(i, 10) = "半角カタカナ" Then
+        ElseIf Cells(i, cont項目チェック内容列) = "半角カタカナ" Then
             j_WK = "CheckHalfKana"
             j_WK2 = "先頭最後半角空白チェック"
 
-        ElseIf Cells(i, 10) = "全角" Then
+        ElseIf Cells(i, cont項目チェック内容列) = "全角" Then
             j_WK = "CheckFull"
             j_WK2 = "先頭最後全角空白チェック"
-        ElseIf Cells(i, 10) = "全角カタカナ" Then
+        ElseIf Cells(i, cont項目チェック内容列) = "全角カタカナ" Then
             j_WK = "CheckFullKana"
             j_WK2 = "先頭最後全角空白チェック"
-        ElseIf Cells(i, 10) = "全角ひらがな" Then
+        ElseIf Cells(i, cont項目チェック内容列) = "全角ひらがな" Then
             j_WK = "CheckFullHira"
             j_WK2 = "先頭最後全角空白チェック"
 
-        ElseIf Cells(i, 10) = "メールアドレスの書式" Then
+        ElseIf Cells(i, cont項目チェック内容列) = "メールアドレスの書式" Then
             j_WK = "CheckEmail"
-        ElseIf Cells(i, 10) = "郵便番号（nnn-nnnn）" Then
+        ElseIf Cells(i, cont項目チェック内容列) = "郵便番号（nnn-nnnn）" Then
             j_WK = "CheckPost"
-        ElseIf Cells(i, 10) = "電話番号（半角数値とハイホン）" Then
+        ElseIf Cells(i, cont項目チェック内容列) = "電話番号（半角数値とハイホン）" Then
             j_WK = "CheckTel"
 
         End If

@@ -11,8 +11,8 @@ Public Class mail作成
         ''---- 通常処理 ----
         Dim INIT_DATA_2
 
-        fileName = キャメル変換(Cells(1, 3), False)
-        TEMPLATES_maintbl(1, 1) = "■{TITLE}■" : TEMPLATES_maintbl(1, 2) = Trim(UCase(Cells(2, 3)))
+        fileName = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
+        TEMPLATES_maintbl(1, 1) = "■{TITLE}■" : TEMPLATES_maintbl(1, 2) = Trim(UCase(Cells(cont当テーブル名行, cont当テーブル名列)))
         Call 項目関連作成ForMail(DETAILS, DETAILS_ForParent)
 
         TEMPLATES_maintbl(2, 1) = "■{DETAILS}■" : TEMPLATES_maintbl(2, 2) = DETAILS
@@ -39,9 +39,9 @@ Public Class mail作成
 
         子へ追加項目げと親へ追加項目げ = False
         ' The map is keyed by the lowercased table name from C1.
-        If Join子テーブル達マップ.Exists(LCase(Cells(1, 3))) Then
+        If Join子テーブル達マップ.Exists(LCase(Cells(cont当テーブルID行, cont当テーブルID列))) Then
             子へ追加項目げと親へ追加項目げ = True
-            Join親PK = Split(CType(Join子テーブル達マップ(LCase(Cells(1, 3))), Scripting.Dictionary)("子テーブル主キー"), ",")
+            Join親PK = Split(CType(Join子テーブル達マップ(LCase(Cells(cont当テーブルID行, cont当テーブルID列))), Scripting.Dictionary)("子テーブル主キー"), ",")
         End If
 
         ' Both start empty so that an empty DETAILS_ForParent means "no child variant".
@@ -49,20 +49,20 @@ Public Class mail作成
 
         i = 10
         ' Columns start at row 10 and the first blank column name in column 4 ends the list.
-        Do While Cells(i, 4) <> ""
+        Do While Cells(i, cont項目名ID列) <> ""
             ' Cleared every row so that ITEM_NAME_NAME set for a coded column does not carry over
             ' into the next plain column.
             ReDim TEMPLATES_detailstbl(100, 2) '引数初期化
-            TEMPLATES_detailstbl(1, 1) = "■{ITEM_NAME}■" : TEMPLATES_detailstbl(1, 2) = キャメル変換(Cells(i, 4), False)
-            TEMPLATES_detailstbl(2, 1) = "■{ITEM_NAME_KANJI}■" : TEMPLATES_detailstbl(2, 2) = Trim(Cells(i, 3))
+            TEMPLATES_detailstbl(1, 1) = "■{ITEM_NAME}■" : TEMPLATES_detailstbl(1, 2) = キャメル変換(Cells(i, cont項目名ID列), False)
+            TEMPLATES_detailstbl(2, 1) = "■{ITEM_NAME_KANJI}■" : TEMPLATES_detailstbl(2, 2) = Trim(Cells(i, cont項目名日本語列))
 
             ' Registration and update timestamp columns get no line in either output.
-            If Cells(i, 3) = "登録日時" Or Cells(i, 3) = "更新日時" Then
+            If Cells(i, cont項目名日本語列) = "登録日時" Or Cells(i, cont項目名日本語列) = "更新日時" Then
             Else
                 ' A value in column 9 marks a coded column, which uses the classification template
                 ' with an extra name field.
-                If Cells(i, 9) <> "" Then
-                    TEMPLATES_detailstbl(3, 1) = "■{ITEM_NAME_NAME}■" : TEMPLATES_detailstbl(3, 2) = キャメル変換(Cells(i, 4), False) & "Name"
+                If Cells(i, contコード値指定列) <> "" Then
+                    TEMPLATES_detailstbl(3, 1) = "■{ITEM_NAME_NAME}■" : TEMPLATES_detailstbl(3, 2) = キャメル変換(Cells(i, cont項目名ID列), False) & "Name"
 
                     '---- 通常処理 ---
                     DETAILSWK = 先頭以外に改行付加(DETAILSWK) & hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_大中小分類.txt",
@@ -72,7 +72,7 @@ Public Class mail作成
                         For i3 = 0 To UBound(Join親PK)
                             ' Split entries are compared as they stand, with no trim or case
                             ' change, so each must equal the lowercased column name exactly.
-                            If LCase(Cells(i, 4)) = Join親PK(i3) Then 親への項目有け = True : Exit For
+                            If LCase(Cells(i, cont項目名ID列)) = Join親PK(i3) Then 親への項目有け = True : Exit For
                         Next i3
                         If 親への項目有け = False Then
                             DETAILS_ForParentWK = 先頭以外に改行付加(DETAILS_ForParentWK) & hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_大中小分類.txt",
@@ -86,7 +86,7 @@ Public Class mail作成
                     If 子へ追加項目げと親へ追加項目げ = True Then
                         親への項目有け = False
                         For i3 = 0 To UBound(Join親PK)
-                            If LCase(Cells(i, 4)) = Join親PK(i3) Then 親への項目有け = True : Exit For
+                            If LCase(Cells(i, cont項目名ID列)) = Join親PK(i3) Then 親への項目有け = True : Exit For
                         Next i3
                         If 親への項目有け = False Then
                             DETAILS_ForParentWK = 先頭以外に改行付加(DETAILS_ForParentWK) & hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_通常項目.txt",

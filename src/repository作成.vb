@@ -5,7 +5,7 @@ Public Class repository作成
     ''' <summary>
     ''' Writes repository\&lt;Prg&gt;Repository.java for the table on the active sheet: the entity's ID
     ''' type, findByPrimaryKey and findAllByOrderBy over the keys in the order of their number in
-    ''' column 5, collected as service__.vb collects them, so both pass the keys in the same order.
+    ''' column 5, collected as service作成.vb collects them, so both pass the keys in the same order.
     ''' </summary>
     Public Sub TblRepository作成()
 
@@ -15,28 +15,28 @@ Public Class repository作成
         Dim i, j
 
         i = 10 ' フォームの項目は、第 10行目から！
-        While Cells(i, 4) <> ""
-            If Trim(Cells(i, 5)) <> "" Then pkCounts = pkCounts + 1
+        While Cells(i, cont項目名ID列) <> ""
+            If Trim(Cells(i, contPK列)) <> "" Then pkCounts = pkCounts + 1
             i = i + 1
         End While
 
         If pkCounts = 0 Then
-            MsgAndFile(Cells(1, 3) & "：主キー（5列目）がないため、Repositoryを作成しません。", sw, MessageBoxIcon.Error)
+            MsgAndFile(Cells(cont当テーブルID行, cont当テーブルID列) & "：主キー（5列目）がないため、Repositoryを作成しません。", sw, MessageBoxIcon.Error)
             Exit Sub
         End If
 
         For j = 1 To pkCounts
             i = 10
-            While Cells(i, 4) <> ""
-                If Trim(Cells(i, 5)) = Trim(Str(j)) Then
+            While Cells(i, cont項目名ID列) <> ""
+                If Trim(Cells(i, contPK列)) = Trim(Str(j)) Then
                     wk(1, 1) = "■{item_name}■"
-                    wk(1, 2) = キャメル変換(Cells(i, 4), False)
+                    wk(1, 2) = キャメル変換(Cells(i, cont項目名ID列), False)
                     wk(2, 1) = "■{DataType}■"
                     wk(2, 2) = upload作成.Java型(i)
                     PkParams = IIf(PkParams = "", "", PkParams & ", ") & hinagataグループ名指定のhinagata変換(hinagataRepository, "01_01_PkParam部品.txt", wk)
                     PkWheres = IIf(PkWheres = "", "", PkWheres & " AND ") & hinagataグループ名指定のhinagata変換(hinagataRepository, "01_02_PkWhere部品.txt", wk)
-                    ' The same name tail as service__.vb builds for ■{findAllByOrderBy}■.
-                    findAllByOrderBy = findAllByOrderBy & キャメル変換(Cells(i, 4), True) & "Asc"
+                    ' The same name tail as service作成.vb builds for ■{findAllByOrderBy}■.
+                    findAllByOrderBy = findAllByOrderBy & キャメル変換(Cells(i, cont項目名ID列), True) & "Asc"
                     PK_zokusei = wk(2, 2)
                 End If
                 i = i + 1
@@ -45,10 +45,10 @@ Public Class repository作成
 
         wk = New Object(100, 2) {}
         wk(1, 1) = "■{Prg_name}■"
-        wk(1, 2) = キャメル変換(Cells(1, 3), True)
+        wk(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
         wk(2, 1) = "■{TITLE}■"
-        wk(2, 2) = Trim(UCase(Cells(2, 3)))
-        ' With more than one key the entity has @IdClass(<Prg>PK.class) (entity__.vb), its ID type.
+        wk(2, 2) = Trim(UCase(Cells(cont当テーブル名行, cont当テーブル名列)))
+        ' With more than one key the entity has @IdClass(<Prg>PK.class) (entity作成.vb), its ID type.
         wk(3, 1) = "■{PK_zokusei}■"
         wk(3, 2) = IIf(pkCounts > 1, wk(1, 2) & "PK", PK_zokusei)
         wk(4, 1) = "■{import_PK}■"

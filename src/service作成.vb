@@ -27,16 +27,16 @@ Public Class service作成
 
         wk = New Object(100, 2) {}
         wk(1, 1) = "■{prg_name}■"
-        wk(1, 2) = キャメル変換(Cells(1, 3), False)
+        wk(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
 
         wk(2, 1) = "■{Prg_name}■"
-        wk(2, 2) = キャメル変換(Cells(1, 3), True)
+        wk(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
 
         wk(3, 1) = "■{TITLE}■"
-        wk(3, 2) = Trim(UCase(Cells(2, 3))) ' 制御テーブル.フォーム日本語名列
+        wk(3, 2) = Trim(UCase(Cells(cont当テーブル名行, cont当テーブル名列))) ' 制御テーブル.フォーム日本語名列
 
         wk(4, 1) = "■{tblRyakusho}■"
-        wk(4, 2) = Trim(LCase(Cells(1, 5)))
+        wk(4, 2) = Trim(LCase(Cells(cont当テーブル略名行, cont当テーブル略名列)))
 
 
         wk(5, 1) = "■{URL_SUFFIX}■"
@@ -123,11 +123,11 @@ Public Class service作成
 
 
         ' Join map keys are lowercase table names, so the lookup lowercases column 3.
-        If Join親テーブル達マップ.Exists(LCase(Cells(1, 3))) Then
+        If Join親テーブル達マップ.Exists(LCase(Cells(cont当テーブルID行, cont当テーブルID列))) Then
             Dim p_Tbl達 As Scripting.Dictionary
             p_Tbl達 = Nothing
 
-            p_Tbl達 = Join親テーブル達マップ(LCase(Cells(1, 3)))
+            p_Tbl達 = Join親テーブル達マップ(LCase(Cells(cont当テーブルID行, cont当テーブルID列)))
 
             wk(37, 1) = "■{Child_Prg_name}■"
             wk(37, 2) = キャメル変換(p_Tbl達("子テーブル"), True)
@@ -248,7 +248,7 @@ Public Class service作成
         Dim p_Tbl達 As Scripting.Dictionary
         p_Tbl達 = Nothing
 
-        p_Tbl達 = Join親テーブル達マップ(LCase(Cells(1, 3)))
+        p_Tbl達 = Join親テーブル達マップ(LCase(Cells(cont当テーブルID行, cont当テーブルID列)))
 
         Dim 子テーブルALL項目
         Dim 子テーブルALLコード値指定
@@ -456,10 +456,10 @@ Public Class service作成
         ' Form rows start at row 10, and the scan stops at the first row whose column 4 is empty,
         ' so a blank name row hides every row after it.
         i = 10 ' フォームの項目は、第 10行目から！
-        While Cells(i, 4) <> ""
+        While Cells(i, cont項目名ID列) <> ""
 
             ' Any non-blank column 5 marks a primary key and is counted here.
-            If Trim(Cells(i, 5)) <> "" Then
+            If Trim(Cells(i, contPK列)) <> "" Then
                 pkCounts = pkCounts + 1
             End If
 
@@ -477,31 +477,31 @@ Public Class service作成
             wk = New Object(100, 2) {}
 
             i = 10 ' フォームの項目は、第 10行目から！
-            While Cells(i, 4) <> ""
+            While Cells(i, cont項目名ID列) <> ""
 
                 ' Str puts a leading space before a positive number, so both sides are trimmed
                 ' before comparing. The text must still match exactly, so "01" does not match key
                 ' 1.
-                If Trim(Cells(i, 5)) = Trim(Str(j)) Then
+                If Trim(Cells(i, contPK列)) = Trim(Str(j)) Then
 
 
                     wk(1, 1) = "■{prg_name}■"
-                    wk(1, 2) = キャメル変換(Cells(1, 3), False) ' 制御テーブル.テーブル日本語名列
+                    wk(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) ' 制御テーブル.テーブル日本語名列
 
 
                     wk(2, 1) = "■{item_name}■"
-                    wk(2, 2) = キャメル変換(Cells(i, 4), False)
+                    wk(2, 2) = キャメル変換(Cells(i, cont項目名ID列), False)
 
 
                     wk(3, 1) = "■{Item_name}■"
-                    wk(3, 2) = キャメル変換(Cells(i, 4), True)
+                    wk(3, 2) = キャメル変換(Cells(i, cont項目名ID列), True)
 
-                    If Trim(Left(UCase(Cells(i, 7)), 6)) = "BIGINT" Then
+                    If Trim(Left(UCase(Cells(i, cont属性列)), 6)) = "BIGINT" Then
 
                         wk(4, 1) = "■{DataType}■"
                         wk(4, 2) = "Long"
 
-                    ElseIf Trim(UCase(Left(Cells(i, 7), 4))) = "DATE" Then
+                    ElseIf Trim(UCase(Left(Cells(i, cont属性列), 4))) = "DATE" Then
 
                         wk(4, 1) = "■{DataType}■"
                         wk(4, 2) = "Date"
@@ -514,7 +514,7 @@ Public Class service作成
                     '■{ItmJpnName}■　項目日本語名
 
                     wk(5, 1) = "■{ItmJpnName}■"
-                    wk(5, 2) = Trim(Cells(i, 3))
+                    wk(5, 2) = Trim(Cells(i, cont項目名日本語列))
 
                     A02_01_ParamPkeysWK = A02_01_ParamPkeysWK & hinagataグループ名指定のhinagata変換(hinagataService, "01_01_ParamPkey部品.txt", wk)
 
@@ -522,7 +522,7 @@ Public Class service作成
 
                     ' Every key adds its Pascal name plus "Asc" with no separator, in key-number
                     ' order. For example, two keys give <Key1>Asc<Key2>Asc.
-                    findAllByOrderByWK = findAllByOrderByWK & キャメル変換(Cells(i, 4), True) & "Asc"
+                    findAllByOrderByWK = findAllByOrderByWK & キャメル変換(Cells(i, cont項目名ID列), True) & "Asc"
 
                     logForkeyItmArgsWK = logForkeyItmArgsWK & 文字列変換(" ■{item_name}■:{},", wk)
                     getKeyItmArgsWK = getKeyItmArgsWK & 文字列変換(" ■{prg_name}■.get■{Item_name}■(),", wk)
@@ -552,37 +552,37 @@ Public Class service作成
 
         ' 2019-07-31 Add Photo
         i = 10 ' フォームの項目は、第 10行目から！
-        While Cells(i, 4) <> ""
+        While Cells(i, cont項目名ID列) <> ""
 
             ' A fresh array per row keeps the sequence values in rows 10 to 13, filled only for
             ' the sequence row, out of the templates for later rows.
             wk = New Object(100, 2) {}
 
             wk(1, 1) = "■{prg_name}■"
-            wk(1, 2) = キャメル変換(Cells(1, 3), False) ' 制御テーブル.テーブル日本語名列
+            wk(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) ' 制御テーブル.テーブル日本語名列
 
             wk(2, 1) = "■{Prg_name}■"
-            wk(2, 2) = キャメル変換(Cells(1, 3), True)
+            wk(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
 
             wk(3, 1) = "■{URL_SUFFIX}■"
             wk(3, 2) = UCase(Trim(Cells(1, 15)))
 
             wk(4, 1) = "■{Item_name}■"
-            wk(4, 2) = キャメル変換(Cells(i, 4), True)
+            wk(4, 2) = キャメル変換(Cells(i, cont項目名ID列), True)
 
             wk(5, 1) = "■{item_name}■"
-            wk(5, 2) = キャメル変換(Cells(i, 4), False)
+            wk(5, 2) = キャメル変換(Cells(i, cont項目名ID列), False)
 
             wk(6, 1) = "■{KeyItm}■"
-            wk(6, 2) = キャメル変換(Cells(i, 4), True)
+            wk(6, 2) = キャメル変換(Cells(i, cont項目名ID列), True)
 
             wk(7, 1) = "■{keyItm}■"
-            wk(7, 2) = キャメル変換(Cells(i, 4), False)
+            wk(7, 2) = キャメル変換(Cells(i, cont項目名ID列), False)
 
             ' 20 is the key length used when column 7 gives no length in parentheses.
             wk(8, 1) = "■{KeyItmLen}■"
             wk(8, 2) = "20"
-            Item_Type = Trim(UCase(Cells(i, 7)))
+            Item_Type = Trim(UCase(Cells(i, cont属性列)))
             ' InStr greater than 1 means a "(" exists and is not the first character, as in
             ' VARCHAR(10).
             If InStr(Item_Type, "(") > 1 Then
@@ -590,17 +590,17 @@ Public Class service作成
             End If
 
             wk(9, 1) = "■{ItmJpnName}■"
-            wk(9, 2) = Trim(Cells(i, 3))
+            wk(9, 2) = Trim(Cells(i, cont項目名日本語列))
 
 
             ' Only the first row whose column 10 starts with "シーケンス" builds the sequence-length
             ' and getDbSeq parts. Once A02_03_PKeySeqLenWK is set, later sequence rows skip this
             ' block.
-            If Cells(i, 10) <> "" And A02_03_PKeySeqLenWK = "" And Left(Cells(i, 10), 5) = "シーケンス" Then
+            If Cells(i, cont項目チェック内容列) <> "" And A02_03_PKeySeqLenWK = "" And Left(Cells(i, cont項目チェック内容列), 5) = "シーケンス" Then
 
                 ' ■{02_03_PKeySeqLen}■
 
-                If Trim(Cells(i, 5)) <> "" Then
+                If Trim(Cells(i, contPK列)) <> "" Then
 
                     ' A sequence-numbered primary key turns off the generated duplicate-key check
                     ' further down.
@@ -618,7 +618,7 @@ Public Class service作成
 
                 ' If column 10 matches none of these six texts, the four placeholder names are set
                 ' but their values stay empty. CInt needs wk(8, 2) to be numeric.
-                If Cells(i, 10) = "シーケンス(A+yymmdd+数字)" Then
+                If Cells(i, cont項目チェック内容列) = "シーケンス(A+yymmdd+数字)" Then
                     wk(10, 2) = "6"
                     wk(11, 2) = "7"
                     wk(12, 2) = "あり"
@@ -628,33 +628,33 @@ Public Class service作成
                     ' is present.
                     wk(13, 2) = CInt(wk(8, 2)) - 7
 
-                ElseIf Cells(i, 10) = "シーケンス(A+yyyymmdd+数字)" Then
+                ElseIf Cells(i, cont項目チェック内容列) = "シーケンス(A+yyyymmdd+数字)" Then
                     wk(10, 2) = "8"
                     wk(11, 2) = "9"
                     wk(12, 2) = "あり"
                     wk(13, 2) = CInt(wk(8, 2)) - 9
 
 
-                ElseIf Cells(i, 10) = "シーケンス(yyyymmdd+数字)" Then
+                ElseIf Cells(i, cont項目チェック内容列) = "シーケンス(yyyymmdd+数字)" Then
                     wk(10, 2) = "8"
                     wk(11, 2) = "8"
                     wk(12, 2) = "なし"
                     wk(13, 2) = CInt(wk(8, 2)) - 8
 
 
-                ElseIf Cells(i, 10) = "シーケンス(yymmdd+数字)" Then
+                ElseIf Cells(i, cont項目チェック内容列) = "シーケンス(yymmdd+数字)" Then
                     wk(10, 2) = "6"
                     wk(11, 2) = "6"
                     wk(12, 2) = "なし"
                     wk(13, 2) = CInt(wk(8, 2)) - 6
 
-                ElseIf Cells(i, 10) = "シーケンス(A+数字)" Then
+                ElseIf Cells(i, cont項目チェック内容列) = "シーケンス(A+数字)" Then
                     wk(10, 2) = "0"
                     wk(11, 2) = "1"
                     wk(12, 2) = "あり"
                     wk(13, 2) = CInt(wk(8, 2)) - 1
 
-                ElseIf Cells(i, 10) = "シーケンス(テーブル内SEQ数字)" Then
+                ElseIf Cells(i, cont項目チェック内容列) = "シーケンス(テーブル内SEQ数字)" Then
                     wk(10, 2) = "0"
                     wk(11, 2) = "0"
                     wk(12, 2) = "なし"
@@ -664,7 +664,7 @@ Public Class service作成
 
                 ' The table-internal sequence uses the Long variants of the getDbSeq parts; every
                 ' other form uses the prefix and date variants.
-                If Cells(i, 10) = "シーケンス(テーブル内SEQ数字)" Then
+                If Cells(i, cont項目チェック内容列) = "シーケンス(テーブル内SEQ数字)" Then
                     A02_04_01_getDbSeq01WK = hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_04_03_getDbSeq01Long部品.txt", wk)
                     A02_04_02_getDbSeq02WK = hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_04_04_getDbSeq02Long部品.txt", wk)
 
@@ -681,10 +681,10 @@ Public Class service作成
 
             ' Only the prefix is tested, so DATETIME or any type beginning with DATE also maps to
             ' Date. Unknown types fall back to String.
-            If Left(Trim(UCase(Cells(i, 7))), 6) = "BIGINT" Then
+            If Left(Trim(UCase(Cells(i, cont属性列))), 6) = "BIGINT" Then
                 ItmKata = "Long"
 
-            ElseIf Left(Trim(UCase(Cells(i, 7))), 4) = "DATE" Then
+            ElseIf Left(Trim(UCase(Cells(i, cont属性列))), 4) = "DATE" Then
                 ItmKata = "Date"
 
             End If
@@ -692,7 +692,7 @@ Public Class service作成
             ' Rows named 登録日時 or 更新日時 in column 3 are never method parameters; the register calls
             ' pass new Date() for them instead. These rows are also left out of every other list
             ' built in the Else branch.
-            If Cells(i, 3) = "登録日時" Or Cells(i, 3) = "更新日時" Then
+            If Cells(i, cont項目名日本語列) = "登録日時" Or Cells(i, cont項目名日本語列) = "更新日時" Then
                 registerItmArgsWK = registerItmArgsWK & 文字列変換(" new Date(),", wk)
                 registerForInsUpdListFormItmArgsWK = registerForInsUpdListFormItmArgsWK & 文字列変換(" new Date(),", wk)
             Else
@@ -705,7 +705,7 @@ Public Class service作成
 
                 ' 2020-09-12 Start
 
-                If Cells(i, 10) <> "" And Len(Cells(i, 10)) >= 5 And Left(Cells(i, 10), 5) = "シーケンス" Then  ' 2020-09-12
+                If Cells(i, cont項目チェック内容列) <> "" And Len(Cells(i, cont項目チェック内容列)) >= 5 And Left(Cells(i, cont項目チェック内容列), 5) = "シーケンス" Then  ' 2020-09-12
 
                     ' Sequence columns pass the bare item name, whose value the service generates.
                     ' All other columns pass the upload bean getter.
@@ -740,7 +740,7 @@ Public Class service作成
                     findByPkForFormItmArgsWK = findByPkForFormItmArgsWK & 文字列変換(" ■{prg_name}■.get■{Item_name}■(),", wk)
 
 
-                ElseIf Left(Cells(i, 10), Len("画像")) = "画像" Or Left(Cells(i, 10), Len("ファイル")) = "ファイル" Then
+                ElseIf Left(Cells(i, cont項目チェック内容列), Len("画像")) = "画像" Or Left(Cells(i, cont項目チェック内容列), Len("ファイル")) = "ファイル" Then
 
                     ' An image or file column adds two extra arguments after its getter and turns
                     ' on the inslist parameter. Its write code is gathered separately and wrapped
@@ -752,13 +752,13 @@ Public Class service作成
                     wk3 = New Object(100, 2) {}
 
                     wk3(1, 1) = "■{prg_name}■"
-                    wk3(1, 2) = キャメル変換(Cells(1, 3), False) ' 制御テーブル.テーブル日本語名列
+                    wk3(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) ' 制御テーブル.テーブル日本語名列
 
                     wk3(2, 1) = "■{Item_name}■"
-                    wk3(2, 2) = キャメル変換(Cells(i, 4), True)
+                    wk3(2, 2) = キャメル変換(Cells(i, cont項目名ID列), True)
 
                     wk3(3, 1) = "■{item_name}■"
-                    wk3(3, 2) = キャメル変換(Cells(i, 4), False)
+                    wk3(3, 2) = キャメル変換(Cells(i, cont項目名ID列), False)
 
                     wk3(4, 1) = "■{pkDir}■"
                     wk3(4, 2) = pkDir
@@ -775,10 +775,10 @@ Public Class service作成
                 ' set parts. A spec that does not split into four dot-separated parts also gets an
                 ' isCheck part. A four-part spec gets its set parts from DBエレメント項目処理 instead. Key
                 ' rows never get set parts.
-                If Trim(Cells(i, 5)) = "" Then  ' 2020-01-22
+                If Trim(Cells(i, contPK列)) = "" Then  ' 2020-01-22
 
-                    If Cells(i, 9) <> "" Then
-                        chk = Split(Cells(i, 9), ".")
+                    If Cells(i, contコード値指定列) <> "" Then
+                        chk = Split(Cells(i, contコード値指定列), ".")
                         If UBound(chk) <> 3 Then
 
 
@@ -803,8 +803,8 @@ Public Class service作成
 
                 A02_08_variablesPutItmsWK = 先頭以外に改行付加(A02_08_variablesPutItmsWK) & hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_08_01_variablesPutItm部品.txt", wk)
 
-                If Cells(i, 9) <> "" Then
-                    chk = Split(Cells(i, 9), ".")
+                If Cells(i, contコード値指定列) <> "" Then
+                    chk = Split(Cells(i, contコード値指定列), ".")
                     ' A four-part column 9 spec is a category link. Part 2 is the level (大分類, 中分類,
                     ' and anything else is handled as 小分類), and part 3 is the key into
                     ' DbElement達マップ.
@@ -819,19 +819,19 @@ Public Class service作成
                         wk3 = New Object(100, 2) {}
 
                         wk3(1, 1) = "■{prg_name}■"
-                        wk3(1, 2) = キャメル変換(Cells(1, 3), False) ' 制御テーブル.テーブル日本語名列
+                        wk3(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) ' 制御テーブル.テーブル日本語名列
 
                         wk3(2, 1) = "■{Item_name}■"
-                        wk3(2, 2) = キャメル変換(Cells(i, 4), True)
+                        wk3(2, 2) = キャメル変換(Cells(i, cont項目名ID列), True)
 
                         wk3(3, 1) = "■{item_name}■"
-                        wk3(3, 2) = キャメル変換(Cells(i, 4), False)
+                        wk3(3, 2) = キャメル変換(Cells(i, cont項目名ID列), False)
 
 
                         If chk(2) = "大分類" Then
 
                             wk3(4, 1) = "■{ItmObj}■"
-                            wk3(4, 2) = キャメル変換(Cells(i, 4), True)
+                            wk3(4, 2) = キャメル変換(Cells(i, cont項目名ID列), True)
 
                             wk3(5, 1) = "■{dbEleName}■"
                             wk3(5, 2) = DbElement達("■{lrgName}■")
@@ -843,7 +843,7 @@ Public Class service作成
                         ElseIf chk(2) = "中分類" Then
 
                             wk3(4, 1) = "■{ItmObj}■"
-                            wk3(4, 2) = キャメル変換(Cells(i, 4), True)
+                            wk3(4, 2) = キャメル変換(Cells(i, cont項目名ID列), True)
 
                             wk3(5, 1) = "■{dbEleName}■"
                             wk3(5, 2) = DbElement達("■{midName}■")
@@ -852,7 +852,7 @@ Public Class service作成
                             wk3(6, 2) = DbElement達("■{MidName}■")
                         Else
                             wk3(4, 1) = "■{ItmObj}■"
-                            wk3(4, 2) = キャメル変換(Cells(i, 4), True)
+                            wk3(4, 2) = キャメル変換(Cells(i, cont項目名ID列), True)
 
                             wk3(5, 1) = "■{dbEleName}■"
                             wk3(5, 2) = DbElement達("■{smlName}■")
@@ -891,7 +891,7 @@ Public Class service作成
             wk3 = New Object(100, 2) {}
 
             wk3(1, 1) = "■{prg_name}■"
-            wk3(1, 2) = キャメル変換(Cells(1, 3), False) ' 制御テーブル.テーブル日本語名列
+            wk3(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) ' 制御テーブル.テーブル日本語名列
 
             wk3(2, 1) = "■{02_11_02_ImageOrFileWriteItem}■"
             wk3(2, 2) = A02_11_02_ImageOrFileWriteItemWk
@@ -1056,7 +1056,7 @@ Public Class service作成
         wk3 = New Object(100, 2) {}
 
         wk3(1, 1) = "■{prg_name}■"
-        wk3(1, 2) = キャメル変換(Cells(1, 3), False) ' 制御テーブル.テーブル日本語名列
+        wk3(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) ' 制御テーブル.テーブル日本語名列
 
         ' Level fields are cumulative: 大分類 fills only the large-category fields, 中分類 adds the
         ' middle ones, and 小分類 adds the small ones. A column whose obj is deeper than the table's
@@ -1167,7 +1167,7 @@ Public Class service作成
 
 
                 A02_09_01_setDbObjWk = 先頭以外に改行付加(A02_09_01_setDbObjWk) & hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_09_01_01_setDbLrgObj部品.txt", wk3)
-                findByPkForFormItmArgsWKSub2 = findByPkForFormItmArgsWKSub2 & ", " & キャメル変換(Cells(1, 3), False) & ".get" & テーブル内DbElement達("■{LrgKeyId}■") & "Obj()"
+                findByPkForFormItmArgsWKSub2 = findByPkForFormItmArgsWKSub2 & ", " & キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & ".get" & テーブル内DbElement達("■{LrgKeyId}■") & "Obj()"
                 import_ObjsWK = import_ObjsWK & "import com.mireno.demo.entity." & DbElement達("■{LrgTbl}■") & ";" & vbCrLf
 
             End If
@@ -1213,7 +1213,7 @@ Public Class service作成
             If テーブル内DbElement達("■{MidKeyPk}■") <> "" Then
 
                 A02_09_01_setDbObjWk = 先頭以外に改行付加(A02_09_01_setDbObjWk) & hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_09_01_02_setDbLrgMidObj部品.txt", wk3)
-                findByPkForFormItmArgsWKSub2 = findByPkForFormItmArgsWKSub2 & ", " & キャメル変換(Cells(1, 3), False) & ".get" & テーブル内DbElement達("■{MidKeyId}■") & "Obj()"
+                findByPkForFormItmArgsWKSub2 = findByPkForFormItmArgsWKSub2 & ", " & キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & ".get" & テーブル内DbElement達("■{MidKeyId}■") & "Obj()"
                 import_ObjsWK = import_ObjsWK & "import com.mireno.demo.entity." & DbElement達("■{MidTbl}■") & ";" & vbCrLf
 
             End If
@@ -1256,7 +1256,7 @@ Public Class service作成
 
             If テーブル内DbElement達("■{SmlKeyPk}■") <> "" Then
                 A02_09_01_setDbObjWk = 先頭以外に改行付加(A02_09_01_setDbObjWk) & hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_09_01_03_setDbLrgMidSmlObj部品.txt", wk3)
-                findByPkForFormItmArgsWKSub2 = findByPkForFormItmArgsWKSub2 & ", " & キャメル変換(Cells(1, 3), False) & ".get" & テーブル内DbElement達("■{SmlKeyId}■") & "Obj()"
+                findByPkForFormItmArgsWKSub2 = findByPkForFormItmArgsWKSub2 & ", " & キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & ".get" & テーブル内DbElement達("■{SmlKeyId}■") & "Obj()"
                 import_ObjsWK = import_ObjsWK & "import com.mireno.demo.entity." & DbElement達("■{SmlTbl}■") & ";" & vbCrLf
             End If
 

@@ -19,7 +19,7 @@ Public Class テーブル内DbElement達マップ作成
             If UBound(指定) = 3 Then
                 i = Array.IndexOf(分類達, 指定(2))
                 If i < 0 Or Not DbElement達マップ.Exists(指定(3)) Then
-                    MsgAndFile("「" & Cells(1, 3) & "」の「" & Cells(r, cont項目名ID列) & "」のコード値指定「" & Cells(r, contコード値指定列) & "」はコード一覧表にありません。", sw, MessageBoxIcon.Error)
+                    MsgAndFile("「" & Cells(cont当テーブルID行, cont当テーブルID列) & "」の「" & Cells(r, cont項目名ID列) & "」のコード値指定「" & Cells(r, contコード値指定列) & "」はコード一覧表にありません。", sw, MessageBoxIcon.Error)
                 Else
                     If Not テーブル内DbElement達マップ.Exists(指定(3)) Then
                         DbElement達 = New Scripting.Dictionary
