@@ -11,11 +11,10 @@ Public Class controllerForJoinC部品作成
     ''' </summary>
     Public Sub LrgmidsmlElements関連作成ForTblController(ByRef A02_01_00_LrgMidSmlPackageEntitysWK, ByRef B02_04_AutowiredDbElementsWk, ByRef B02_05_GetDbEleAryFirstWk, ByRef A02_06_GetDbEleArysWk, ByRef B02_07_GetDbEleAryFormSetWk, ByRef B02_08_JoinC_checkAndEditLrgmidsmlForWk, ByRef B02_09_JoinC_checkAndEditLrgmidsmlForWk, ByRef B02_10_int_IWk, ByRef B02_10_02_I_PLUSWk, ByRef B02_11_JoinC_checkAndEditLrgmidsmlForWk, ByRef B02_16_JoinC_checkAndEditLrgmidsmlForMethodWk, ByRef B02_17_00_JoinC_checkAndEditLrgmidsmlForMethodWk, ByRef A02_17_01_01_00_flgsTrueWk, ByRef A02_17_02_isCheckWk, ByRef A02_17_03_GetDbEleAryskWk, ByRef A02_20_00_JoinC_LrgMidSmlObjEmptysWK, ByRef B02_21_checkAndEditLrgmidsmlForWk, ByRef B02_23_GetDbEleAryFirstWk, ByRef A02_24_GetDbEleArysWk, ByRef B02_25_GetDbEleAryFormSetWk, ByRef A02_26_02_isCheckWk, ByRef A02_26_03_GetDbEleArysWk, ByRef B02_28_JoinC_checkAndEditLrgmidsmlForWk, ByRef A02_32_OtherObjNamesCopyToCsvWk, ByRef A02_33_JoinC_checkPkForInsList_doWk, ByRef A02_35_checkPkForIns_doWk, ByRef A02_34_checkPkForMethodWk, ByRef A02_38_JoinC_checkPkDupliForInsList_doWk, ByRef B02_10_int_I_ListUpdSubWk, ByRef B02_10_02_I_PLUS_ListUpdSubWk, ByRef A02_33_JoinC_checkPkForUpd_doWk)
         Dim DbElementsWork(100, 2)
-        Dim whereArgsCsvs(100, 2)
         ' pkHenkouFlg is True when the joined table has hierarchy columns. pkHenkouSeqFlg is
         ' True when a key column is sequence-numbered.
         Dim i, j, keyCol, pkHenkouFlg, pkHenkouSeqFlg
-        Dim A02_49_JoinC_UploadItemsWK, A02_25_GetDbEleAryFormSetWk, KeyItm_nameWK, Item_nameWK
+        Dim getPkeysForDupliChkWk, getPkeysForFormWk, keyItmLastWK, keyItmLastJpnWK
         A02_06_GetDbEleArysWk = ""
         A02_17_01_01_00_flgsTrueWk = ""
         A02_17_02_isCheckWk = ""
@@ -364,19 +363,19 @@ Public Class controllerForJoinC部品作成
                     DbElementsWork(4, 1) = "■{ItmJpnName}■"
                     DbElementsWork(4, 2) = Trim(Cells(i, cont項目名日本語列))
 
-                    A02_49_JoinC_UploadItemsWK = A02_49_JoinC_UploadItemsWK & 文字列変換(" ■{prg_name}■■{Join}■Upload.get■{Item_name}■() + "":"" +", DbElementsWork)
+                    getPkeysForDupliChkWk = getPkeysForDupliChkWk & 文字列変換(" ■{prg_name}■■{Join}■Upload.get■{Item_name}■() + "":"" +", DbElementsWork)
 
                     If 属性がBIGINT(i) Then
-                        A02_25_GetDbEleAryFormSetWk = A02_25_GetDbEleAryFormSetWk & 文字列変換(" ■{prg_name}■JoinCForm.get■{Item_name}■(),", DbElementsWork)
+                        getPkeysForFormWk = getPkeysForFormWk & 文字列変換(" ■{prg_name}■JoinCForm.get■{Item_name}■(),", DbElementsWork)
                     Else
-                        A02_25_GetDbEleAryFormSetWk = A02_25_GetDbEleAryFormSetWk & 文字列変換(" ■{prg_name}■JoinCForm.get■{Item_name}■(),", DbElementsWork)
+                        getPkeysForFormWk = getPkeysForFormWk & 文字列変換(" ■{prg_name}■JoinCForm.get■{Item_name}■(),", DbElementsWork)
                     End If
 
                     ' Overwritten on every match, so after the loops these hold the column
                     ' with the highest key order (j = pkCnt), which is what keyItmLast
                     ' receives.
-                    KeyItm_nameWK = 文字列変換("■{item_name}■", DbElementsWork)
-                    Item_nameWK = 文字列変換("■{ItmJpnName}■", DbElementsWork)
+                    keyItmLastWK = 文字列変換("■{item_name}■", DbElementsWork)
+                    keyItmLastJpnWK = 文字列変換("■{ItmJpnName}■", DbElementsWork)
                 End If
 
                 i = i + 1
@@ -386,15 +385,15 @@ Public Class controllerForJoinC部品作成
         ' Each key adds ` …Upload.getX() + ":" +`. Dropping the final " +" and the leading
         ' space turns two keys into `…getX() + ":" + …getY() + ":"`. Lists of one character or
         ' less are left unchanged.
-        If Len(A02_49_JoinC_UploadItemsWK) > 1 Then
-            A02_49_JoinC_UploadItemsWK = Left(A02_49_JoinC_UploadItemsWK, Len(A02_49_JoinC_UploadItemsWK) - 2)
-            A02_49_JoinC_UploadItemsWK = Mid(A02_49_JoinC_UploadItemsWK, 2)
+        If Len(getPkeysForDupliChkWk) > 1 Then
+            getPkeysForDupliChkWk = Left(getPkeysForDupliChkWk, Len(getPkeysForDupliChkWk) - 2)
+            getPkeysForDupliChkWk = Mid(getPkeysForDupliChkWk, 2)
         End If
         ' This drops the trailing comma and the leading space: ` aJoinCForm.getX(),
         ' aJoinCForm.getY(),` becomes `aJoinCForm.getX(), aJoinCForm.getY()`.
-        If Len(A02_25_GetDbEleAryFormSetWk) > 1 Then
-            A02_25_GetDbEleAryFormSetWk = Left(A02_25_GetDbEleAryFormSetWk, Len(A02_25_GetDbEleAryFormSetWk) - 1)
-            A02_25_GetDbEleAryFormSetWk = Mid(A02_25_GetDbEleAryFormSetWk, 2)
+        If Len(getPkeysForFormWk) > 1 Then
+            getPkeysForFormWk = Left(getPkeysForFormWk, Len(getPkeysForFormWk) - 1)
+            getPkeysForFormWk = Mid(getPkeysForFormWk, 2)
         End If
 
         ' Only rows 1 to 6 are refreshed here. When pkCnt is zero, rows 7 and above still hold
@@ -405,14 +404,14 @@ Public Class controllerForJoinC部品作成
         DbElementsWork(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
 
         DbElementsWork(3, 1) = "■{getPkeysForDupliChk}■"
-        DbElementsWork(3, 2) = A02_49_JoinC_UploadItemsWK
+        DbElementsWork(3, 2) = getPkeysForDupliChkWk
         DbElementsWork(4, 1) = "■{getPkeysForForm}■"
-        DbElementsWork(4, 2) = A02_25_GetDbEleAryFormSetWk
+        DbElementsWork(4, 2) = getPkeysForFormWk
         DbElementsWork(5, 1) = "■{keyItmLast}■"
-        DbElementsWork(5, 2) = KeyItm_nameWK
+        DbElementsWork(5, 2) = keyItmLastWK
 
         DbElementsWork(6, 1) = "■{keyItmLastJpn}■"
-        DbElementsWork(6, 2) = Item_nameWK
+        DbElementsWork(6, 2) = keyItmLastJpnWK
         A02_34_checkPkForMethodWk = hinagataグループ名指定のhinagata変換(hinagataController, "02_34_checkPkForMethod部品.txt", DbElementsWork)
 
 
@@ -528,12 +527,12 @@ Public Class controllerForJoinC部品作成
     ''' </summary>
     Public Sub 項目関連作成ForTblController(ByRef sortItemNamesWK, ByRef A02_02_PKeySeqLenWK, ByRef A02_03_AutowiredSeqWK, ByRef A02_12_JoinC_UploadItemsWK, ByRef A02_13_01_SeqKeyItmWK, ByRef A02_13_getKeyItmSeqWK, ByRef A02_14_00_registerArgsWK, ByRef A02_15_getTblPrgameWK, ByRef A02_15_getTblPrgameInsDoWK, ByRef A02_18_prmCommentKeyItmsWK, ByRef A02_19_ReqPrmKeyItmsWK, ByRef A02_22_updateArgsWK, ByRef OtherCopyPropertiesFromFormWK, ByRef A02_29_JoinC_ItmsWK, ByRef A02_30_wheresWK, ByRef A02_31_ArgLstsWK, ByRef A02_32_OtherObjNamesCopyToCsvWk, ByRef KeyItmValuesForMsgWK, ByRef KeyItmValuesForUpdMsgWK, ByRef keyItmArgsWK, ByRef keyItmFirstWK, ByRef logForkeyItmArgsWK, ByRef tblRyakushoWK, ByRef A02_36_checkPkForUpdList_doWk, ByRef A02_37_EleNameWk, ByRef A02_39_checkPkForUpd_doWk, ByRef A02_40_JoinC_makePasswordWk, ByRef inslist_NASHIMOARI1Wk, ByRef inslist_NASHIMOARI2Wk, ByRef A02_41_inslist_NASHIMOARI3Wk, ByRef A02_42_inslist_NASHIMOARI4sWk, ByRef A02_43_inslist_NASHIMOARI5sWk, ByRef A02_44_inslist_NASHIMOARI6Wk, ByRef A02_45_inslist_NASHIMOARI7Wk, ByRef A02_46_inslist_NASHIMOARI8sWk, ByRef A02_47_inslist_NASHIMOARI9sWk, ByRef A02_49_JoinC_UploadItemsWK)
         Dim DbElementsWork(100, 2), whereArgsCsvs(100, 2)
-        Dim i, chkJoinTblSu, EleName, whereArgsCsvWk, ins_nashimoari4sWk, ins_nashimoari5sWk, ins_NASHIMOARI8sWk, ins_NASHIMOARI9sWk
+        Dim i, chkJoinTblSu, EleName, updateArgsWk, ins_nashimoari4sWk, ins_nashimoari5sWk, ins_NASHIMOARI8sWk, ins_NASHIMOARI9sWk
         ' The child and parent key lists are matched by position: the nth child key joins the
         ' nth parent key. Entries are compared against the trimmed lowercase column 4 name
         ' without trimming the split pieces. So "a, b" never matches "b", and a parent list
         ' shorter than the child list fails on indexing at the parent lookup.
-        Dim sortItemNameArysWk = Split(Public_Joinテーブルマップ.Item("子テーブル主キー"), ",")
+        Dim childMatchKeyAryWk = Split(Public_Joinテーブルマップ.Item("子テーブル主キー"), ",")
         Dim parentMatchKeyAryWk = Split(Public_Joinテーブルマップ.Item("親テーブル主キー"), ",")
 
         sortItemNamesWK = ""
@@ -686,10 +685,10 @@ Public Class controllerForJoinC部品作成
 
                 If 属性がBIGINT(i) Then
                     registerArgsWk = registerArgsWk & hinagataグループ名指定のhinagata変換(hinagataController, "02_14_04_Args部品.txt", DbElementsWork)
-                    whereArgsCsvWk = whereArgsCsvWk & 文字列変換(" ■{prg_name}■JoinCForm.get■{Item_name}■(),", DbElementsWork)
+                    updateArgsWk = updateArgsWk & 文字列変換(" ■{prg_name}■JoinCForm.get■{Item_name}■(),", DbElementsWork)
                 Else
                     registerArgsWk = registerArgsWk & hinagataグループ名指定のhinagata変換(hinagataController, "02_14_02_Args部品.txt", DbElementsWork)
-                    whereArgsCsvWk = whereArgsCsvWk & 文字列変換(" ■{prg_name}■JoinCForm.get■{Item_name}■(),", DbElementsWork)
+                    updateArgsWk = updateArgsWk & 文字列変換(" ■{prg_name}■JoinCForm.get■{Item_name}■(),", DbElementsWork)
                 End If
 
 
@@ -744,8 +743,8 @@ Public Class controllerForJoinC部品作成
                 ' A key column that also appears in the child join-key list is rendered with
                 ' the parent table and the parent key of the same position.
                 Dim PPK_flgWk = False
-                For chkJoinTblSu = 0 To UBound(sortItemNameArysWk)
-                    If sortItemNameArysWk(chkJoinTblSu) = Trim(LCase(Cells(i, cont項目名ID列))) Then
+                For chkJoinTblSu = 0 To UBound(childMatchKeyAryWk)
+                    If childMatchKeyAryWk(chkJoinTblSu) = Trim(LCase(Cells(i, cont項目名ID列))) Then
                         DbElementsWork(8, 1) = "■{parent_Prg_name}■"
                         DbElementsWork(8, 2) = キャメル変換(Public_Joinテーブルマップ.Item("親テーブル"), False)
                         DbElementsWork(9, 1) = "■{Parent_Item_name}■"
@@ -801,9 +800,9 @@ Public Class controllerForJoinC部品作成
                 End If
 
                 If 属性がBIGINT(i) Then
-                    whereArgsCsvWk = whereArgsCsvWk & 文字列変換(" ■{prg_name}■JoinCForm.get■{Item_name}■(),", DbElementsWork)
+                    updateArgsWk = updateArgsWk & 文字列変換(" ■{prg_name}■JoinCForm.get■{Item_name}■(),", DbElementsWork)
                 Else
-                    whereArgsCsvWk = whereArgsCsvWk & 文字列変換(" ■{prg_name}■JoinCForm.get■{Item_name}■(),", DbElementsWork)
+                    updateArgsWk = updateArgsWk & 文字列変換(" ■{prg_name}■JoinCForm.get■{Item_name}■(),", DbElementsWork)
                 End If
                 A02_14_03_prmCommentsWk = A02_14_03_prmCommentsWk & hinagataグループ名指定のhinagata変換(hinagataController, "02_14_03_ArgsItmLog部品.txt", DbElementsWork)
                 A02_18_prmCommentKeyItmsWK = 先頭以外に改行付加(A02_18_prmCommentKeyItmsWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_18_01_prmCommentKeyItm部品.txt", DbElementsWork)
@@ -941,12 +940,12 @@ Public Class controllerForJoinC部品作成
 
         ' This holds plain items and key columns in sheet order: ` aJoinCForm.getX(),
         ' aJoinCForm.getY(),` becomes `aJoinCForm.getX(), aJoinCForm.getY()`.
-        If Len(whereArgsCsvWk) > 1 Then
-            whereArgsCsvWk = Left(whereArgsCsvWk, Len(whereArgsCsvWk) - 1)
-            whereArgsCsvWk = Mid(whereArgsCsvWk, 2)
+        If Len(updateArgsWk) > 1 Then
+            updateArgsWk = Left(updateArgsWk, Len(updateArgsWk) - 1)
+            updateArgsWk = Mid(updateArgsWk, 2)
         End If
         DbElementsWork(13, 1) = "■{updateArgs}■"
-        DbElementsWork(13, 2) = whereArgsCsvWk
+        DbElementsWork(13, 2) = updateArgsWk
         ' A02_22 was cleared at entry, so this yields the single rendered part.
         A02_22_updateArgsWK = 先頭以外に改行付加(A02_22_updateArgsWK) & hinagataグループ名指定のhinagata変換(hinagataController, "02_22_updateArgs部品.txt", DbElementsWork)
 

@@ -10,16 +10,14 @@ Partial Public Class controller作成
     ''' </summary>
     Private Sub LrgmidsmlElements関連作成ForTblController(ByRef A02_01_00_LrgMidSmlPackageEntitysWK, ByRef B02_04_AutowiredDbElementsWk, ByRef B02_05_GetDbEleAryFirstWk, ByRef A02_06_GetDbEleArysWk, ByRef B02_07_GetDbEleAryFormSetWk, ByRef B02_08_checkAndEditLrgmidsmlForWk, ByRef B02_09_checkAndEditLrgmidsmlForWk, ByRef B02_10_int_IWk, ByRef B02_10_02_I_PLUSWk, ByRef B02_11_checkAndEditLrgmidsmlForWk, ByRef B02_16_checkAndEditLrgmidsmlForMethodWk, ByRef B02_17_00_checkAndEditLrgmidsmlForMethodWk, ByRef A02_17_01_01_00_flgsTrueWk, ByRef A02_17_02_isCheckWk, ByRef A02_17_03_GetDbEleAryskWk, ByRef A02_20_00_LrgMidSmlObjEmptysWK, ByRef B02_21_checkAndEditLrgmidsmlForWk, ByRef B02_23_GetDbEleAryFirstWk, ByRef A02_24_GetDbEleArysWk, ByRef B02_25_GetDbEleAryFormSetWk, ByRef A02_26_02_isCheckWk, ByRef A02_26_03_GetDbEleArysWk, ByRef B02_28_checkAndEditLrgmidsmlForWk, ByRef A02_32_OtherObjNamesCopyToCsvWk, ByRef A02_33_checkPkForInsList_doWk, ByRef A02_35_checkPkForIns_doWk, ByRef A02_34_checkPkForMethodWk, ByRef A02_38_checkPkDupliForInsList_doWk, ByRef B02_10_int_I_ListUpdSubWk, ByRef B02_10_02_I_PLUS_ListUpdSubWk, ByVal 親子フラグ)
         Dim CRow, i, W_LrgMidSmlPkeys, W_LrgMidSmlPkeysForm, keyItmLast, keyItmLastJpn, 子テーブル主キー, 子ALLテーブル主キー
-        Dim LrgMidSmlイチラン, W_分類WK, W_PK_シーケンス有無退避
+        Dim LrgMidSmlイチラン, W_分類WK, W_DbElement有
         Dim W_テーブル主キーマップ As Scripting.Dictionary, DbElement達 As Scripting.Dictionary
-        Dim W_PK_シーケンス有, W_I, W_Findflg, W_BIGINT
+        Dim W_PK_シーケンス有, W_I, W_Findflg, W_ALLFindflg
         Dim A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(,) As Object
-        Dim A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef_DsPWk(,) As Object
         ' Each row pairs a placeholder (column 1) with its replacement (column 2) for 文字列変換 and
         ' the template renderer. Row 0 and column 0 are not used, and this method uses rows 1 to
         ' 19.
         ReDim A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(100, 2)
-        ReDim A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef_DsPWk(100, 2)
         '--- Lrg---------------------------------------------------------------------------------ver1.0--start
         A02_01_00_LrgMidSmlPackageEntitysWK = ""
         ' All accumulators start empty, and the loop only appends to them.
@@ -41,14 +39,14 @@ Partial Public Class controller作成
             子テーブル主キー = Split(Public_Joinテーブルマップ("子テーブル主キー"), ",")
             子ALLテーブル主キー = Split(Public_Joinテーブルマップ("子テーブルALL主キー"), ",")
         End If
-        W_PK_シーケンス有無退避 = False
+        W_DbElement有 = False
         '--- DbElement全体処理
         For Each LrgMidSmlイチラン In テーブル内DbElement達マップ
             W_テーブル主キーマップ = テーブル内DbElement達マップ(LrgMidSmlイチラン)
             ' This is set to True on every pass, so after the loop it is True exactly when
             ' テーブル内DbElement達マップ has at least one entry. It gates the fragments built at the end
             ' of the method.
-            W_PK_シーケンス有無退避 = True
+            W_DbElement有 = True
             ' The table is cleared for every entry so that rows 12 to 19 written for one entry
             ' never reach the templates of the next.
             ReDim A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(100, 2)
@@ -123,16 +121,16 @@ Partial Public Class controller作成
                             Exit For
                         End If
                     Next
-                    ' Here W_BIGINT records a match among 子テーブルALL主キー.
-                    W_BIGINT = False
+                    ' Here W_ALLFindflg records a match among 子テーブルALL主キー.
+                    W_ALLFindflg = False
                     For i = 0 To UBound(子ALLテーブル主キー)
                         If (W_テーブル主キーマップ("■{LrgKeyId}■") = キャメル変換(子ALLテーブル主キー(i), True)) Then
-                            W_BIGINT = True
+                            W_ALLFindflg = True
                             Exit For
                         End If
                     Next
                     '--- 大分類キーのかつ子レコードの時はパッケージを自動定義したいため中分類まて進む!
-                    If (W_Findflg = False) And (((W_BIGINT = True) And (W_分類WK = "大分類")) Or (W_BIGINT = False)) Then
+                    If (W_Findflg = False) And (((W_ALLFindflg = True) And (W_分類WK = "大分類")) Or (W_ALLFindflg = False)) Then
                         ' Scripting.Dictionary.Add raises an error on a duplicate key, hence the
                         ' Exists check. Key and value are the same fragment text, so the map acts
                         ' as a set of distinct fragments across all entries and calls.
@@ -199,16 +197,16 @@ Partial Public Class controller作成
                             Exit For
                         End If
                     Next
-                    W_BIGINT = False
+                    W_ALLFindflg = False
                     For i = 0 To UBound(子ALLテーブル主キー)
                         If (W_テーブル主キーマップ("■{MidKeyId}■") = キャメル変換(子ALLテーブル主キー(i), True)) Then
-                            W_BIGINT = True
+                            W_ALLFindflg = True
                             Exit For
                         End If
                     Next
                     ' Here a match in either list skips registration. Only the 大分類 block keeps
                     ' keys listed in 子テーブルALL主キー.
-                    If (W_Findflg = False) And (W_BIGINT = False) Then
+                    If (W_Findflg = False) And (W_ALLFindflg = False) Then
                         If DbElementPackageEntitysMap.Exists(DbElement達("02_01_02_MidPackageEntity部品")) = False Then
                             DbElementPackageEntitysMap.Add(DbElement達("02_01_02_MidPackageEntity部品"), DbElement達("02_01_02_MidPackageEntity部品"))
                         End If
@@ -256,14 +254,14 @@ Partial Public Class controller作成
                             Exit For
                         End If
                     Next
-                    W_BIGINT = False
+                    W_ALLFindflg = False
                     For i = 0 To UBound(子ALLテーブル主キー)
                         If (W_テーブル主キーマップ("■{SmlKeyId}■") = キャメル変換(子ALLテーブル主キー(i), True)) Then
-                            W_BIGINT = True
+                            W_ALLFindflg = True
                             Exit For
                         End If
                     Next
-                    If (W_Findflg = False) And (W_BIGINT = False) Then
+                    If (W_Findflg = False) And (W_ALLFindflg = False) Then
                         If DbElementPackageEntitysMap.Exists(DbElement達("02_01_03_SmlPackageEntity部品")) = False Then
                             DbElementPackageEntitysMap.Add(DbElement達("02_01_03_SmlPackageEntity部品"), DbElement達("02_01_03_SmlPackageEntity部品"))
                         End If
@@ -442,7 +440,6 @@ Partial Public Class controller作成
             W_LrgMidSmlPkeysForm = Left(W_LrgMidSmlPkeysForm, Len(W_LrgMidSmlPkeysForm) - 1)
             W_LrgMidSmlPkeysForm = Mid(W_LrgMidSmlPkeysForm, 2)
         End If
-        ReDim A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef_DsPWk(100, 2)
         ' Rows 1 to 6 are overwritten here. Any other rows keep what the key loop left in them,
         ' or, when there are no key rows at all, what the last category entry left.
         A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(1, 1) = "■{prg_name}■"
@@ -486,9 +483,9 @@ Partial Public Class controller作成
         A02_33_checkPkForInsList_doWk = ""
         A02_35_checkPkForIns_doWk = ""
 
-        ' W_PK_シーケンス有無退避 is True when any category entry exists. This branch is therefore skipped
+        ' W_DbElement有 is True when any category entry exists. This branch is therefore skipped
         ' only for a table with no category entries and a sequence key.
-        If (W_PK_シーケンス有無退避 = True) Or (W_PK_シーケンス有 = False) Then
+        If (W_DbElement有 = True) Or (W_PK_シーケンス有 = False) Then
             ' A fresh table holds only the program names, so these templates cannot pick up key
             ' rows from the primary-key section.
             ReDim A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(100, 2)
@@ -514,7 +511,7 @@ Partial Public Class controller作成
             End If
             ' The remaining fragments need at least one category entry. When this is skipped, the
             ' category accumulators are all empty anyway.
-            If (W_PK_シーケンス有無退避 = True) Then
+            If (W_DbElement有 = True) Then
                 ' These use the same templates and the same table as the two renders above, so
                 ' they hold identical text.
                 B02_10_int_I_ListUpdSubWk = hinagataグループ名指定のhinagata変換(hinagataController, "02_10_int_I部品.txt", A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef)

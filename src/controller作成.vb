@@ -12,7 +12,6 @@ Partial Public Class controller作成
         Dim hinagataItems(,) As Object = New Object(200, 2) {} 'ひな形
         ' This is a small scratch table for 文字列変換, reused for the ■{Join}■ substitutions.
         Dim arrs(,) As Object = New Object(10, 2) {} '使いまわし
-        Const LIST_MAXLINE As Integer = 10
 
         DbElementPackageEntitysMap = Nothing
         ' Each run starts with an empty dictionary here. The join branch empties it once more
@@ -22,7 +21,7 @@ Partial Public Class controller作成
         Dim 共通LrgMidSmlPackageEntitys, 共通AutowiredDbElements, 共通GetDbEleAryFirst, 共通GetDbEleArys, 共通GetDbEleAryFormSet As Object
         Dim 共通checkAndEditLrgmidsmlFor01, 共通checkAndEditLrgmidsmlFor02, 共通int_I, 共通int_I_PLUS, 共通checkAndEditLrgmidsmlFor03, 共通checkAndEditLrgmidsmlForMethod, 共通checkAndEditLrgmidsmlFor00MethodCaller_checkAndEditLrgmidsmlForMethod As Object
         Dim 共通flgsTrue, 共通isCheck, 共通GetDbEleArysk, 共通lgmidsmlObjEmptys, 共通checkAndEditLrgmidsmlFor04, 共通GetDbEleAryFirst1, 共通GetDbEleArys2, 共通GetDbEleAryFormSet3 As Object
-        Dim 共通isCheck04_02, 共通isCheck04_03, 共通checkAndEditLrgmidsmlFor05 As Object
+        Dim 共通isCheck04_02, 共通GetDbEleArys04_03, 共通checkAndEditLrgmidsmlFor05 As Object
         Dim objNames As Object
         Dim checkPkForInsList, checkPkForIns, checkPkForMethod, checkPkDupliForInsList As Object
         Dim int_I_ListUpdSub, int_I_PLUS_ListUpdSub As Object
@@ -31,7 +30,7 @@ Partial Public Class controller作成
         Call LrgmidsmlElements関連作成ForTblController(共通LrgMidSmlPackageEntitys, 共通AutowiredDbElements, 共通GetDbEleAryFirst, 共通GetDbEleArys, 共通GetDbEleAryFormSet,
                             共通checkAndEditLrgmidsmlFor01, 共通checkAndEditLrgmidsmlFor02, 共通int_I, 共通int_I_PLUS, 共通checkAndEditLrgmidsmlFor03, 共通checkAndEditLrgmidsmlForMethod, 共通checkAndEditLrgmidsmlFor00MethodCaller_checkAndEditLrgmidsmlForMethod,
                             共通flgsTrue, 共通isCheck, 共通GetDbEleArysk, 共通lgmidsmlObjEmptys, 共通checkAndEditLrgmidsmlFor04, 共通GetDbEleAryFirst1, 共通GetDbEleArys2, 共通GetDbEleAryFormSet3,
-                            共通isCheck04_02, 共通isCheck04_03, 共通checkAndEditLrgmidsmlFor05, objNames,
+                            共通isCheck04_02, 共通GetDbEleArys04_03, 共通checkAndEditLrgmidsmlFor05, objNames,
                             checkPkForInsList, checkPkForIns, checkPkForMethod, checkPkDupliForInsList, int_I_ListUpdSub, int_I_PLUS_ListUpdSub, False)
         'ひな形の中で ■{GROUP_NAME} -> GROUP_NAME //例）companyAdmin
         ReDim hinagataItems(200, 2)
@@ -68,7 +67,7 @@ Partial Public Class controller作成
         hinagataItems(26, 1) = "■{02_24_GetDbEleArys}■" : hinagataItems(26, 2) = 共通GetDbEleArys2
         hinagataItems(27, 1) = "■{02_25_GetDbEleAryFormSet}■" : hinagataItems(27, 2) = 共通GetDbEleAryFormSet3
         hinagataItems(28, 1) = "■{02_26_02_isCheck}■" : hinagataItems(28, 2) = 共通isCheck04_02
-        hinagataItems(29, 1) = "■{02_26_03_GetDbEleArys}■" : hinagataItems(29, 2) = 共通isCheck04_03
+        hinagataItems(29, 1) = "■{02_26_03_GetDbEleArys}■" : hinagataItems(29, 2) = 共通GetDbEleArys04_03
         hinagataItems(30, 1) = "■{02_28_checkAndEditLrgmidsmlFor}■" : hinagataItems(30, 2) = 共通checkAndEditLrgmidsmlFor05
 
         Dim sortItemNames, id_pk_getName, register, upload, id_key, id_seq As Object
@@ -94,7 +93,7 @@ Partial Public Class controller作成
 
         hinagataItems(31, 1) = "■{sortItemNames}■" : hinagataItems(31, 2) = sortItemNames
         ' The constant is inserted as the text "10"; change the constant to alter it.
-        hinagataItems(32, 1) = "■{LIST_MAXLINE}■" : hinagataItems(32, 2) = CStr(LIST_MAXLINE)
+        hinagataItems(32, 1) = "■{LIST_MAXLINE}■" : hinagataItems(32, 2) = LIST_MAXLINE
         hinagataItems(33, 1) = "■{02_02_PKeySeqLen}■" : hinagataItems(33, 2) = id_pk_getName
         hinagataItems(34, 1) = "■{02_03_AutowiredSeq}■" : hinagataItems(34, 2) = register
 
@@ -172,7 +171,7 @@ Partial Public Class controller作成
             ' This keeps the current sheet's entry so that the active index can be set back before
             ' 親子PK関連作成ForControll runs. The index is switched to the child sheet for the child
             ' pass.
-            Dim obj As Object = シート名配列達(アクティブシートIDX)
+            Dim 親テーブルシート名 As Object = シート名配列達(アクティブシートIDX)
 
             Public_Joinテーブルマップ = Nothing
             ' This map is set before the parent pass. The child sheet name, the child table name
@@ -187,13 +186,13 @@ Partial Public Class controller作成
             Dim joinP_LrgMidSmlPackageEntitys, joinP_AutowiredDbElements, joinP_GetDbEleAryFirst, joinP_GetDbEleArys, joinP_GetDbEleAryFormSet As Object
             Dim joinP_checkAndEditLrgmidsmlFor01, joinP_checkAndEditLrgmidsmlFor02, joinP_int_I, joinP_int_I_PLUS, joinP_checkAndEditLrgmidsmlFor03, joinP_checkAndEditLrgmidsmlForMethod, joinP_checkAndEditLrgmidsmlFor00MethodCaller As Object
             Dim joinP_flgsTrue, joinP_isCheck, joinP_GetDbEleArysk, joinP_lgmidsmlObjEmptys, joinP_checkAndEditLrgmidsmlFor04, joinP_GetDbEleAryFirst1, joinP_GetDbEleArys2, joinP_GetDbEleAryFormSet3 As Object
-            Dim joinP_isCheck04_02, joinP_isCheck04_03, joinP_checkAndEditLrgmidsmlFor05, joinP_objNames As Object
+            Dim joinP_isCheck04_02, joinP_GetDbEleArys04_03, joinP_checkAndEditLrgmidsmlFor05, joinP_objNames As Object
             Dim joinP_checkPkForInsList, joinP_checkPkForIns, joinP_checkPkForMethod, joinP_checkPkDupliForInsList, joinP_int_I_ListUpdSub, joinP_int_I_PLUS_ListUpdSub As Object
             ' The last argument is the only difference from the plain pass call; here it is True.
             Call LrgmidsmlElements関連作成ForTblController(joinP_LrgMidSmlPackageEntitys, joinP_AutowiredDbElements, joinP_GetDbEleAryFirst, joinP_GetDbEleArys, joinP_GetDbEleAryFormSet,
                         joinP_checkAndEditLrgmidsmlFor01, joinP_checkAndEditLrgmidsmlFor02, joinP_int_I, joinP_int_I_PLUS, joinP_checkAndEditLrgmidsmlFor03, joinP_checkAndEditLrgmidsmlForMethod, joinP_checkAndEditLrgmidsmlFor00MethodCaller,
                         joinP_flgsTrue, joinP_isCheck, joinP_GetDbEleArysk, joinP_lgmidsmlObjEmptys, joinP_checkAndEditLrgmidsmlFor04, joinP_GetDbEleAryFirst1, joinP_GetDbEleArys2, joinP_GetDbEleAryFormSet3,
-                        joinP_isCheck04_02, joinP_isCheck04_03, joinP_checkAndEditLrgmidsmlFor05, joinP_objNames,
+                        joinP_isCheck04_02, joinP_GetDbEleArys04_03, joinP_checkAndEditLrgmidsmlFor05, joinP_objNames,
                         joinP_checkPkForInsList, joinP_checkPkForIns, joinP_checkPkForMethod, joinP_checkPkDupliForInsList, joinP_int_I_ListUpdSub, joinP_int_I_PLUS_ListUpdSub, True)
 
             Dim joinP_sortItemNames, joinP_id_pk_getName, joinP_register, joinP_upload, joinP_id_key, joinP_id_seq As Object
@@ -240,7 +239,7 @@ Partial Public Class controller作成
             joinChildCont.LrgmidsmlElements関連作成ForTblController(共通LrgMidSmlPackageEntitys, 共通AutowiredDbElements, 共通GetDbEleAryFirst, 共通GetDbEleArys, 共通GetDbEleAryFormSet,
                             joinC_checkAndEditLrgmidsmlFor01, joinC_checkAndEditLrgmidsmlFor02, 共通int_I, 共通int_I_PLUS, joinC_checkAndEditLrgmidsmlFor03, joinC_checkAndEditLrgmidsmlForMethod, joinC_checkAndEditLrgmidsmlFor00MethodCaller,
                             共通flgsTrue, 共通isCheck, 共通GetDbEleArysk, joinC_lgmidsmlObjEmptys, 共通checkAndEditLrgmidsmlFor04, 共通GetDbEleAryFirst1, 共通GetDbEleArys2, 共通GetDbEleAryFormSet3,
-                            共通isCheck04_02, 共通isCheck04_03, joinC_checkAndEditLrgmidsmlFor05, objNames,
+                            共通isCheck04_02, 共通GetDbEleArys04_03, joinC_checkAndEditLrgmidsmlFor05, objNames,
                             joinC_checkPkForInsList, checkPkForIns, checkPkForMethod, joinC_checkPkDupliForInsList, int_I_ListUpdSub, int_I_PLUS_ListUpdSub, joinC_checkPkForUpd)
             joinChildCont.項目関連作成ForTblController(sortItemNames, id_pk_getName, register, joinC_upload, id_key, id_seq, registerArgs, getTblPrgame, getTblPrgameInsDo, prmCommentKeyItms, reqPrmKeyItms, updateArgs, othr_setName,
                            joinC_Itms, wheres, argLsts, objNames, keyItmValuesForMsg, keyItmValuesForUpdMsg, keyItmArgs, keyItmFirst_workLine1, logForkeyItmArgs, tblRyakusho,
@@ -278,7 +277,7 @@ Partial Public Class controller作成
             hinagataItems(106, 1) = "■{02_24_GetDbEleArys}■" : hinagataItems(106, 2) = 共通GetDbEleArys2
             hinagataItems(107, 1) = "■{02_25_GetDbEleAryFormSet}■" : hinagataItems(107, 2) = 共通GetDbEleAryFormSet3
             hinagataItems(108, 1) = "■{02_26_02_isCheck}■" : hinagataItems(108, 2) = 共通isCheck04_02
-            hinagataItems(109, 1) = "■{02_26_03_GetDbEleArys}■" : hinagataItems(109, 2) = 共通isCheck04_03
+            hinagataItems(109, 1) = "■{02_26_03_GetDbEleArys}■" : hinagataItems(109, 2) = 共通GetDbEleArys04_03
             hinagataItems(110, 1) = "■{02_28_JoinC_checkAndEditLrgmidsmlFor}■" : hinagataItems(110, 2) = joinC_checkAndEditLrgmidsmlFor05
 
             hinagataItems(111, 1) = "■{02_12_JoinC_UploadItems}■" : hinagataItems(111, 2) = joinC_upload
@@ -314,10 +313,10 @@ Partial Public Class controller作成
 
             hinagataItems(120, 1) = "■{02_49_JoinC_UploadItems}■" : hinagataItems(120, 2) = joinC_uploadItems
 
-            アクティブシートIDX = シートIDXMap(obj)
+            アクティブシートIDX = シートIDXMap(親テーブルシート名)
 
             Dim joinC_SetPKItem, joinC_findByPk_Args, joinC_PK_Item, joinC_PK_Item_Name, joinC_findByPk_Args_Join As Object
-            ' This runs only after the active index has been set back from obj.
+            ' This runs only after the active index has been set back from 親テーブルシート名.
             Call 親子PK関連作成ForControll(joinC_SetPKItem, joinC_findByPk_Args, joinC_PK_Item, joinC_PK_Item_Name, joinC_findByPk_Args_Join)
 
             hinagataItems(121, 1) = "■{02_48_JoinC_SetPKItem}■" : hinagataItems(121, 2) = joinC_SetPKItem

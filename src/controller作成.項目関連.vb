@@ -13,7 +13,7 @@ Partial Public Class controller作成
         Dim inslist_NASHIMOARI8sWk As Object
         Dim inslist_NASHIMOARI9sWk As Object
         Dim i As Object
-        Dim Q1 As Object
+        Dim EleName As Object
         Dim registerArgsWK As Object
         Dim A02_14_01_ArgsWK As Object
         Dim A02_14_02_ArgsWK As Object
@@ -45,7 +45,7 @@ Partial Public Class controller作成
         A02_30_wheresWK = ""
         A02_31_ArgLstsWK = ""
         ' The action directories are computed once and reused for every file or image column.
-        Dim instDo = pkDir作成("ins_do")
+        Dim insDo = pkDir作成("ins_do")
         Dim updDo = pkDir作成("upd_do")
         Dim updListDo = pkDir作成("updList_do")
         Dim delDo = pkDir作成("del_do")
@@ -186,7 +186,7 @@ Partial Public Class controller作成
                     hinagata定数(4, 1) = "■{item_name}■"
                     hinagata定数(4, 2) = キャメル変換(Cells(i, cont項目名ID列), False)
                     hinagata定数(5, 1) = "■{pkDirIns_do}■"
-                    hinagata定数(5, 2) = instDo
+                    hinagata定数(5, 2) = insDo
                     hinagata定数(6, 1) = "■{pkDirUpd_do}■"
                     hinagata定数(6, 2) = updDo
                     hinagata定数(7, 1) = "■{pkDirUpdList_do}■"
@@ -448,12 +448,12 @@ Partial Public Class controller作成
             A02_39_checkPkForUpd_doWk = hinagataグループ名指定のhinagata変換(hinagataController, "02_39_checkPkForUpd_do部品.txt", hinagataTemp)
         End If
         ' Each element name needs only the program name and the item, so a 3 by 3 array is enough.
-        For Each Q1 In テーブル内通常Element項目名達マップ
+        For Each EleName In テーブル内通常Element項目名達マップ
             hinagataTemp = New Object(2, 2) {}
             hinagataTemp(1, 1) = "■{prg_name}■"
             hinagataTemp(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
             hinagataTemp(2, 1) = "■{Item}■"
-            hinagataTemp(2, 2) = Q1
+            hinagataTemp(2, 2) = EleName
             A02_37_EleNameWk &= hinagataグループ名指定のhinagata変換(hinagataController, "02_37_EleName部品.txt", hinagataTemp)
         Next
         ' The wrapper fragments are built only when at least one file or image column was found.
