@@ -274,24 +274,24 @@ Public Class entity作成
         Dim ObjMidWK As Object
         Dim ObjSmlWK As Object
 
-        Dim Join_Parent As Boolean = False
-        Dim Join_ParentRec As Scripting.Dictionary
-        Dim Join_RecursiveRec As Scripting.Dictionary
-        Dim Join_ChildTable As Scripting.Dictionary
+        Dim Join_Child As Boolean = False
+        Dim テーブル内DbElement達 As Scripting.Dictionary
+        Dim join_Table As Scripting.Dictionary
+        Dim DbElement達 As Scripting.Dictionary
 
         ' Join maps are keyed by the lower-cased table name.
-        Join_Parent = Join子テーブル達マップ.Exists(LCase(Cells(cont当テーブルID行, cont当テーブルID列)))
-        Join_RecursiveRec = Nothing
+        Join_Child = Join子テーブル達マップ.Exists(LCase(Cells(cont当テーブルID行, cont当テーブルID列)))
+        join_Table = Nothing
 
-        If Join_Parent = True Then
-            Join_RecursiveRec = Join子テーブル達マップ(LCase(Cells(cont当テーブルID行, cont当テーブルID列)))
+        If Join_Child = True Then
+            join_Table = Join子テーブル達マップ(LCase(Cells(cont当テーブルID行, cont当テーブルID列)))
         End If
 
         A01_05_ObjsWK = ""
 
         For Each Level_Name_Lrg In テーブル内DbElement達マップ
 
-            Join_ParentRec = テーブル内DbElement達マップ(Level_Name_Lrg)
+            テーブル内DbElement達 = テーブル内DbElement達マップ(Level_Name_Lrg)
 
             GenEntity_Base_TagRep = New Object(100, 2) {}
             GenEntity_Base_TagRep(1, 1) = "■{prg_name}■"
@@ -299,30 +299,30 @@ Public Class entity作成
             GenEntity_Base_TagRep(2, 1) = "■{Prg_name}■"
             GenEntity_Base_TagRep(2, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), True)
 
-            Join_ChildTable = DbElement達マップ(Level_Name_Lrg)
+            DbElement達 = DbElement達マップ(Level_Name_Lrg)
 
-            分類WK = Join_ParentRec("分類WK")
+            分類WK = テーブル内DbElement達("分類WK")
 
             ' Levels build on each other: 中分類 also emits the large block, and 小分類 emits large, mid
             ' and small.
             If 分類WK = "大分類" Or 分類WK = "中分類" Or 分類WK = "小分類" Then
 
                 GenEntity_Base_TagRep(3, 1) = "■{lrgKeyIdCol}■"
-                GenEntity_Base_TagRep(3, 2) = Join_ParentRec("■{lrgKeyIdCol}■")
+                GenEntity_Base_TagRep(3, 2) = テーブル内DbElement達("■{lrgKeyIdCol}■")
                 GenEntity_Base_TagRep(4, 1) = "■{LrgTbl}■"
-                GenEntity_Base_TagRep(4, 2) = Join_ChildTable("■{LrgTbl}■")
+                GenEntity_Base_TagRep(4, 2) = DbElement達("■{LrgTbl}■")
                 GenEntity_Base_TagRep(5, 1) = "■{lrgKeyId}■"
-                GenEntity_Base_TagRep(5, 2) = Join_ParentRec("■{lrgKeyId}■")
+                GenEntity_Base_TagRep(5, 2) = テーブル内DbElement達("■{lrgKeyId}■")
                 GenEntity_Base_TagRep(6, 1) = "■{lrgItemCol}■"
-                GenEntity_Base_TagRep(6, 2) = Join_ChildTable("■{lrgItemCol}■")
+                GenEntity_Base_TagRep(6, 2) = DbElement達("■{lrgItemCol}■")
                 ObjLrgWK = hinagataグループ名指定のhinagata変換(hinagataEntity, "01_05_01_ObjLrg部品.txt", GenEntity_Base_TagRep) & vbCrLf & vbCrLf
                 A01_05_ObjsWK = A01_05_ObjsWK & ObjLrgWK
 
-                If Join_Parent = True And ManyToOneFoundFlg = False Then
+                If Join_Child = True And ManyToOneFoundFlg = False Then
 
                     ' The lookup table name is camel-cased, so the parent name is converted the
                     ' same way before comparing.
-                    If Join_ChildTable("■{LrgTbl}■") = キャメル変換(Join_RecursiveRec("親テーブル"), True) Then
+                    If DbElement達("■{LrgTbl}■") = キャメル変換(join_Table("親テーブル"), True) Then
                         ManyToOneFoundFlg = True
                     End If
                 End If
@@ -332,19 +332,19 @@ Public Class entity作成
             If 分類WK = "中分類" Or 分類WK = "小分類" Then
 
                 GenEntity_Base_TagRep(7, 1) = "■{midKeyIdCol}■"
-                GenEntity_Base_TagRep(7, 2) = Join_ParentRec("■{midKeyIdCol}■")
+                GenEntity_Base_TagRep(7, 2) = テーブル内DbElement達("■{midKeyIdCol}■")
                 GenEntity_Base_TagRep(8, 1) = "■{MidTbl}■"
-                GenEntity_Base_TagRep(8, 2) = Join_ChildTable("■{MidTbl}■")
+                GenEntity_Base_TagRep(8, 2) = DbElement達("■{MidTbl}■")
                 GenEntity_Base_TagRep(9, 1) = "■{midKeyId}■"
-                GenEntity_Base_TagRep(9, 2) = Join_ParentRec("■{midKeyId}■")
+                GenEntity_Base_TagRep(9, 2) = テーブル内DbElement達("■{midKeyId}■")
                 GenEntity_Base_TagRep(10, 1) = "■{midItemCol}■"
-                GenEntity_Base_TagRep(10, 2) = Join_ChildTable("■{midItemCol}■")
+                GenEntity_Base_TagRep(10, 2) = DbElement達("■{midItemCol}■")
                 ObjMidWK = hinagataグループ名指定のhinagata変換(hinagataEntity, "01_05_02_ObjLrgMid部品.txt", GenEntity_Base_TagRep) & vbCrLf & vbCrLf
                 A01_05_ObjsWK = A01_05_ObjsWK & ObjMidWK
 
-                If Join_Parent = True And ManyToOneFoundFlg = False Then
+                If Join_Child = True And ManyToOneFoundFlg = False Then
 
-                    If Join_ChildTable("■{MidTbl}■") = キャメル変換(Join_RecursiveRec("親テーブル"), True) Then
+                    If DbElement達("■{MidTbl}■") = キャメル変換(join_Table("親テーブル"), True) Then
                         ManyToOneFoundFlg = True
                     End If
                 End If
@@ -354,19 +354,19 @@ Public Class entity作成
             If 分類WK = "小分類" Then
 
                 GenEntity_Base_TagRep(11, 1) = "■{smlKeyIdCol}■"
-                GenEntity_Base_TagRep(11, 2) = Join_ParentRec("■{smlKeyIdCol}■")
+                GenEntity_Base_TagRep(11, 2) = テーブル内DbElement達("■{smlKeyIdCol}■")
                 GenEntity_Base_TagRep(12, 1) = "■{SmlTbl}■"
-                GenEntity_Base_TagRep(12, 2) = Join_ChildTable("■{SmlTbl}■")
+                GenEntity_Base_TagRep(12, 2) = DbElement達("■{SmlTbl}■")
                 GenEntity_Base_TagRep(13, 1) = "■{smlKeyId}■"
-                GenEntity_Base_TagRep(13, 2) = Join_ParentRec("■{smlKeyId}■")
+                GenEntity_Base_TagRep(13, 2) = テーブル内DbElement達("■{smlKeyId}■")
                 GenEntity_Base_TagRep(14, 1) = "■{smlItemCol}■"
-                GenEntity_Base_TagRep(14, 2) = Join_ChildTable("■{smlItemCol}■")
+                GenEntity_Base_TagRep(14, 2) = DbElement達("■{smlItemCol}■")
                 ObjSmlWK = hinagataグループ名指定のhinagata変換(hinagataEntity, "01_05_03_ObjLrgMidSml部品.txt", GenEntity_Base_TagRep) & vbCrLf & vbCrLf
                 A01_05_ObjsWK = A01_05_ObjsWK & ObjSmlWK
 
-                If Join_Parent = True And ManyToOneFoundFlg = False Then
+                If Join_Child = True And ManyToOneFoundFlg = False Then
 
-                    If Join_ChildTable("■{SmlTbl}■") = キャメル変換(Join_RecursiveRec("親テーブル"), True) Then
+                    If DbElement達("■{SmlTbl}■") = キャメル変換(join_Table("親テーブル"), True) Then
                         ManyToOneFoundFlg = True
                     End If
                 End If

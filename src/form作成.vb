@@ -187,7 +187,7 @@ Public Class form作成
 
         Dim aa
         Dim j_parent
-        Dim jpNameWK
+        Dim Split_ELEMENTS_CODE
         Dim messagesProperties1WKMain
         Dim messagesProperties1WKSrch
         Dim messagesProperties1WKList
@@ -206,13 +206,13 @@ Public Class form作成
         Dim publicDbELEMENTSSrchFlg
         Dim publicFixELEMENTSSrchFlg
         Dim publicFixELEMENTSFlg
-        Dim validationWK
-        Dim validationSrchWK
+        Dim dbELEMENTSFlg
+        Dim dbELEMENTSSrchFlg
         Dim fixELEMENTSSrchFlg
         Dim fixELEMENTSFlg
         Dim publicJoinChildDbELEMENTSFlg
         Dim publicJoinChildFixELEMENTSFlg
-        Dim validationJoincWK
+        Dim dbELEMENTSJoincFlg
         Dim fixELEMENTSJoincFlg
 
         Dim hairetu_qq(100, 2)
@@ -283,15 +283,15 @@ Public Class form作成
         j = 10
         Do While Cells(j, cont項目名ID列) <> ""
 
-            validationWK = False         'validation変数初期化
+            dbELEMENTSFlg = False         'validation変数初期化
             fixELEMENTSFlg = False
-            validationJoincWK = False
+            dbELEMENTSJoincFlg = False
             fixELEMENTSJoincFlg = False
 
             groupOrder1sWK = ""
             groupOrder2sWK = ""
 
-            validationSrchWK = False
+            dbELEMENTSSrchFlg = False
             fixELEMENTSSrchFlg = False
 
             groupOrder1sSrchWK = ""
@@ -351,13 +351,13 @@ Public Class form作成
 
                 If Cells(j, contコード値指定列) <> "" Then
 
-                    jpNameWK = Split(Cells(j, contコード値指定列), ".")
+                    Split_ELEMENTS_CODE = Split(Cells(j, contコード値指定列), ".")
 
                     ' Four dot-separated parts mark a DB element, and two parts a fixed element
                     ' whose code is the second part. Any other count sets neither flag.
-                    If UBound(jpNameWK) = 3 Then
-                        validationWK = True
-                    ElseIf UBound(jpNameWK) = 1 Then
+                    If UBound(Split_ELEMENTS_CODE) = 3 Then
+                        dbELEMENTSFlg = True
+                    ElseIf UBound(Split_ELEMENTS_CODE) = 1 Then
                         'ELEMENTS_CODEが１つ
                         fixELEMENTSFlg = True
 
@@ -365,7 +365,7 @@ Public Class form作成
                         isCheckEleWK.Add("■{ItmJpnName}■", Trim(Cells(j, cont項目名日本語列)))
                         isCheckEleWK.Add("■{Item_name}■", キャメル変換(Cells(j, cont項目名ID列), True))
                         isCheckEleWK.Add("■{item_name}■", キャメル変換(Cells(j, cont項目名ID列), False))
-                        isCheckEleWK.Add("■{ELEMENTS_CODE}■", jpNameWK(1))
+                        isCheckEleWK.Add("■{ELEMENTS_CODE}■", Split_ELEMENTS_CODE(1))
 
                         ' Dictionary.Add raises an error on a duplicate key, so two rows with the
                         ' same camel-cased name stop the run.
@@ -383,7 +383,7 @@ Public Class form作成
                         Next
 
                         If isJoinChildInsFlg = False Then
-                            validationJoincWK = validationWK
+                            dbELEMENTSJoincFlg = dbELEMENTSFlg
                             fixELEMENTSJoincFlg = fixELEMENTSFlg
                         End If
 
@@ -415,7 +415,7 @@ Public Class form作成
                 ' For DB element items, the group 1 annotations built above are replaced by a
                 ' note, keeping a required check only when column 12 is set. For BIGINT the group
                 ' 2 annotations are dropped too.
-                If validationWK = True Then
+                If dbELEMENTSFlg = True Then
                     If Trim(Left(UCase(Cells(j, cont属性列)), 6)) = "BIGINT" Then
                         hairetu_qq(6, 2) = vbTab & "//DbELEMENTSでのチェックはControllerで行う" & IIf(Cells(j, cont必須列) <> "", vbCrLf & vbTab & "@NotNull(groups={GroupOrder1.class})", "")
                         hairetu_qq(7, 2) = ""
@@ -460,10 +460,10 @@ Public Class form作成
 
                 messagesProperties1WKMain = messagesProperties1WKMain & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "Form.■{item_name}■=『■{ItmJpnName}■』", hairetu_qq) & vbCrLf
 
-                ' The list form gets one key per index from [0] to [9], since CInt("10") = 10. A
+                ' The list form gets one key per index from [0] to [LIST_MAXLINE - 1]. A
                 ' table with 3 items yields 30 label lines, plus 10 typeMismatch lines for each
                 ' BIGINT or DATE item.
-                For aa = 0 To CInt("10") - 1
+                For aa = 0 To CInt(LIST_MAXLINE) - 1
 
                     messagesProperties1WKList = messagesProperties1WKList & 文字列変換(キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) & "FormList[" & aa & "].■{item_name}■=『■{ItmJpnName}■』", hairetu_qq) & vbCrLf
 
@@ -497,7 +497,7 @@ Public Class form作成
                         End If
                     Next
                     If isJoinChildItmFlg = False Then
-                        If validationWK = True Then
+                        If dbELEMENTSFlg = True Then
                             If Trim(Left(UCase(Cells(j, cont属性列)), 6)) = "BIGINT" Then
                                 hairetu_qq(6, 2) = vbTab & "//DbELEMENTSでのチェックはControllerで行う" & IIf(Cells(j, cont必須列) <> "", vbCrLf & vbTab & "@NotNull(groups={GroupOrder1.class})", "")
                                 hairetu_qq(7, 2) = ""
@@ -577,10 +577,10 @@ Public Class form作成
                 End If
 
                 If Cells(j, contコード値指定列) <> "" Then
-                    jpNameWK = Split(Cells(j, contコード値指定列), ".")
-                    If UBound(jpNameWK) = 3 Then
-                        validationSrchWK = True
-                    ElseIf UBound(jpNameWK) = 1 Then
+                    Split_ELEMENTS_CODE = Split(Cells(j, contコード値指定列), ".")
+                    If UBound(Split_ELEMENTS_CODE) = 3 Then
+                        dbELEMENTSSrchFlg = True
+                    ElseIf UBound(Split_ELEMENTS_CODE) = 1 Then
                         fixELEMENTSSrchFlg = True
 
                         ' Search checkbox items are kept out of the isCheckEle block. They get
@@ -590,7 +590,7 @@ Public Class form作成
                             isCheckEleWK.Add("■{ItmJpnName}■", Trim(Cells(j, cont項目名日本語列)))
                             isCheckEleWK.Add("■{Item_name}■", キャメル変換(Cells(j, cont項目名ID列), True))
                             isCheckEleWK.Add("■{item_name}■", キャメル変換(Cells(j, cont項目名ID列), False))
-                            isCheckEleWK.Add("■{ELEMENTS_CODE}■", jpNameWK(1))
+                            isCheckEleWK.Add("■{ELEMENTS_CODE}■", Split_ELEMENTS_CODE(1))
                             isCheckElesSrch_qqWK.Add(キャメル変換(Cells(j, cont項目名ID列), False), isCheckEleWK)
                         End If
 
@@ -626,7 +626,7 @@ Public Class form作成
 
                     End If
 
-                ElseIf validationSrchWK = True Then
+                ElseIf dbELEMENTSSrchFlg = True Then
                     If Trim(Left(UCase(Cells(j, cont属性列)), 6)) = "BIGINT" Then
                         A03_02_EntityItmsWK = 先頭以外に改行付加(A03_02_EntityItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "03_01_06_EntityItmForElementLong部品.txt", hairetu_qq) & vbCrLf
 
@@ -645,8 +645,8 @@ Public Class form作成
                     Else
                         If Left(Cells(j, cont項目チェック内容列), Len("検索チェックボックス")) = "検索チェックボックス" Then
                             hairetu_qq(10, 1) = "■{ELEMENTS_CODE}■"
-                            If Cells(j, contコード値指定列) <> "" AndAlso UBound(jpNameWK) = 1 Then
-                                hairetu_qq(10, 2) = jpNameWK(1)
+                            If Cells(j, contコード値指定列) <> "" AndAlso UBound(Split_ELEMENTS_CODE) = 1 Then
+                                hairetu_qq(10, 2) = Split_ELEMENTS_CODE(1)
                             Else
                                 hairetu_qq(10, 2) = ""
                             End If
@@ -673,11 +673,11 @@ Public Class form作成
 
             ' A single row setting a flag is enough to make the matching shared fragment appear
             ' once for the whole table.
-            If validationSrchWK = True Then
+            If dbELEMENTSSrchFlg = True Then
                 publicDbELEMENTSSrchFlg = True
             End If
 
-            If validationWK = True Then
+            If dbELEMENTSFlg = True Then
                 publicDbELEMENTSFlg = True
             End If
 
@@ -689,7 +689,7 @@ Public Class form作成
                 publicFixELEMENTSFlg = True
             End If
 
-            If validationJoincWK = True Then
+            If dbELEMENTSJoincFlg = True Then
                 publicJoinChildDbELEMENTSFlg = True
             End If
 
