@@ -59,7 +59,7 @@ Public Class AmendViewとRegisterView作成
             テーブル名 & "Register.html", data)
 
         dataUpCsv = ""
-        s = 10
+        s = cont項目開始行
         Do While Cells(s, cont項目名ID列) <> ""
             ' VB And binds tighter than Or, so only the column 10 test is guarded by the length
             ' check. Timestamps and シーケンス columns are left out of the CSV header.
@@ -130,7 +130,7 @@ Public Class AmendViewとRegisterView作成
         '-------------------------------------------------
         ReDim dim項目名Array(0)
         ReDim dim項目名Array2(0)
-        row = 10
+        row = cont項目開始行
         i = 1
         gyou_su1 = 1
 

@@ -16,7 +16,7 @@ Public Class DDL文作成Otaasuke
             If 生成テーブルか(idx) Then
                 列達 = ""
                 キー達 = New List(Of KeyValuePair(Of Double, String))
-                r = contStart列
+                r = cont項目開始行
                 Do Until CellsOnIDX(idx, r, cont項目名ID列) = ""
                     置換 = New Object(100, 2) {}
                     置換(1, 1) = "■{item_nameCol}■"

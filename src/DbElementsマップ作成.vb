@@ -54,7 +54,7 @@ Public Class DbElementsマップ作成
                     DbElement達("■{" & p小 & "ItemCol}■") = LCase(KEY項目)
                     DbElement達("■{" & P & "Name}■") = キャメル変換(Trim(CellsOnIDX(コード一覧表IDX, r, constコード一覧表コード分類名の項目ID列)), True)
                     DbElement達("■{" & p小 & "Name}■") = キャメル変換(Trim(CellsOnIDX(コード一覧表IDX, r, constコード一覧表コード分類名の項目ID列)), False)
-                    i = contStart列
+                    i = cont項目開始行
                     Do Until CellsOnIDX(idx, i, cont項目名ID列) = ""
                         If LCase(Trim(CellsOnIDX(idx, i, cont項目名ID列))) = LCase(KEY項目) Then DbElement達("■{" & P & "TblZokusei}■") = Trim(CellsOnIDX(idx, i, cont属性列))
                         i = i + 1

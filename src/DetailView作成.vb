@@ -9,7 +9,7 @@ Public Class DetailView作成
 
         ReDim H項目値(0)
         Dim ﾍｯﾀﾞｰ項目値作成 As New JSP項目値作成
-        i = 10
+        i = cont項目開始行
         maxIDX = 0
         Do While Cells(i, cont項目名ID列) <> ""
             ' Finds the largest display-order number in column 5 from row 10 down to the first
@@ -21,7 +21,7 @@ Public Class DetailView作成
         Loop
 
         ReDim H項目値(maxIDX)
-        i = 10
+        i = cont項目開始行
         Do While Cells(i, cont項目名ID列) <> ""
             If Cells(i, contPK列) <> "" Then
                 H項目値(Cells(i, contPK列)) = キャメル変換(Cells(i, cont項目名ID列), False)
@@ -70,7 +70,7 @@ Public Class DetailView作成
         Dim j: j = 1
         Dim データ列IDX: データ列IDX = 1
 
-        maxI = 10
+        maxI = cont項目開始行
         Do While Cells(maxI, cont項目名ID列) <> ""
             Dim bln主キーだったｶﾗﾑ達FLG As Boolean = True
 

@@ -152,7 +152,7 @@ Public Class Joinテーブル達マップ作成
                     ' First check: every listed key must be a column with a PK order in column 5.
                     For 親 = 0 To UBound(親テーブルPKArr)
                         主キーあり = "なし"
-                        idy = 10 'PK列
+                        idy = cont項目開始行 'PK列
                         Do While CellsOnIDX(idx, idy, cont項目名ID列) <> ""
                             If LCase(Trim(CellsOnIDX(idx, idy, cont項目名ID列))) = 親テーブルPKArr(親) And Trim(CellsOnIDX(idx, idy, contPK列)) <> "" Then
                                 主キーあり = "あり"
@@ -166,7 +166,7 @@ Public Class Joinテーブル達マップ作成
                     Next
                     ' Second check: every PK column on the sheet must be listed. A partial key is
                     ' rejected.
-                    idy = 10
+                    idy = cont項目開始行
                     Do While CellsOnIDX(idx, idy, cont項目名ID列) <> ""
                         If Trim(CellsOnIDX(idx, idy, contPK列)) <> "" Then
                             主キーあり = "なし"
@@ -200,7 +200,7 @@ Public Class Joinテーブル達マップ作成
                     子テーブルシート名 = シート名配列達(idx)
                     For 子 = 0 To UBound(子テーブルPKArr)
                         主キーあり = "なし"
-                        idy = 10
+                        idy = cont項目開始行
                         Do While Trim(CellsOnIDX(idx, idy, cont項目名ID列)) <> ""
                             If LCase(Trim(CellsOnIDX(idx, idy, cont項目名ID列))) = 子テーブルPKArr(子) And Trim(CellsOnIDX(idx, idy, contPK列)) <> "" Then
                                 主キーあり = "あり"
@@ -213,7 +213,7 @@ Public Class Joinテーブル達マップ作成
                         End If
                     Next
                     Dim 項目名replaced As Dictionary = New Dictionary
-                    idy = 10
+                    idy = cont項目開始行
                     Do While Trim(CellsOnIDX(idx, idy, cont項目名ID列)) <> ""
                         ' 登録日時 and 更新日時 are left out of all three lists. Their rows still count
                         ' toward the blank-row stop.

@@ -175,7 +175,7 @@ Module Module1_一気にPGM作成Otaasuke
         Call New upload作成().TblUpload作成()
 
         'C_idx詳細画面表示項目順配列 作成
-        idx = 10
+        idx = cont項目開始行
         ファイルIDX = 0
         ' Item rows start at row 10 and end at the first empty column 4. The rows are counted
         ' first, then stored 1-based with slot 0 unused. Rows 10 to 14 give size 5 holding 10 to
@@ -186,7 +186,7 @@ Module Module1_一気にPGM作成Otaasuke
         Loop
         ReDim C_idx詳細画面表示項目順配列(ファイルIDX)
 
-        idx = 10
+        idx = cont項目開始行
         ファイルIDX = 1
         Do While Cells(idx, cont項目名ID列) <> ""
             C_idx詳細画面表示項目順配列(ファイルIDX) = idx
@@ -211,7 +211,7 @@ Module Module1_一気にPGM作成Otaasuke
             MsgAndFile("項目名インデントに" & C_maxIndent & "が入力されていますが4以上はサポートしていません。3以下を入れて再度やり直してください。", sw, MessageBoxIcon.Error)
         End If
 
-        idx = 10
+        idx = cont項目開始行
         ファイルIDX = 0
         Do While Cells(idx, cont項目名ID列) <> ""
             If Cells(idx, cont項目名日本語列) <> "登録日時" And Cells(idx, cont項目名日本語列) <> "更新日時" Then
@@ -220,7 +220,7 @@ Module Module1_一気にPGM作成Otaasuke
             idx = idx + 1
         Loop
         ReDim C_idxAmend詳細画面表示項目順配列(ファイルIDX)
-        idx = 10
+        idx = cont項目開始行
         ファイルIDX = 1
         Do While Cells(idx, cont項目名ID列) <> ""
             If Cells(idx, cont項目名日本語列) <> "登録日時" And Cells(idx, cont項目名日本語列) <> "更新日時" Then
@@ -249,7 +249,7 @@ Module Module1_一気にPGM作成Otaasuke
         ' position.
         ReDim C_TDインデントデータ(C_maxj, 5)
         Call C_TDインデントデータ作成(C_idx詳細画面表示項目順配列)
-        idx = 10
+        idx = cont項目開始行
         ファイルIDX = 0
         ' Column 14 gives the search order. The array is sized by its largest value, so values 1
         ' and 3 give size 3 with slot 2 left empty. A duplicate number keeps the later row.
@@ -263,7 +263,7 @@ Module Module1_一気にPGM作成Otaasuke
         Loop
 
         ReDim C_idx検索項目順配列(ファイルIDX)
-        idx = 10
+        idx = cont項目開始行
         Do While Cells(idx, cont項目名ID列) <> ""
             If Cells(idx, cont検索項目順) <> "" And IsNumeric(Cells(idx, cont検索項目順)) Then
                 C_idx検索項目順配列(Integer.Parse(Cells(idx, cont検索項目順))) = idx

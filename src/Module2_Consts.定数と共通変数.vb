@@ -69,7 +69,7 @@ Module Module2_Consts
     Public C_DOWNLOADCSVFORCASESデータ
     Public C_DUMMY_ITEM_SQL_COUNT
     Public C_必須ディフォルト
-    Public Const contStart列 As Integer = 10
+    Public Const cont項目開始行 As Integer = 10
     Public Const contテーブル設定MAX行 As Integer = 400
 
     Public C_CLASS_NAME

@@ -216,7 +216,7 @@ Module Module4_Utils
     End Function
 
     Public Function 画像項目ファイル項目あり() As Boolean
-        Dim i = contStart列
+        Dim i = cont項目開始行
         Do While Cells(i, cont項目名ID列) <> ""
             If Left(Cells(i, cont項目チェック内容列), 2) = "画像" Or Left(Cells(i, cont項目チェック内容列), 4) = "ファイル" Then Return True
             i = i + 1
@@ -234,7 +234,7 @@ Module Module4_Utils
         Dim j = 1
         Do
             Dim found = False
-            Dim i = contStart列
+            Dim i = cont項目開始行
             Do While Cells(i, cont項目名ID列) <> ""
                 If Trim(Cells(i, contPK列)) = Trim(Str(j)) Then
                     result = If(result = "", "", result & " + """ & C_IMAGE_OR_FILE_PK_DIR_SEPARATER & """ + ") & obj & ".get" & キャメル変換(Cells(i, cont項目名ID列), True) & "()"
@@ -276,7 +276,7 @@ Module Module4_Utils
     ''' <summary>The key items (lower camel) of the active sheet in column-5 order.</summary>
     Public Function キー項目名達() As IList(Of String)
         Dim 結果 As New SortedList(Of Integer, String)
-        Dim i = contStart列
+        Dim i = cont項目開始行
         Do While Cells(i, cont項目名ID列) <> ""
             If IsNumeric(Cells(i, contPK列)) Then 結果(CInt(Cells(i, contPK列))) = キャメル変換(Cells(i, cont項目名ID列), False)
             i = i + 1

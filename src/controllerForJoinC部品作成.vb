@@ -325,7 +325,7 @@ Public Class controllerForJoinC部品作成
         ' with "シーケンス" also carries a key order in column 5.
         Public_PK_シーケンス有無 = "無"
         Dim pkCnt = 0
-        i = 10
+        i = cont項目開始行
         ' Data rows start at row 10 and end at the first row with an empty column 4. Row 1
         ' holds the program name in column 3.
         Do While Cells(i, cont項目名ID列) <> ""
@@ -349,7 +349,7 @@ Public Class controllerForJoinC部品作成
         For j = 1 To pkCnt
             ReDim DbElementsWork(100, 2)
 
-            i = 10
+            i = cont項目開始行
             Do While Cells(i, cont項目名ID列) <> ""
 
                 If Trim(Cells(i, contPK列)) = Trim(Str(j)) Then
@@ -563,7 +563,7 @@ Public Class controllerForJoinC部品作成
         Dim updList_doWk = pkDir作成("updList_do")
         Dim del_doWk = pkDir作成("del_do")
 
-        i = 10
+        i = cont項目開始行
         Do While Cells(i, cont項目名ID列) <> ""
 
 

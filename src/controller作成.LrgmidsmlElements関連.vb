@@ -372,7 +372,7 @@ Partial Public Class controller作成
         Public_PK_シーケンス有無 = "無"
 
         W_I = 0
-        CRow = 10
+        CRow = cont項目開始行
         ' Key rows start at sheet row 10 and end at the first row whose column 4 is empty, so a
         ' blank column 4 inside the list ends the scan early.
         Do Until (Cells(CRow, cont項目名ID列) = "")
@@ -395,7 +395,7 @@ Partial Public Class controller作成
         '--- プライメリキーがある場合！。... start
         For i = 1 To W_I
             ReDim A01_03_01_PackageEntityJoinAllTableObject_A02_02_PackageEntityTable_B01_05_colDef(100, 2)
-            CRow = 10
+            CRow = cont項目開始行
             Do Until (Cells(CRow, cont項目名ID列) = "")
                 ' Str puts a leading space before a positive number, so Trim is needed: Str(2)
                 ' gives " 2", which is compared as "2".

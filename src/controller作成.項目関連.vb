@@ -49,7 +49,7 @@ Partial Public Class controller作成
         Dim updDo = pkDir作成("upd_do")
         Dim updListDo = pkDir作成("updList_do")
         Dim delDo = pkDir作成("del_do")
-        i = 10
+        i = cont項目開始行
         ' The scan stops at the first row whose column 4 is empty, so a blank row ends the column
         ' list.
         While Cells(i, cont項目名ID列) <> ""

@@ -50,7 +50,7 @@ Public Class csv作成
 
         ' Item rows start at row 10. The first blank in column 4 ends the list, so rows after a
         ' gap are ignored.
-        j = 10
+        j = cont項目開始行
         Do While Cells(j, cont項目名ID列) <> ""
 
             ' A fresh array for each row, so no row inherits a placeholder from the previous one.

@@ -116,7 +116,7 @@ Public Class entity作成
         PKCountWk = 0
 
         GenEntity_EntityItem_Tag = New Object(100, 2) {}
-        FldRow = 10
+        FldRow = cont項目開始行
 
         ' Columns are read from row 10 down, and the first blank name in column 4 ends the list. A
         ' gap row therefore hides every column below it.

@@ -270,7 +270,7 @@ Public Class form作成
         ' This first pass over all rows has to run before the main pass. The image/file flag
         ' changes the annotations of every 半角 row, including rows above the first image or file
         ' row.
-        j = 10
+        j = cont項目開始行
         Do While Cells(j, cont項目名ID列) <> ""
             If Left(Cells(j, cont項目チェック内容列), Len("画像")) = "画像" Or Left(Cells(j, cont項目チェック内容列), Len("ファイル")) = "ファイル" Then
                 イメージファイルFlg = True
@@ -280,7 +280,7 @@ Public Class form作成
 
         ReDim hairetu_qq(100, 2)
 
-        j = 10
+        j = cont項目開始行
         Do While Cells(j, cont項目名ID列) <> ""
 
             dbELEMENTSFlg = False         'validation変数初期化

@@ -47,7 +47,7 @@ Public Class mail作成
         ' Both start empty so that an empty DETAILS_ForParent means "no child variant".
         DETAILSWK = "" : DETAILS_ForParentWK = ""
 
-        i = 10
+        i = cont項目開始行
         ' Columns start at row 10 and the first blank column name in column 4 ends the list.
         Do While Cells(i, cont項目名ID列) <> ""
             ' Cleared every row so that ITEM_NAME_NAME set for a coded column does not carry over

@@ -14,7 +14,7 @@ Public Class repository作成
         Dim pkCounts = 0
         Dim i, j
 
-        i = 10 ' フォームの項目は、第 10行目から！
+        i = cont項目開始行 ' フォームの項目は、第 10行目から！
         While Cells(i, cont項目名ID列) <> ""
             If Trim(Cells(i, contPK列)) <> "" Then pkCounts = pkCounts + 1
             i = i + 1
@@ -26,7 +26,7 @@ Public Class repository作成
         End If
 
         For j = 1 To pkCounts
-            i = 10
+            i = cont項目開始行
             While Cells(i, cont項目名ID列) <> ""
                 If Trim(Cells(i, contPK列)) = Trim(Str(j)) Then
                     wk(1, 1) = "■{item_name}■"

@@ -455,7 +455,7 @@ Public Class service作成
         pkCounts = 0
         ' Form rows start at row 10, and the scan stops at the first row whose column 4 is empty,
         ' so a blank name row hides every row after it.
-        i = 10 ' フォームの項目は、第 10行目から！
+        i = cont項目開始行 ' フォームの項目は、第 10行目から！
         While Cells(i, cont項目名ID列) <> ""
 
             ' Any non-blank column 5 marks a primary key and is counted here.
@@ -476,7 +476,7 @@ Public Class service作成
 
             wk = New Object(100, 2) {}
 
-            i = 10 ' フォームの項目は、第 10行目から！
+            i = cont項目開始行 ' フォームの項目は、第 10行目から！
             While Cells(i, cont項目名ID列) <> ""
 
                 ' Str puts a leading space before a positive number, so both sides are trimmed
@@ -551,7 +551,7 @@ Public Class service作成
         End If
 
         ' 2019-07-31 Add Photo
-        i = 10 ' フォームの項目は、第 10行目から！
+        i = cont項目開始行 ' フォームの項目は、第 10行目から！
         While Cells(i, cont項目名ID列) <> ""
 
             ' A fresh array per row keeps the sequence values in rows 10 to 13, filled only for

@@ -11,7 +11,7 @@ Public Class upload作成
 
         Dim wk = New Object(100, 2) {}
         Dim UploadItms = ""
-        Dim i = 10 ' フォームの項目は、第 10行目から！
+        Dim i = cont項目開始行 ' フォームの項目は、第 10行目から！
         While Cells(i, cont項目名ID列) <> ""
             wk = New Object(100, 2) {}
             wk(1, 1) = "■{item_name}■"

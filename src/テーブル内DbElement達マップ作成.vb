@@ -13,7 +13,7 @@ Public Class テーブル内DbElement達マップ作成
         Dim r, i, 指定, P, 部品
         Dim DbElement達 As Scripting.Dictionary
 
-        r = contStart列
+        r = cont項目開始行
         Do Until Cells(r, cont項目名ID列) = ""
             指定 = Split(Trim(Cells(r, contコード値指定列)), ".")
             If UBound(指定) = 3 Then
