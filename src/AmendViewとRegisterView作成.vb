@@ -6,7 +6,7 @@ Public Class AmendViewとRegisterView作成
         'オートクリエイト起点
 
         Dim s As Object
-        Dim 項目名 As Object
+        Dim 項目行 As Object
         Dim テーブル名 As Object
         Dim 画像項目ファイル項目FLG As Object
         Dim viewとmodel作成cls As JSP項目値作成
@@ -31,8 +31,8 @@ Public Class AmendViewとRegisterView作成
         data = ""
         項目名Array2 = DBコード項目Array作成(C_idx検索後表示項目順配列, "", "AV")
         For s = 1 To UBound(C_idx検索後表示項目順配列)
-            項目名 = C_idx検索後表示項目順配列(s)
-            data = data & viewとmodel作成cls.JSP項目値作成(項目名, "", "AV", 項目名Array2) & vbCrLf
+            項目行 = C_idx検索後表示項目順配列(s)
+            data = data & viewとmodel作成cls.JSP項目値作成(項目行, "", "AV", 項目名Array2) & vbCrLf
         Next
 
         data = hinagata_AmendRegister作成(UCase(Cells(cont当テーブル名行, cont当テーブル名列)), テーブル名, data)
@@ -103,7 +103,7 @@ Public Class AmendViewとRegisterView作成
         Dim dat(10, 2) As Object
         Dim ret As Object
         Dim buff As Object
-        Dim 連番id As Object
+        Dim 子プログラム名 As Object
 
         Dim cls As New JSP項目値作成
         Dim dim項目名Array() As Object
@@ -112,7 +112,7 @@ Public Class AmendViewとRegisterView作成
         '「frmAutoCreate.AmendViewとRegisterView作成」から呼ばれる時
         C_JOIN_FORM = "Form"
 
-        arrJoinテーブル主キー = Split(CStr(Joinテーブルマップ.Item("子テーブル主キー")), ",")
+        arrJoinテーブル主キー = Split(Joinテーブルマップ.Item("子テーブル主キー"), ",")
         アクティブシートIDX = シートIDXMap(Public_Joinテーブルマップ.Item("子テーブルシート名"))
 
         ' 画像項目ファイル項目FLG is ByRef and is only ever raised to True here, so a file item on the child
@@ -123,7 +123,7 @@ Public Class AmendViewとRegisterView作成
             画像項目ファイル項目FLG = 画像項目ファイル項目あり()
         End If
 
-        連番id = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
+        子プログラム名 = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
 
         '-------------------------------------------------
         '   ■項目名自動取得
@@ -277,11 +277,11 @@ Public Class AmendViewとRegisterView作成
             ' Items with column 5 set use LRVjoin while existKbn is empty and LAVjoin once it is
             ' set.
             If Cells(row, contPK列) <> "" Then
-                dataInput = dataInput & "                <th:block th:if=""*{" & 連番id & "JoinCFormList[__${status.index}__].existKbn == ''}"">" & vbCrLf
+                dataInput = dataInput & "                <th:block th:if=""*{" & 子プログラム名 & "JoinCFormList[__${status.index}__].existKbn == ''}"">" & vbCrLf
                 dataInput = dataInput & cls.JSP項目値作成(row, "", "LRVjoin", 項目名Array2) & vbCrLf
                 dataInput = dataInput & "                </th:block>" & vbCrLf
 
-                dataInput = dataInput & "                <th:block th:if=""*{" & 連番id & "JoinCFormList[__${status.index}__].existKbn != ''}"">" & vbCrLf
+                dataInput = dataInput & "                <th:block th:if=""*{" & 子プログラム名 & "JoinCFormList[__${status.index}__].existKbn != ''}"">" & vbCrLf
                 dataInput = dataInput & cls.JSP項目値作成(row, "", "LAVjoin", 項目名Array2) & vbCrLf
                 dataInput = dataInput & "                </th:block>" & vbCrLf
             Else
@@ -294,7 +294,7 @@ Public Class AmendViewとRegisterView作成
         dataInput2 = ""
         If Gyou_ichi > 1 Then
             ' The second row of a child record is output only while delKbn is empty.
-            dataInput2 = dataInput2 & vbTab & vbTab & vbTab & " <th:block th:if=""*{" & 連番id & "JoinCFormList[__${status.index}__].delKbn == ''}"">" & vbCrLf
+            dataInput2 = dataInput2 & vbTab & vbTab & vbTab & " <th:block th:if=""*{" & 子プログラム名 & "JoinCFormList[__${status.index}__].delKbn == ''}"">" & vbCrLf
             dataInput2 = dataInput2 & vbTab & vbTab & vbTab & "<tr>" & vbCrLf
             Gyou_ichi_i = 1
             項目名Array2 = DBコード項目Array作成(dim項目名Array2, "", "LRV")
@@ -302,11 +302,11 @@ Public Class AmendViewとRegisterView作成
                 row = dim項目名Array(i)
                 C_ROWSPAN = ""
                 If Cells(row, contPK列) <> "" Then
-                    dataInput2 = dataInput2 & "                <th:block th:if=""*{" & 連番id & "JoinCFormList[__${status.index}__].existKbn == ''}"">" & vbCrLf
+                    dataInput2 = dataInput2 & "                <th:block th:if=""*{" & 子プログラム名 & "JoinCFormList[__${status.index}__].existKbn == ''}"">" & vbCrLf
                     dataInput2 = dataInput2 & cls.JSP項目値作成(row, "", "LRVjoin", 項目名Array2) & vbCrLf
                     dataInput2 = dataInput2 & "                </th:block>" & vbCrLf
 
-                    dataInput2 = dataInput2 & "                <th:block th:if=""*{" & 連番id & "JoinCFormList[__${status.index}__].existKbn != ''}"">" & vbCrLf
+                    dataInput2 = dataInput2 & "                <th:block th:if=""*{" & 子プログラム名 & "JoinCFormList[__${status.index}__].existKbn != ''}"">" & vbCrLf
                     dataInput2 = dataInput2 & cls.JSP項目値作成(row, "", "LAVjoin", 項目名Array2) & vbCrLf
                     dataInput2 = dataInput2 & "                </th:block>" & vbCrLf
                 Else

@@ -50,18 +50,18 @@ Public Class DetailView作成
            Join親テーブル達マップ(LCase(Cells(cont当テーブルID行, cont当テーブルID列))))
         End If
 
-        フォルダ指定File出力("\作成先フォルダ\demo-spring-mireno\src\main\resources\templates\members\admin\" & CRU, "" & CRU & "Detail.html", data)
+        フォルダ指定File出力("\作成先フォルダ\demo-spring-mireno\src\main\resources\templates\members\admin\" & CRU, CRU & "Detail.html", data)
 
         ﾍｯﾀﾞｰ項目値作成 = Nothing
 
     End Sub
 
     Function 子一覧DetailView作成(ByRef 変換後data As String, ByRef 現在のシート名 As String, ByRef Joinテーブルマップ As Scripting.Dictionary)
-        Dim i, maxI, maxI1Line, 分割数, 項目配列, y
+        Dim i, row, maxI1Line, 分割数, 項目配列, y
         Dim ReplaceArray(10, 2)
         Dim H項目値 As New JSP項目値作成
 
-        Dim Join子Iryouku = Split(Joinテーブルマップ("子テーブル主キー"), ",")
+        Dim Join子主キー = Split(Joinテーブルマップ("子テーブル主キー"), ",")
 
         アクティブシートIDX = シートIDXMap(Public_Joinテーブルマップ("子テーブルシート名"))
         Dim arrTitleColumnsIDX(0)
@@ -70,27 +70,27 @@ Public Class DetailView作成
         Dim j: j = 1
         Dim データ列IDX: データ列IDX = 1
 
-        maxI = cont項目開始行
-        Do While Cells(maxI, cont項目名ID列) <> ""
-            Dim bln主キーだったｶﾗﾑ達FLG As Boolean = True
+        row = cont項目開始行
+        Do While Cells(row, cont項目名ID列) <> ""
+            Dim bln主キー以外ｶﾗﾑFLG As Boolean = True
 
             ' Child primary-key columns get no title or list cell, but they stay in
             ' arrDataColumnsIDX.
-            For y = 0 To UBound(Join子Iryouku)
-                If LCase(Cells(maxI, cont項目名ID列)) = LCase(Join子Iryouku(y)) Then
-                    bln主キーだったｶﾗﾑ達FLG = False
+            For y = 0 To UBound(Join子主キー)
+                If LCase(Cells(row, cont項目名ID列)) = LCase(Join子主キー(y)) Then
+                    bln主キー以外ｶﾗﾑFLG = False
                 End If
             Next
-            If bln主キーだったｶﾗﾑ達FLG = True Then
+            If bln主キー以外ｶﾗﾑFLG = True Then
                 ReDim Preserve arrTitleColumnsIDX(j)
-                arrTitleColumnsIDX(j) = maxI
+                arrTitleColumnsIDX(j) = row
                 j = j + 1
             End If
             ReDim Preserve arrDataColumnsIDX(データ列IDX)
-            arrDataColumnsIDX(データ列IDX) = maxI
+            arrDataColumnsIDX(データ列IDX) = row
             データ列IDX = データ列IDX + 1
 
-            maxI = maxI + 1
+            row = row + 1
         Loop
 
         項目数 = UBound(arrTitleColumnsIDX)

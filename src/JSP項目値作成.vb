@@ -46,7 +46,7 @@ Public Class JSP項目値作成
     Public Function 分類取得(ByVal 行 As Object) As String
         If Cells(行, cont項目チェック内容列) = "タイムスタンプ" Or Cells(行, cont項目名日本語列) = "登録日時" Or Cells(行, cont項目名日本語列) = "更新日時" Then Return "タイムスタンプ"
         If Left(Cells(行, cont項目チェック内容列), 5) = "シーケンス" Then Return "シーケンス"
-        For i = 3 To 37
+        For i = const項目チェック内容と必要パラメータ開始行 To const項目チェック内容と必要パラメータ終了行
             If Cells(行, cont項目チェック内容列) <> "" And Cells(行, cont項目チェック内容列) = CellsForコンスタント(i, const項目チェック内容と必要パラメータ開始列) Then Return CellsForコンスタント(i, 8)
         Next
         Return ""

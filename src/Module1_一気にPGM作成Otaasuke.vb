@@ -1,11 +1,5 @@
 Module Module1_一気にPGM作成Otaasuke
 #Disable Warning BC42105 ' 関数が値をすべての制御パスで返しません
-#Disable Warning BC42105 ' 関数が値をすべての制御パスで返しません
-#Disable Warning BC42105 ' 関数が値をすべての制御パスで返しません
-#Disable Warning BC42105 ' 関数が値をすべての制御パスで返しません
-#Disable Warning BC42105 ' 関数が値をすべての制御パスで返しません
-#Disable Warning BC42105 ' 関数が値をすべての制御パスで返しません
-#Disable Warning BC42105 ' 関数が値をすべての制御パスで返しません
     Sub 一気にPGM作成(ByVal sw As System.IO.StreamWriter)
 
         Dim messagesProperties1 As Object
@@ -346,7 +340,7 @@ Module Module1_一気にPGM作成Otaasuke
             idx2 = ""
             ' Rows 3 to 37 of the constant sheet map the type in column 10 to a category in column
             ' 8. Only the categories listed below get heading data; other rows are left blank.
-            For constIDX = 3 To 37 '    デフォルトから追加に変更 37）
+            For constIDX = const項目チェック内容と必要パラメータ開始行 To const項目チェック内容と必要パラメータ終了行 '    デフォルトから追加に変更 37）
                 If Cells(j, cont項目チェック内容列) = CellsForコンスタント(constIDX, const項目チェック内容と必要パラメータ開始列) Then
                     idx2 = CellsForコンスタント(constIDX, 8)
                     Exit For
