@@ -31,10 +31,10 @@ Public Class csv作成
         hinagataCsv_Para(4, 1) = "■{01_02_CsvItms}■"
         hinagataCsv_Para(4, 2) = A01_02_CsvItms
 
-        Dim hinagataControllerStr
-        hinagataControllerStr = hinagataグループ名指定のhinagata変換(hinagataCsv, "01_00_TblCsv.txt", hinagataCsv_Para)
+        Dim hinagataCsvStr
+        hinagataCsvStr = hinagataグループ名指定のhinagata変換(hinagataCsv, "01_00_TblCsv.txt", hinagataCsv_Para)
 
-        フォルダ指定File出力("\作成先フォルダ\demo-spring-mireno\src\main\java\com\mireno\demo\csv", hinagataCsv_Para(2, 2) & "Csv.java", hinagataControllerStr)
+        フォルダ指定File出力("\作成先フォルダ\demo-spring-mireno\src\main\java\com\mireno\demo\csv", hinagataCsv_Para(2, 2) & "Csv.java", hinagataCsvStr)
 
     End Sub
 

@@ -41,7 +41,7 @@ Public Class mail作成
         ' The map is keyed by the lowercased table name from C1.
         If Join子テーブル達マップ.Exists(LCase(Cells(cont当テーブルID行, cont当テーブルID列))) Then
             子へ追加項目げと親へ追加項目げ = True
-            Join親PK = Split(CType(Join子テーブル達マップ(LCase(Cells(cont当テーブルID行, cont当テーブルID列))), Scripting.Dictionary)("子テーブル主キー"), ",")
+            Join親PK = Split(Join子テーブル達マップ(LCase(Cells(cont当テーブルID行, cont当テーブルID列)))("子テーブル主キー"), ",")
         End If
 
         ' Both start empty so that an empty DETAILS_ForParent means "no child variant".

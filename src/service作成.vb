@@ -20,7 +20,6 @@ Public Class service作成
         ' its replacement. Rows 37 to 42 are filled only for joined tables.
         Dim wk(100, 2)
 
-        Dim temp
 
         Dim i
 
@@ -138,7 +137,6 @@ Public Class service作成
             wk(39, 1) = "■{CHILD_TITLE}■"
             wk(39, 2) = p_Tbl達("子テーブル日本語名")
 
-            temp = Split(p_Tbl達("親テーブル主キー"), ",")
 
             Dim 子テーブルALL主キー
             Dim 子テーブルALL項目
@@ -533,7 +531,7 @@ Public Class service作成
                     PkeysJpn = PkeysJpn & 文字列変換("""『■{ItmJpnName}■』="" + ■{prg_name}■Upload.get■{Item_name}■() + "","" + ", wk)
 
 
-                    pkDir = pkDir & 文字列変換("■{prg_name}■1.get■{Item_name}■() + ""~"" + ", wk)
+                    pkDir = pkDir & 文字列変換("■{prg_name}■1.get■{Item_name}■() + """ & C_IMAGE_OR_FILE_PK_DIR_SEPARATER & """ + ", wk)
 
 
                 End If
@@ -544,10 +542,10 @@ Public Class service作成
 
 
         If Len(pkDir) > 1 Then
-            ' Each key ended with + "~" + after its getter; this cuts that nine-character separator
+            ' Each key ended with + "~" + after its getter; this cuts that separator
             ' after the last key. pkDir has to be finished here, because the item loop below
             ' copies it into every image or file part.
-            pkDir = Left(pkDir, Len(pkDir) - Len(" + ""~"" + "))
+            pkDir = Left(pkDir, Len(pkDir) - Len(" + """ & C_IMAGE_OR_FILE_PK_DIR_SEPARATER & """ + "))
         End If
 
         ' 2019-07-31 Add Photo
@@ -1038,7 +1036,7 @@ Public Class service作成
 
 
         Dim obj
-        Dim tem1
+        Dim エレメントキー
         Dim wk3(100, 2)
         Dim DbElement達 As Scripting.Dictionary
         Dim 分類WK
@@ -1047,10 +1045,10 @@ Public Class service作成
         ' エレメント名 is the caller's split of the dotted column 9 spec. Index 2 is this column's
         ' level, and index 3 is the element key into both maps.
         obj = エレメント名(2)
-        tem1 = エレメント名(3)
+        エレメントキー = エレメント名(3)
 
-        DbElement達 = DbElement達マップ(tem1)
-        テーブル内DbElement達 = テーブル内DbElement達マップ(tem1)
+        DbElement達 = DbElement達マップ(エレメントキー)
+        テーブル内DbElement達 = テーブル内DbElement達マップ(エレメントキー)
 
         分類WK = テーブル内DbElement達("分類WK")
         wk3 = New Object(100, 2) {}
