@@ -48,7 +48,7 @@ Module Module4_Utils
             Dim sh = wb.GetSheetAt(idx - 1)
             Dim maxCol = 0
             For r = 0 To sh.LastRowNum
-                If sh.GetRow(r) IsNot Nothing Then maxCol = Math.Max(maxCol, CInt(sh.GetRow(r).LastCellNum))
+                If sh.GetRow(r) IsNot Nothing Then maxCol = Math.Max(maxCol, sh.GetRow(r).LastCellNum)
             Next
             Dim cellsArr(sh.LastRowNum + 1, maxCol) As String
             For r = 0 To sh.LastRowNum
@@ -332,8 +332,8 @@ Module Module4_Utils
     End Function
 
     ''' <summary>The detail page; 項目一覧 (" + '\'' + ${t.k} + '\','" per key) gives the key values to its script.</summary>
-    Public Function hinagata_Detail作成(ByVal タイトル As Object, ByVal CRU As Object, ByVal 項目一覧 As Object, ByVal data As Object) As String
-        Return 画面作成("Detail.txt", "■{CHILD_LIST}■", 子一覧ひな形("Detail_Child.txt"), "■{TITLE}■", タイトル, "■{PRG_NAME}■", CRU,
+    Public Function hinagata_Detail作成(ByVal タイトル As Object, ByVal テーブル名 As Object, ByVal 項目一覧 As Object, ByVal data As Object) As String
+        Return 画面作成("Detail.txt", "■{CHILD_LIST}■", 子一覧ひな形("Detail_Child.txt"), "■{TITLE}■", タイトル, "■{PRG_NAME}■", テーブル名,
                     "■{KEY_NAMES}■", String.Join(", ", キー項目名達().Select(Function(k) "'" & k & "'")), "■{KEY_ARGS}■", 項目一覧, "■{ITEMS}■", data)
     End Function
 

@@ -7,7 +7,7 @@ Public Class templateなどOtaasuke
     ''' com.mireno.demo の Elements.java（コード一覧表の固定コード）と DbElements.java（大分類・中分類・小分類のコードテーブル参照）。
     ''' </summary>
     Public Sub templateなど_()
-        Dim idx, r, i, 部品, id, KEY項目, 上位KEY達, 上位KEY, メニュー, 固定コード, DbElement達
+        Dim idx, r, i, 部品, id, KEY項目, 上位KEY達, 上位KEY, メニュー, 固定コード, DbElementメソッド達
         Dim 置換(,) As Object = New Object(100, 2) {}
         Dim 分類達 = {"大分類", "中分類", "小分類"}
 
@@ -43,7 +43,7 @@ Public Class templateなどOtaasuke
 
         ' コード一覧表：固定コードは Elements.java、大分類・中分類・小分類は DbElements.java のメソッド
         固定コード = ""
-        DbElement達 = ""
+        DbElementメソッド達 = ""
         上位KEY達 = New Scripting.Dictionary
         r = constコード一覧表開始行
         Do Until Trim(CellsOnIDX(コード一覧表IDX, r, constコード一覧表コードID列)) = ""
@@ -76,7 +76,7 @@ Public Class templateなどOtaasuke
                 置換(6, 1) = "■{midKeyItem}■"
                 置換(6, 2) = 上位KEY(1)
                 上位KEY(i) = キャメル変換(KEY項目, False)
-                DbElement達 = 先頭以外に改行付加(DbElement達) & vbCrLf & hinagataグループ名指定のhinagata変換(hinagataElements, "02_0" & (i + 1) & "_DbElement" & {"Lrg", "Mid", "Sml"}(i) & "部品.txt", 置換)
+                DbElementメソッド達 = 先頭以外に改行付加(DbElementメソッド達) & vbCrLf & hinagataグループ名指定のhinagata変換(hinagataElements, "02_0" & (i + 1) & "_DbElement" & {"Lrg", "Mid", "Sml"}(i) & "部品.txt", 置換)
             End If
             r = r + 1
         Loop
@@ -84,7 +84,7 @@ Public Class templateなどOtaasuke
         置換(1, 1) = "■{01_01_ElementsPuts}■"
         置換(1, 2) = 固定コード
         置換(2, 1) = "■{02_01_DbElementMethods}■"
-        置換(2, 2) = DbElement達
+        置換(2, 2) = DbElementメソッド達
         フォルダ指定File出力(C_BASE_SRC_DEMO_DIR, "Elements.java", hinagataグループ名指定のhinagata変換(hinagataElements, "01_00_Elements.txt", 置換))
         フォルダ指定File出力(C_BASE_SRC_DEMO_DIR, "DbElements.java", hinagataグループ名指定のhinagata変換(hinagataElements, "02_00_DbElements.txt", 置換))
     End Sub

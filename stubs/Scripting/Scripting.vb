@@ -73,17 +73,7 @@ Namespace Global.Scripting
         End Sub
 
         Public Sub Copy(destination As String)
-            CopyTree(folderPath, FileSystemObject.LocalPath(destination))
-        End Sub
-
-        Private Shared Sub CopyTree(src As String, dest As String)
-            Directory.CreateDirectory(dest)
-            For Each f In Directory.GetFiles(src)
-                File.Copy(f, Path.Combine(dest, Path.GetFileName(f)), True)
-            Next
-            For Each d In Directory.GetDirectories(src)
-                CopyTree(d, Path.Combine(dest, Path.GetFileName(d)))
-            Next
+            FileIO.FileSystem.CopyDirectory(folderPath, FileSystemObject.LocalPath(destination), True)
         End Sub
     End Class
 
