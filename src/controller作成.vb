@@ -70,37 +70,37 @@ Partial Public Class controller作成
         hinagataItems(29, 1) = "■{02_26_03_GetDbEleArys}■" : hinagataItems(29, 2) = 共通GetDbEleArys04_03
         hinagataItems(30, 1) = "■{02_28_checkAndEditLrgmidsmlFor}■" : hinagataItems(30, 2) = 共通checkAndEditLrgmidsmlFor05
 
-        Dim sortItemNames, id_pk_getName, register, upload, id_key, id_seq As Object
-        Dim registerArgs, getTblPrgame, getTblPrgameInsDo, prmCommentKeyItms, reqPrmKeyItms, updateArgs, othr_setName As Object
+        Dim sortItemNames, pKeySeqLen, autowiredSeq, upload, seqKeyItm, getKeyItmSeq As Object
+        Dim registerArgs, getTblPrgame, getTblPrgameInsDo, prmCommentKeyItms, reqPrmKeyItms, updateArgs, otherCopyPropertiesFromForm As Object
         Dim Itms As Object
         Dim wheres As Object
         Dim argLsts As Object
         Dim keyItmValuesForMsg As Object
         Dim keyItmValuesForUpdMsg As Object
         Dim keyItmArgs As Object
-        Dim keyItmFirst_workLine1 As Object
+        Dim keyItmFirst As Object
         Dim logForkeyItmArgs As Object
         Dim tblRyakusho As Object
-        Dim checkPkForUpdList, checkPkEleForList, checkPkForUpd As Object
+        Dim checkPkForUpdList, eleName, checkPkForUpd As Object
         Dim makePassword As Object
         Dim inslist_NASHIMOARI1, inslist_NASHIMOARI2, inslist_NASHIMOARI3, inslist_NASHIMOARI4s, inslist_NASHIMOARI5s, inslist_NASHIMOARI6, inslist_NASHIMOARI7, inslist_NASHIMOARI8s, inslist_NASHIMOARI9s As Object
         ' As with the call above, the trailing False separates this call from the join parent
         ' call, which passes True.
-        Call 項目関連作成ForTblController(sortItemNames, id_pk_getName, register, upload, id_key, id_seq, registerArgs, getTblPrgame, getTblPrgameInsDo, prmCommentKeyItms, reqPrmKeyItms, updateArgs, othr_setName,
-                                Itms, wheres, argLsts, objNames, keyItmValuesForMsg, keyItmValuesForUpdMsg, keyItmArgs, keyItmFirst_workLine1, logForkeyItmArgs, tblRyakusho,
-                                checkPkForUpdList, checkPkEleForList, checkPkForUpd, makePassword,
+        Call 項目関連作成ForTblController(sortItemNames, pKeySeqLen, autowiredSeq, upload, seqKeyItm, getKeyItmSeq, registerArgs, getTblPrgame, getTblPrgameInsDo, prmCommentKeyItms, reqPrmKeyItms, updateArgs, otherCopyPropertiesFromForm,
+                                Itms, wheres, argLsts, objNames, keyItmValuesForMsg, keyItmValuesForUpdMsg, keyItmArgs, keyItmFirst, logForkeyItmArgs, tblRyakusho,
+                                checkPkForUpdList, eleName, checkPkForUpd, makePassword,
                                 inslist_NASHIMOARI1, inslist_NASHIMOARI2, inslist_NASHIMOARI3, inslist_NASHIMOARI4s, inslist_NASHIMOARI5s, inslist_NASHIMOARI6, inslist_NASHIMOARI7, inslist_NASHIMOARI8s, inslist_NASHIMOARI9s, False)
 
         hinagataItems(31, 1) = "■{sortItemNames}■" : hinagataItems(31, 2) = sortItemNames
         ' The constant is inserted as the text "10"; change the constant to alter it.
         hinagataItems(32, 1) = "■{LIST_MAXLINE}■" : hinagataItems(32, 2) = LIST_MAXLINE
-        hinagataItems(33, 1) = "■{02_02_PKeySeqLen}■" : hinagataItems(33, 2) = id_pk_getName
-        hinagataItems(34, 1) = "■{02_03_AutowiredSeq}■" : hinagataItems(34, 2) = register
+        hinagataItems(33, 1) = "■{02_02_PKeySeqLen}■" : hinagataItems(33, 2) = pKeySeqLen
+        hinagataItems(34, 1) = "■{02_03_AutowiredSeq}■" : hinagataItems(34, 2) = autowiredSeq
 
         hinagataItems(35, 1) = "■{02_12_UploadItems}■" : hinagataItems(35, 2) = upload
 
-        hinagataItems(36, 1) = "■{02_13_01_SeqKeyItm}■" : hinagataItems(36, 2) = id_key
-        hinagataItems(37, 1) = "■{02_13_getKeyItmSeq}■" : hinagataItems(37, 2) = id_seq
+        hinagataItems(36, 1) = "■{02_13_01_SeqKeyItm}■" : hinagataItems(36, 2) = seqKeyItm
+        hinagataItems(37, 1) = "■{02_13_getKeyItmSeq}■" : hinagataItems(37, 2) = getKeyItmSeq
         hinagataItems(38, 1) = "■{02_14_00_registerArgs}■" : hinagataItems(38, 2) = registerArgs
         hinagataItems(39, 1) = "■{02_15_getTblPrgame}■" : hinagataItems(39, 2) = getTblPrgame
         hinagataItems(40, 1) = "■{02_15_getTblPrgameInsDo}■" : hinagataItems(40, 2) = getTblPrgameInsDo
@@ -108,7 +108,7 @@ Partial Public Class controller作成
         hinagataItems(42, 1) = "■{02_19_ReqPrmKeyItms}■" : hinagataItems(42, 2) = reqPrmKeyItms
 
         hinagataItems(43, 1) = "■{02_22_updateArgs}■" : hinagataItems(43, 2) = updateArgs
-        hinagataItems(44, 1) = "■{OtherCopyPropertiesFromForm}■" : hinagataItems(44, 2) = othr_setName
+        hinagataItems(44, 1) = "■{OtherCopyPropertiesFromForm}■" : hinagataItems(44, 2) = otherCopyPropertiesFromForm
 
         hinagataItems(45, 1) = "■{02_29_Itms}■" : hinagataItems(45, 2) = Itms
         hinagataItems(46, 1) = "■{02_30_wheres}■" : hinagataItems(46, 2) = wheres
@@ -120,7 +120,7 @@ Partial Public Class controller作成
         hinagataItems(50, 1) = "■{KeyItmValuesForUpdMsg}■" : hinagataItems(50, 2) = keyItmValuesForUpdMsg
 
         hinagataItems(51, 1) = "■{keyItmArgs}■" : hinagataItems(51, 2) = keyItmArgs
-        hinagataItems(52, 1) = "■{keyItmFirst}■" : hinagataItems(52, 2) = keyItmFirst_workLine1
+        hinagataItems(52, 1) = "■{keyItmFirst}■" : hinagataItems(52, 2) = keyItmFirst
 
         hinagataItems(53, 1) = "■{logForkeyItmArgs}■" : hinagataItems(53, 2) = logForkeyItmArgs
         hinagataItems(54, 1) = "■{tblRyakusho}■" : hinagataItems(54, 2) = tblRyakusho
@@ -132,7 +132,7 @@ Partial Public Class controller作成
         hinagataItems(58, 1) = "■{02_34_checkPkForMethod}■" : hinagataItems(58, 2) = checkPkForMethod
         hinagataItems(59, 1) = "■{02_35_checkPkForIns_do}■" : hinagataItems(59, 2) = checkPkForIns
         hinagataItems(60, 1) = "■{02_36_checkPkForUpdList_do}■" : hinagataItems(60, 2) = checkPkForUpdList
-        hinagataItems(61, 1) = "■{02_37_EleName}■" : hinagataItems(61, 2) = checkPkEleForList
+        hinagataItems(61, 1) = "■{02_37_EleName}■" : hinagataItems(61, 2) = eleName
         hinagataItems(62, 1) = "■{02_38_checkPkDupliForInsList_do}■" : hinagataItems(62, 2) = checkPkDupliForInsList
 
         hinagataItems(63, 1) = "■{02_39_checkPkForUpd_do}■" : hinagataItems(63, 2) = checkPkForUpd
@@ -195,21 +195,21 @@ Partial Public Class controller作成
                         joinP_isCheck04_02, joinP_GetDbEleArys04_03, joinP_checkAndEditLrgmidsmlFor05, joinP_objNames,
                         joinP_checkPkForInsList, joinP_checkPkForIns, joinP_checkPkForMethod, joinP_checkPkDupliForInsList, joinP_int_I_ListUpdSub, joinP_int_I_PLUS_ListUpdSub, True)
 
-            Dim joinP_sortItemNames, joinP_id_pk_getName, joinP_register, joinP_upload, joinP_id_key, joinP_id_seq As Object
-            Dim joinP_registerArgs, joinP_getTblPrgame, joinP_getTblPrgameInsDo, joinP_prmCommentKeyItms, joinP_reqPrmKeyItms, joinP_updateArgs, joinP_othr_setName As Object
+            Dim joinP_sortItemNames, joinP_pKeySeqLen, joinP_autowiredSeq, joinP_upload, joinP_seqKeyItm, joinP_getKeyItmSeq As Object
+            Dim joinP_registerArgs, joinP_getTblPrgame, joinP_getTblPrgameInsDo, joinP_prmCommentKeyItms, joinP_reqPrmKeyItms, joinP_updateArgs, joinP_otherCopyPropertiesFromForm As Object
             Dim joinP_Itms, joinP_wheres, joinP_argLsts As Object
-            Dim joinP_keyItmValuesForMsg, joinP_keyItmValuesForUpdMsg, joinP_keyItmArgs, joinP_keyItmFirst_workLine1, joinP_logForkeyItmArgs, joinP_tblRyakusho As Object
-            Dim joinP_checkPkForUpdList, joinP_checkPkEleForList, joinP_checkPkForUpd, joinP_makePassword As Object
+            Dim joinP_keyItmValuesForMsg, joinP_keyItmValuesForUpdMsg, joinP_keyItmArgs, joinP_keyItmFirst, joinP_logForkeyItmArgs, joinP_tblRyakusho As Object
+            Dim joinP_checkPkForUpdList, joinP_eleName, joinP_checkPkForUpd, joinP_makePassword As Object
             Dim joinP_inslist_NASHIMOARI1, joinP_inslist_NASHIMOARI2, joinP_inslist_NASHIMOARI3, joinP_inslist_NASHIMOARI4s, joinP_inslist_NASHIMOARI5s, joinP_inslist_NASHIMOARI6, joinP_inslist_NASHIMOARI7, joinP_inslist_NASHIMOARI8s, joinP_inslist_NASHIMOARI9s As Object
-            Call 項目関連作成ForTblController(joinP_sortItemNames, joinP_id_pk_getName, joinP_register, joinP_upload, joinP_id_key, joinP_id_seq, joinP_registerArgs, joinP_getTblPrgame, joinP_getTblPrgameInsDo, joinP_prmCommentKeyItms, joinP_reqPrmKeyItms, joinP_updateArgs, joinP_othr_setName,
-                            joinP_Itms, joinP_wheres, joinP_argLsts, joinP_objNames, joinP_keyItmValuesForMsg, joinP_keyItmValuesForUpdMsg, joinP_keyItmArgs, joinP_keyItmFirst_workLine1, joinP_logForkeyItmArgs, joinP_tblRyakusho,
-                            joinP_checkPkForUpdList, joinP_checkPkEleForList, joinP_checkPkForUpd, joinP_makePassword,
+            Call 項目関連作成ForTblController(joinP_sortItemNames, joinP_pKeySeqLen, joinP_autowiredSeq, joinP_upload, joinP_seqKeyItm, joinP_getKeyItmSeq, joinP_registerArgs, joinP_getTblPrgame, joinP_getTblPrgameInsDo, joinP_prmCommentKeyItms, joinP_reqPrmKeyItms, joinP_updateArgs, joinP_otherCopyPropertiesFromForm,
+                            joinP_Itms, joinP_wheres, joinP_argLsts, joinP_objNames, joinP_keyItmValuesForMsg, joinP_keyItmValuesForUpdMsg, joinP_keyItmArgs, joinP_keyItmFirst, joinP_logForkeyItmArgs, joinP_tblRyakusho,
+                            joinP_checkPkForUpdList, joinP_eleName, joinP_checkPkForUpd, joinP_makePassword,
                             joinP_inslist_NASHIMOARI1, joinP_inslist_NASHIMOARI2, joinP_inslist_NASHIMOARI3, joinP_inslist_NASHIMOARI4s, joinP_inslist_NASHIMOARI5s, joinP_inslist_NASHIMOARI6, joinP_inslist_NASHIMOARI7, joinP_inslist_NASHIMOARI8s, joinP_inslist_NASHIMOARI9s, True)
 
             ' The join parent values overwrite rows 37, 40 and 50. Rows 40 and 50 also get new
             ' marker names, so the plain markers ■{02_15_getTblPrgameInsDo}■ and
             ' ■{KeyItmValuesForUpdMsg}■ drop out of the table in this branch.
-            hinagataItems(37, 1) = "■{02_13_getKeyItmSeq}■" : hinagataItems(37, 2) = joinP_id_seq
+            hinagataItems(37, 1) = "■{02_13_getKeyItmSeq}■" : hinagataItems(37, 2) = joinP_getKeyItmSeq
             hinagataItems(40, 1) = "■{02_15_JoinP_getTblPrgameInsDo}■" : hinagataItems(40, 2) = joinP_getTblPrgameInsDo
 
             hinagataItems(50, 1) = "■{JoinP_KeyItmValuesForUpdMsg}■" : hinagataItems(50, 2) = joinP_keyItmValuesForUpdMsg
@@ -241,9 +241,9 @@ Partial Public Class controller作成
                             共通flgsTrue, 共通isCheck, 共通GetDbEleArysk, joinC_lgmidsmlObjEmptys, 共通checkAndEditLrgmidsmlFor04, 共通GetDbEleAryFirst1, 共通GetDbEleArys2, 共通GetDbEleAryFormSet3,
                             共通isCheck04_02, 共通GetDbEleArys04_03, joinC_checkAndEditLrgmidsmlFor05, objNames,
                             joinC_checkPkForInsList, checkPkForIns, checkPkForMethod, joinC_checkPkDupliForInsList, int_I_ListUpdSub, int_I_PLUS_ListUpdSub, joinC_checkPkForUpd)
-            joinChildCont.項目関連作成ForTblController(sortItemNames, id_pk_getName, register, joinC_upload, id_key, id_seq, registerArgs, getTblPrgame, getTblPrgameInsDo, prmCommentKeyItms, reqPrmKeyItms, updateArgs, othr_setName,
-                           joinC_Itms, wheres, argLsts, objNames, keyItmValuesForMsg, keyItmValuesForUpdMsg, keyItmArgs, keyItmFirst_workLine1, logForkeyItmArgs, tblRyakusho,
-                           checkPkForUpdList, checkPkEleForList, checkPkForUpd, joinC_makePassword,
+            joinChildCont.項目関連作成ForTblController(sortItemNames, pKeySeqLen, autowiredSeq, joinC_upload, seqKeyItm, getKeyItmSeq, registerArgs, getTblPrgame, getTblPrgameInsDo, prmCommentKeyItms, reqPrmKeyItms, updateArgs, otherCopyPropertiesFromForm,
+                           joinC_Itms, wheres, argLsts, objNames, keyItmValuesForMsg, keyItmValuesForUpdMsg, keyItmArgs, keyItmFirst, logForkeyItmArgs, tblRyakusho,
+                           checkPkForUpdList, eleName, checkPkForUpd, joinC_makePassword,
                            inslist_NASHIMOARI1, inslist_NASHIMOARI2, inslist_NASHIMOARI3, inslist_NASHIMOARI4s, inslist_NASHIMOARI5s, inslist_NASHIMOARI6, inslist_NASHIMOARI7, inslist_NASHIMOARI8s, inslist_NASHIMOARI9s, joinC_uploadItems)
 
             ' These two rows are re-read after the child calls, so their markers carry whatever
