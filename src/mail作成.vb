@@ -9,7 +9,7 @@ Public Class mail作成
         Dim DETAILS_ForParent As Object
 
         ''---- 通常処理 ----
-        Dim INIT_DATA_2
+        Dim メール本文
 
         fileName = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False)
         TEMPLATES_maintbl(1, 1) = "■{TITLE}■" : TEMPLATES_maintbl(1, 2) = Trim(UCase(Cells(cont当テーブル名行, cont当テーブル名列)))
@@ -17,16 +17,16 @@ Public Class mail作成
 
         TEMPLATES_maintbl(2, 1) = "■{DETAILS}■" : TEMPLATES_maintbl(2, 2) = DETAILS
         TEMPLATES_maintbl(3, 1) = "■{DETAILS_ForParent}■" : TEMPLATES_maintbl(3, 2) = DETAILS_ForParent
-        INIT_DATA_2 = hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail.txt", TEMPLATES_maintbl)
+        メール本文 = hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail.txt", TEMPLATES_maintbl)
 
-        フォルダ指定File出力("\作成先フォルダ\demo-spring-mireno\src\main\resources\templates\mail\members\admin", fileName & UCase(Trim(Cells(1, 15))) & "InsMail.txt", INIT_DATA_2)
+        フォルダ指定File出力("\作成先フォルダ\demo-spring-mireno\src\main\resources\templates\mail\members\admin", fileName & UCase(Trim(Cells(1, 15))) & "InsMail.txt", メール本文)
         '---- 個別テーブル ----
         If DETAILS_ForParent <> "" Then
             ' Written only when at least one column survived the parent-key filter; otherwise no
             ' child variant file is produced.
-            INIT_DATA_2 = hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_Child.txt", TEMPLATES_maintbl)
+            メール本文 = hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_Child.txt", TEMPLATES_maintbl)
 
-            フォルダ指定File出力("\作成先フォルダ\demo-spring-mireno\src\main\resources\templates\mail\members\admin", fileName & UCase(Trim(Cells(1, 15))) & "InsMailForParent.txt", INIT_DATA_2)
+            フォルダ指定File出力("\作成先フォルダ\demo-spring-mireno\src\main\resources\templates\mail\members\admin", fileName & UCase(Trim(Cells(1, 15))) & "InsMailForParent.txt", メール本文)
         End If
 
     End Sub
@@ -34,13 +34,13 @@ Public Class mail作成
 
     Private Sub 項目関連作成ForMail(ByRef DETAILSWK As Object, ByRef DETAILS_ForParentWK As Object)
         Dim TEMPLATES_detailstbl(100, 2)
-        Dim i, i3, 親への項目有け, Join親PK
-        Dim 子へ追加項目げと親へ追加項目げ
+        Dim i, i3, Join親PK項目FLG, Join親PK
+        Dim Join子テーブルFLG
 
-        子へ追加項目げと親へ追加項目げ = False
+        Join子テーブルFLG = False
         ' The map is keyed by the lowercased table name from C1.
         If Join子テーブル達マップ.Exists(LCase(Cells(cont当テーブルID行, cont当テーブルID列))) Then
-            子へ追加項目げと親へ追加項目げ = True
+            Join子テーブルFLG = True
             Join親PK = Split(Join子テーブル達マップ(LCase(Cells(cont当テーブルID行, cont当テーブルID列)))("子テーブル主キー"), ",")
         End If
 
@@ -67,14 +67,14 @@ Public Class mail作成
                     '---- 通常処理 ---
                     DETAILSWK = 先頭以外に改行付加(DETAILSWK) & hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_大中小分類.txt",
                                                               TEMPLATES_detailstbl)
-                    If 子へ追加項目げと親へ追加項目げ = True Then
-                        親への項目有け = False
+                    If Join子テーブルFLG = True Then
+                        Join親PK項目FLG = False
                         For i3 = 0 To UBound(Join親PK)
                             ' Split entries are compared as they stand, with no trim or case
                             ' change, so each must equal the lowercased column name exactly.
-                            If LCase(Cells(i, cont項目名ID列)) = Join親PK(i3) Then 親への項目有け = True : Exit For
+                            If LCase(Cells(i, cont項目名ID列)) = Join親PK(i3) Then Join親PK項目FLG = True : Exit For
                         Next i3
-                        If 親への項目有け = False Then
+                        If Join親PK項目FLG = False Then
                             DETAILS_ForParentWK = 先頭以外に改行付加(DETAILS_ForParentWK) & hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_大中小分類.txt",
                                                                       TEMPLATES_detailstbl)
                         End If
@@ -83,12 +83,12 @@ Public Class mail作成
                     '---- 通常処理 ---
                     DETAILSWK = 先頭以外に改行付加(DETAILSWK) & hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_通常項目.txt",
                                                               TEMPLATES_detailstbl)
-                    If 子へ追加項目げと親へ追加項目げ = True Then
-                        親への項目有け = False
+                    If Join子テーブルFLG = True Then
+                        Join親PK項目FLG = False
                         For i3 = 0 To UBound(Join親PK)
-                            If LCase(Cells(i, cont項目名ID列)) = Join親PK(i3) Then 親への項目有け = True : Exit For
+                            If LCase(Cells(i, cont項目名ID列)) = Join親PK(i3) Then Join親PK項目FLG = True : Exit For
                         Next i3
-                        If 親への項目有け = False Then
+                        If Join親PK項目FLG = False Then
                             DETAILS_ForParentWK = 先頭以外に改行付加(DETAILS_ForParentWK) & hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_通常項目.txt",
                                                                       TEMPLATES_detailstbl)
                         End If

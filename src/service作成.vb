@@ -1035,7 +1035,7 @@ Public Class service作成
                                            )
 
 
-        Dim obj
+        Dim 項目分類
         Dim エレメントキー
         Dim wk3(100, 2)
         Dim DbElement達 As Scripting.Dictionary
@@ -1044,7 +1044,7 @@ Public Class service作成
 
         ' エレメント名 is the caller's split of the dotted column 9 spec. Index 2 is this column's
         ' level, and index 3 is the element key into both maps.
-        obj = エレメント名(2)
+        項目分類 = エレメント名(2)
         エレメントキー = エレメント名(3)
 
         DbElement達 = DbElement達マップ(エレメントキー)
@@ -1057,7 +1057,7 @@ Public Class service作成
         wk3(1, 2) = キャメル変換(Cells(cont当テーブルID行, cont当テーブルID列), False) ' 制御テーブル.テーブル日本語名列
 
         ' Level fields are cumulative: 大分類 fills only the large-category fields, 中分類 adds the
-        ' middle ones, and 小分類 adds the small ones. A column whose obj is deeper than the table's
+        ' middle ones, and 小分類 adds the small ones. A column whose 項目分類 is deeper than the table's
         ' 分類WK leaves those placeholders unset.
         If 分類WK = "大分類" Or 分類WK = "中分類" Or 分類WK = "小分類" Then
 
@@ -1129,7 +1129,7 @@ Public Class service作成
 
         ' This column's level picks the repository and the findByPrimaryKey arity: one key for
         ' 大分類, two for 中分類, three for 小分類.
-        If obj = "大分類" Then
+        If 項目分類 = "大分類" Then
 
             wk3(2, 1) = "■{keyId}■"
             wk3(2, 2) = テーブル内DbElement達("■{lrgKeyId}■")
@@ -1179,7 +1179,7 @@ Public Class service作成
 
         End If
 
-        If obj = "中分類" Then
+        If 項目分類 = "中分類" Then
 
             wk3(2, 1) = "■{keyId}■"
             wk3(2, 2) = テーブル内DbElement達("■{midKeyId}■")
@@ -1224,7 +1224,7 @@ Public Class service作成
 
         End If
 
-        If obj = "小分類" Then
+        If 項目分類 = "小分類" Then
 
             wk3(2, 1) = "■{keyId}■"
             wk3(2, 2) = テーブル内DbElement達("■{smlKeyId}■")
